@@ -1,0 +1,41 @@
+Public Class frmCerca
+    Dim Grd As DataGridView
+
+    Private Sub frmCerca_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Me.CenterToScreen()
+        ' Grd is set only when the price-list option is visible; otherwise it stays Nothing and
+        ' searches go to the worksheet.
+        If optPrezzario.Visible Then
+            Grd = frmGestioneArticoli.FGrid1
+        End If
+    End Sub
+
+    Private Sub frmCerca_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Cancelling the close and hiding keeps this instance and its search settings for the next
+        ' opening.
+        e.Cancel = True
+        Me.Visible = False
+    End Sub
+
+    Private Sub btnTrovaGiu_Click(sender As Object, e As EventArgs) Handles btnTrovaGiu.Click
+        If Grd Is Nothing Then
+            frmFoglioLavoro.bt_Cerca_Click(Nothing, Nothing)
+        Else
+            Dim mSu As Short = 1
+            If optSu.Checked Then mSu = -1
+            Dim mCapitolo As Short = 0
+            If optTutto.Checked Then
+                mSu = 1
+            Else
+                If optPrezzario.Checked Then
+                    mSu = 2
+                End If
+            End If
+            Dim mSenzaAccento As Short = 0
+            If CheckBox1.Checked Then mSenzaAccento = 1
+            Dim mRicercaEstesa As Short = 0
+            frmGestioneArticoli.CercaTesto(txtTesto.Text, mSu, mCapitolo, mSenzaAccento, mRicercaEstesa)
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,30 @@
+Imports System.Windows.Forms
+Public Class frmRTF
+
+    Dim Controllo As Control
+
+    Public Sub HelpProcedure(ByVal A As String, ByVal B As String, Optional ByVal C As Control = Nothing)
+        Dim rm As New System.Resources.ResourceManager("CompWord.Resources", System.Reflection.Assembly.GetExecutingAssembly())
+        ' B is the resource key, and its value is loaded as RTF markup.
+        Rtf1.Rtf = CStr(rm.GetObject(B))
+        Controllo = C
+        Me.Text = A
+        Me.ShowDialog()
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Me.Dispose()
+    End Sub
+
+    Private Sub frmRTF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If Controllo IsNot Nothing Then
+            ' This opens the dialog beside C. The form's height minus its client height adds the
+            ' title bar and borders.
+            Me.Left = Controllo.FindForm.Left + Controllo.Parent.Left + Controllo.Left + Controllo.Width
+            Me.Top = Controllo.FindForm.Top + Controllo.Parent.Top + Controllo.Top + (Controllo.FindForm.Height - Controllo.FindForm.ClientSize.Height)
+        Else
+            ' Without a control, the dialog is centred on its parent.
+            CenterToParent()
+        End If
+    End Sub
+End Class
