@@ -76,6 +76,14 @@ Public Class ClsSelezioni
         End Set
     End Property
 
+    ' Griglia (G) e form (F) che ricevono i righi scelti per una quantità di riferimento; Nothing non ne assegna.
+    WriteOnly Property CaricaRefQta(ByVal G As DataGridView, ByVal F As Form) As Object
+        Set(ByVal value As Object)
+            GrigliaIn = G
+            FormEdit = F
+        End Set
+    End Property
+
     WriteOnly Property SiModifiche As Button
         Set(ByVal value As Button)
             btnSalva = value
@@ -100,7 +108,7 @@ Public Class ClsSelezioni
     ''' range painted for selected rows, G is the grid that receives dragged rows, F is the form
     ''' hidden while dragging over G, and Canc removes moved rows from DgV.
     ''' </summary>
-    WriteOnly Property DgvSel(ByVal C As Int16, Optional ByVal I As Int16 = -1, Optional ByVal J1 As Int16 = -1, Optional ByVal J2 As Int16 = -1, Optional ByVal G As Control = Nothing, Optional ByVal F As Form = Nothing, Optional ByVal Canc As Boolean = False) As DataGridView
+    WriteOnly Property DgvSel(Optional ByVal C As Int16 = 0, Optional ByVal I As Int16 = -1, Optional ByVal J1 As Int16 = -1, Optional ByVal J2 As Int16 = -1, Optional ByVal G As Control = Nothing, Optional ByVal F As Form = Nothing, Optional ByVal Canc As Boolean = False) As DataGridView
         Set(ByVal Griglia As DataGridView)
             DgV = Griglia
             nCol = C

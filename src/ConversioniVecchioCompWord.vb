@@ -1322,7 +1322,7 @@ Fine1:
         End If
 
         If Not Directory.Exists(Application.StartupPath & "\Capitolato") Then
-            frmPrezzari.CaricaPrezzario("Capitolato", False)
+            frmPrezzari.CaricaPrezzario("#Capitolato", False)
             If ListaPrezzariWeb.Count > 0 Then AP = ListaPrezzariWeb(0).Split(",")(2)
         End If
 

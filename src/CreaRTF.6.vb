@@ -82,7 +82,7 @@ Partial Module CreaRTF
 
         PrintLine(Fl, "{" & "\f1\fs20 , il giorno }")
 
-        n = Day(CDate(Dt))
+        n = DateAndTime.Day(CDate(Dt))
         P1 = 0 : P2 = 0 : X = ""
         Diconsi(n, P1, P2, X)
         R = UCase(n)

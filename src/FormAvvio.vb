@@ -237,12 +237,12 @@ Public Class FormAvvio
         Dim WF1 As New List(Of String)
         ' Each "?" matches one character. Names are stored as "Progetto01", and later lookups
         ' compare against that form. Projects and variants sort ahead of all SALs.
-        Dim S() As String = {"progetto??", "variante??"}
+        Dim S() As String = {"Progetto??", "Variante??"}
         For Each FileI In My.Computer.FileSystem.GetFiles(CartellaCorrente, FileIO.SearchOption.SearchTopLevelOnly, S)
             FileI = System.IO.Path.GetFileName(FileI).ToLower
             WF.Add(FileI.Substring(0, 1).ToUpper & FileI.Substring(1).ToLower)
         Next
-        For Each FileI In My.Computer.FileSystem.GetFiles(CartellaCorrente, FileIO.SearchOption.SearchTopLevelOnly, "sal_??")
+        For Each FileI In My.Computer.FileSystem.GetFiles(CartellaCorrente, FileIO.SearchOption.SearchTopLevelOnly, "Sal_??")
             FileI = System.IO.Path.GetFileName(FileI).ToLower
             WF1.Add(FileI.Substring(0, 1).ToUpper & FileI.Substring(1).ToLower)
         Next

@@ -320,7 +320,7 @@ Public Class FormEdit
     ''' G must be a DataGridView or a Label. The form joins G's parent so that its Location shares
     ''' G's coordinates. Grid handlers are added on every call and are not removed here.
     ''' </summary>
-    Public Sub CreaFormEdit(ByVal G As Control, Optional ByVal CCV As Boolean = False, Optional ByVal AR As Boolean = False, Optional ByVal CellaMouseUp As Boolean = True)
+    Public Sub CreaFormEdit(Optional ByVal G As Control = Nothing, Optional ByVal CCV As Boolean = False, Optional ByVal AR As Boolean = False, Optional ByVal CellaMouseUp As Boolean = True)
         If G Is Nothing Then GrigliaEdit = Nothing : Exit Sub
         G.Parent.Controls.Add(Me)
         GrigliaEdit = Nothing
@@ -429,7 +429,7 @@ Public Class FormEdit
         VerificaForm(C, R)
     End Sub
 
-    Public Sub CellaGrigliaAttiva(ByVal C As Int16, ByVal R As Int16)
+    Public Sub CellaGrigliaAttiva(Optional ByVal C As Int16 = 0, Optional ByVal R As Int16 = 0)
         If GrigliaEdit Is Nothing Then
             VerificaForm(C, R)
         Else
@@ -631,7 +631,7 @@ Mostra:
     ''' SoloLet overrides Flag, and a Cl left at its default becomes cyan. The undo menu is reset
     ''' and the current text becomes the first undo entry.
     ''' </summary>
-    Public Sub TxtEditReadOnly(ByVal Flag As Boolean, Optional ByVal Cl As Color = Nothing)
+    Public Sub TxtEditReadOnly(Optional ByVal Flag As Boolean = True, Optional ByVal Cl As Color = Nothing)
         If SoloLet Then Flag = True
         If Cl = Nothing Then Cl = Color.Cyan
         txtEdit.ReadOnly = Flag

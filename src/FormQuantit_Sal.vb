@@ -454,7 +454,7 @@ EsciCausaNonImpostato:
             If Processo IsNot Nothing Then ld = Processo.Length
             ' Processo grows by one so every started process stays referenced.
             ReDim Preserve Processo(ld)
-            Processo(ld) = Process.Start("CompWord", T)
+            Processo(ld) = Process.Start(Application.ExecutablePath, T)
         End If
         frmFoglioLavoro.RiattivaFoglioLavoro()
         Close()

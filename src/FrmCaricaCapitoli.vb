@@ -223,8 +223,8 @@ Public Class FrmCaricaCapitoli
                 Label1.Text = vbCrLf & vbCrLf & vbCrLf & vbCrLf & "La Cartella di Lavoro selezionata è ancora in formato ""Vecchio CompWord""." & vbCrLf & vbCrLf & "Per convertire i relativi Computi alla nuova versione del Programma basterà aprire la Cartella attivando la procedura" & vbCrLf & """Lavori Esistenti"" del Menù di Avvio."
                 Exit Sub
             End If
-            ' Each "?" matches exactly one character, so "sal_??" takes names such as "sal_01".
-            Trovati = {"progetto??", "variante??", "sal_??"}
+            ' Each "?" matches exactly one character, so "Sal_??" takes names such as "Sal_01".
+            Trovati = {"Progetto??", "Variante??", "Sal_??"}
             For Each Path1 In My.Computer.FileSystem.GetFiles(Path1, FileIO.SearchOption.SearchTopLevelOnly, Trovati)
                 FGrid1.Rows.Add({Path.GetFileName(Path1)})
             Next

@@ -871,4 +871,31 @@ Fatto:
 
 #End Region
 
+    ' Durante il trascinamento tiene in vista il rigo R: al bordo alto o basso la griglia scorre di un rigo.
+    Sub ScorreGriglia(ByVal G As DataGridView, ByVal C As Short, ByVal R As Short)
+        Dim Primo As Integer = G.FirstDisplayedScrollingRowIndex
+        If Primo < 0 Or R < 0 Then Exit Sub
+        If R <= Primo And Primo > 0 Then
+            G.FirstDisplayedScrollingRowIndex = Primo - 1
+        ElseIf R >= Primo + G.DisplayedRowCount(False) - 1 And R < G.RowCount - 1 Then
+            G.FirstDisplayedScrollingRowIndex = Primo + 1
+        End If
+    End Sub
+
+    ' Espande le righe della griglia al testo intero o le riporta a un solo rigo, e scambia testo e immagine del tasto.
+    Sub EspandeRiduce(ByVal B As Button, ByVal G As DataGridView)
+        If B.Text = "E S P A N D E" Then
+            B.Image = FormAvvio.ImageList1.Images(6)
+            B.Text = "S T R I N G E"
+            G.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.DisplayedCells
+            G.DefaultCellStyle.WrapMode = DataGridViewTriState.True
+        Else
+            B.Image = FormAvvio.ImageList1.Images(5)
+            B.Text = "E S P A N D E"
+            G.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
+            G.DefaultCellStyle.WrapMode = DataGridViewTriState.False
+            G.AutoResizeRows()
+        End If
+    End Sub
+
 End Module

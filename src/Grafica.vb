@@ -47,8 +47,8 @@ Module Grafica
     End Sub
 
     Public Sub Linea(ByVal C As Color, ByVal P1 As Short, ByVal P2 As Short, _
-                      Optional ByVal P3 = Nothing, _
-        Optional ByVal P4 = Nothing, Optional ByVal S As Short = 1)
+                      Optional ByVal P3 As Object = Nothing, _
+        Optional ByVal P4 As Object = Nothing, Optional ByVal S As Short = 1)
 
         Penna = New Pen(C, S)
         ' Omitting the end point gives a zero-length line at P1, P2.

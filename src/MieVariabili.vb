@@ -8,11 +8,12 @@ Module MieVariabili
     Public CodiceUtente As String
     Public Cliente As String = ""
     Public cSmS As Char = ChrW(247)
+    Public Const vbSoh As String = Chr(1)
     Public VersioneAccessori As New List(Of String)
     Public Delegate Sub DelegatoSelezioni(G As DataGridView, A As String)
 
     Friend PercorsoCorrente, FileCorrente As String
-    Friend IngObneNix As String = "C:\CodiciProgrammiObneNix\"
+    Friend IngObneNix As String = Environment.ExpandEnvironmentVariables(My.Settings.IngObneNix)
     Friend FileTemp As String = IngObneNix & "Temp\FileTemp"
     Friend FileDef As String = Application.StartupPath & "\DatiDef"
     Friend GiorniMesi() As String = {"", "31", "28", "31", "30", "31", "30", "31", "31", "30", "31", "30", "31"}
@@ -168,7 +169,7 @@ Module MieVariabili
         S &= "\pard\f0\fs20\ql "
         Dim Hlp As New frmRTFHelp
         Dim P As String = ""
-        Hlp(-1, -1, 600, 260) = 0
+        Hlp.Ubicazione(-1, -1, 600, 260) = 0
         If B <> "" And B.Contains("\par") Then
             S &= B
         Else
@@ -515,7 +516,7 @@ Module MieVariabili
             Dim N As Int16 = 0
             If Processo IsNot Nothing Then N = Processo.Length
             ReDim Preserve Processo(N)
-            Processo(N) = Process.Start("CompWord24", S)
+            Processo(N) = Process.Start(Application.ExecutablePath, S)
             frmGestioneApertura.Dispose()
             Exit Sub
         Else
@@ -535,7 +536,7 @@ Module MieVariabili
     ''' TopLevel must be False before the form is added to a panel's Controls, or WinForms refuses
     ''' it. H is the panel height, so the form gets H - T - B; for example 600 - 40 - 20 = 540.
     ''' </summary>
-    Public Sub CreaOggetto(Frm As Object, Pnl As Control, L As Int16, T As Int16, W As Int16, H As Int16, B As Int16, Optional Ancora As String = "LTB", Optional V As Int16 = 1, Optional Brd As Int16 = 0)
+    Public Sub CreaOggetto(Frm As Object, Pnl As Control, Optional L As Int16 = 0, Optional T As Int16 = 0, Optional W As Int16 = 0, Optional H As Int16 = 0, Optional B As Int16 = 0, Optional Ancora As String = "LTB", Optional V As Int16 = 1, Optional Brd As Int16 = 0)
         Frm.TopLevel = False
         Pnl.Controls.Add(Frm)
         If Brd = 0 Then Frm.FormBorderStyle = FormBorderStyle.None Else Frm.FormBorderStyle = FormBorderStyle.FixedSingle

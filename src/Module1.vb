@@ -1087,7 +1087,7 @@ Prosegui:
         End If
     End Sub
 
-    Public Sub LeggePercorsoArticolo(ByRef I As Short, Optional ByRef Q As String = "")
+    Public Sub LeggePercorsoArticolo(Optional ByRef I As Short = 0, Optional ByRef Q As String = "")
         'Estrae dal file-Indice l'indice alfabetico del (Paragrafo) dell'Articolo corrente e ne forma 
         'il percorso necessario per l'apertura diretta.
 
@@ -1356,8 +1356,8 @@ ses:
     End Sub
 
     Public Sub InputGenerico(ByVal Ctr As Control, ByVal D As [Delegate], ByVal T() As String, ByVal P As String, ByVal A As String, ByVal S() As String, ByVal F() As String)
-        frmInputGenerico(D) = Ctr
-        frmInputGenerico.StringaFormato(T, 165, 0, 2, Nothing, F) = S
+        frmInputGenerico.GrigliaChiamante(D) = Ctr
+        frmInputGenerico.StringaFormato(S, T, 165, 0, 2, Nothing) = F
         frmInputGenerico.lbNotazioni.Text = A.Replace("¶", vbCrLf)
         frmInputGenerico.Text = P
         frmInputGenerico.Button0.Visible = False

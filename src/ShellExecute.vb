@@ -80,7 +80,8 @@ Module ShellExecute
                 Stile = Microsoft.VisualBasic.AppWinStyle.NormalNoFocus
         End Select
 
-        lRetVal = CInt(ShellExecuteApi(0, Action, sDocName, Parameters, Directory, CInt(WindowState)))
+        ' Nothing goes as "" (the same to ShellExecute): Mono cannot marshal a Nothing String of a Declare.
+        lRetVal = CInt(ShellExecuteApi(0, Action, sDocName, Parameters & "", Directory & "", CInt(WindowState)))
         Select Case lRetVal
             ' ShellExecute returns a value greater than 32 on success. Values from 0 to 32 are
             ' error codes.

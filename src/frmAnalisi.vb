@@ -27,8 +27,8 @@ Public Class frmAnalisi
 
         InitializeComponent()
 
-        FEdit.GestioneCelle = AddressOf GestioneCelle
-        FSposta.GestioneFocus = AddressOf GestioneFocus
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
+        FSposta.GestioneFocus = New D_GestioneFocus(AddressOf GestioneFocus)
 
         ' One Try covers all three files, so a missing file leaves its own default and every later
         ' one unset.
@@ -243,7 +243,7 @@ Public Class frmAnalisi
         If S = "Altre" Then
 
             Dim t As Int16 = Me.Top - (frmUnitàMisure.Height - Me.Height) / 2
-            Call frmUnitàMisure.Apre(FEdit.txtEdit, FGrid1, , , , , New Point(Me.Left + Panel0.Left + FEdit.Left + FEdit.Width, t))
+            frmUnitàMisure(FEdit.txtEdit, FGrid1) = New Point(Me.Left + Panel0.Left + FEdit.Left + FEdit.Width, t)
 
         Else
 
@@ -1147,7 +1147,7 @@ Public Class frmAnalisi
         If C = -1 Then
 
             Dim p As New Rectangle(Me.Left + Panel0.Left + FGrid1.Left + FEdit.Width + 3, Me.Top + (Me.Height - ClientSize.Height) + Panel0.Top + FEdit.Top - 80, 0, 250)
-            frmInputTesto.Apre(gAttiva, s(0), p, FMenu.lbSalva, FMenu.lbAnnulla, , FEdit.txtEdit)
+            frmInputTesto.ImpostaForm(gAttiva, s(0), p, FMenu.lbSalva, FMenu.lbAnnulla) = FEdit.txtEdit
             frmInputTesto.ShowDialog()
 
             ' Se è stato immesso qualcosa aggiunge una Row
@@ -1181,7 +1181,7 @@ Public Class frmAnalisi
         FEdit.DefDatiCella = s(C)
 
         Dim vl() As Int16 = {0, 0, 3}
-        FEdit.CelleDaSaltare = vl
+        FEdit.CelleDaSaltare(vl) = ""
 
         T = gAttiva(1, R).Value
         ' Percentage and lump-sum rows do not take a typed unit cost.

@@ -34,13 +34,13 @@ Public Class frmAssociazioni
     Cls1.Pannello(FGrid1.Top - 20, 20) = pnlCls1
     Cls1.AssegnaDelegato = ClsDelegato
     Cls1.Varie(0, True) = "ASSEGNA " & Opera
-    Cls1.OpzioniSelezione = AddressOf OpzioniSelezione
+    Cls1.OpzioniSelezione = New D_OpzioniSelezione(AddressOf OpzioniSelezione)
 
     Cls2.DgvSel(0, -1, 1, 5, Nothing, Nothing, False) = FGrid2
     Cls2.Pannello(FGrid1.Top - 2, 20) = pnlCls2
     Cls2.AssegnaDelegato = ClsDelegato
     Cls2.Varie(0, True) = "RIMUOVE dal Gruppo gli Articoli selezionati"
-    Cls2.OpzioniSelezione = AddressOf OpzioniSelezione
+    Cls2.OpzioniSelezione = New D_OpzioniSelezione(AddressOf OpzioniSelezione)
 
     FGrid1.ColumnCount = 6
     FGrid1.RowCount = 0
@@ -576,7 +576,7 @@ ProxElemento:
     lstControl2.Add(frmGestioneGruppi)
     SplitO.defControlli2 = lstControl2
     P1 = New Point(Panel1.Left, frmGestioneGruppi.Top) : P2 = New Point(frmGestioneGruppi.Width, 5)
-    SplitO(P1, P2) = lbSplitO
+    SplitO.lbSeparatoreO(P1, P2) = lbSplitO
     lbSplitO.Anchor = AnchorStyles.Left Or AnchorStyles.Right
     lstControl1.Add(Nothing) : lstControl2.Add(Nothing)
     SplitV.defControlli1 = lstControl1
@@ -586,7 +586,7 @@ ProxElemento:
     PtrL.Add(150) : PtrL.Add(150)
     SplitV.WMinima = PtrL
     P1 = New Point(Panel1.Left + Panel1.Width, 0) : P2 = New Point(0, W)
-    SplitV(P1, P2, Me) = lbSplitV
+    SplitV.lbSeparatoreV(P1, P2, Me) = lbSplitV
     '-----------------------------------------------------------
     lbSplitO.Top = W : Panel1.Height = lbSplitO.Top - Panel1.Top : FGrid2.Height = lbSplitO.Top - FGrid2.Top
     W = lbSplitO.Top + lbSplitO.Height : L = Panel1.Left

@@ -55,7 +55,7 @@ Public Class frmCapitolatoElab
         FGrid1.DefaultCellStyle.SelectionForeColor = FGrid1.DefaultCellStyle.ForeColor
 
         MieVariabili.CreaOggetto(FSposta, Me, 0, FGrid1.Top + FGrid1.ColumnHeadersHeight, FGrid1.Left, Nothing, Nothing, "LTB")
-        FSposta.Sposta(True, False, True, False) = FGrid1
+        FSposta(True, False, True, False) = FGrid1
 
 
         DatiGriglia = My.Forms.frmGestioneCapitolato.lstElaborati
@@ -156,7 +156,7 @@ Public Class frmCapitolatoElab
         If C < 0 Then Exit Sub
 
         FEdit.DefDatiCella = DefDati
-        FEdit.CelleDaSaltare = New Short() {1, 2, 3}
+        FEdit.CelleDaSaltare(New Short() {1, 2, 3}) = ""
         FGrid1.CurrentCell = FGrid1(C, R)
     End Sub
 

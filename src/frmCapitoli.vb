@@ -32,7 +32,7 @@ Public Class frmCapitoli
     Public Sub New()
         InitializeComponent()
         'INIZIALIZZAZIONE-------------------------------
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         'FORMEDIT
         'crea le proprietà della Griglia come DataGridView, Scroll..., inclusa l'intercettazione delle modifiche agli eventi
         FEdit.CreaFormEdit(FGrid1, False, False, False)

@@ -368,7 +368,7 @@ Public Class frmDocumentiStampa
         If NoCambio Then Exit Sub
         frmVerbali.OperazioniConsentite()
         ' frmCertificato is refreshed only while it is shown, that is while Panel2 is disabled.
-        If Not Panel2.Enabled Then frmCertificato.ColoreCelle(True)
+        If Not Panel2.Enabled Then frmCertificato.ColoreCelle()
         NoModifiche = chChiuso.Checked Or chUltimo.Checked Or chFinale.Checked
     End Sub
 
@@ -478,7 +478,7 @@ ErrMsg:
         BlocchiRTF(F, 1) : BlocchiRTF(F, 2)
         PrintLine(F, "")
         PrintLine(F, "\pard\plain \s1\qc\sl-260\slmult0\keepn\nowidctlpar\widctlpar\tx2552\outlinelevel0\adjustright \f1\lang1040\cgrid ")
-        PrintLine(F, "{\fs28\charscalex200 " & DatiProgetto(1) & "\par }")
+        PrintLine(F, "{\fs28\charscalex200 " & DatiProgetto(1, 0) & "\par }")
         PrintLine(F, "\pard\plain \qc\sl-260\slmult0\nowidctlpar\widctlpar\tx2552\adjustright \fs20\lang1040\cgrid ")
         PrintLine(F, "{\f1 " & DatiProgetto(1, 1) & "\par \par \par \par \par \par }")
         PrintLine(F, "\pard\plain \s6\qc\sl-260\slmult0\keepn\nowidctlpar\widctlpar\tx2552\outlinelevel5\adjustright \b\f1\fs28\lang1040\cgrid ")

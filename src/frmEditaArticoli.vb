@@ -18,7 +18,7 @@ Public Class frmEditaArticoli
 
         ' legge gli elenchi dei codici NP e PFT già assegnati
         '=================================================
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         ' The lists are read while the price-management form is shown and kept as strings before
         ' it is disposed.
         Dim G As New frmGestionePrezzi
@@ -27,7 +27,7 @@ Public Class frmEditaArticoli
         StringaPFT = G.ListaArticoliPFT
         G.Dispose()
         '=================================================
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         ImpostaGriglie(FGrid1)
         txtAnalisi.Text = ""
         ' riempie la griglia
@@ -521,7 +521,7 @@ PassoSuccessivo:
         rtf &= "\pard\f0\fs20\ql "
         rtf &= "\sa150\sl100"
         Dim F As New frmRTFHelp
-        F(-1, -1, 1000, 600) = 0
+        F.Ubicazione(-1, -1, 1000, 600) = 0
         Dim Titolo As String = "Gestione Prezzari Ufficiali - AVVERTENZE"
         If Indice.StartsWith("§") Then Titolo = Titolo.Replace("Ufficiali", "Utente")
         rtf &= "\b P R E M E S S E\b0"

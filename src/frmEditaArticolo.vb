@@ -445,7 +445,7 @@ NO:
                 Dim P As New Rectangle(Me.Left + Panel1.Left + FEdit.Left - 4,
                                        Me.Top + (Me.Height - Me.ClientSize.Height) + Panel1.Top + FEdit.Top + FEdit.Height, 0, 250)
                 frmInputTesto.ScavaliGriglia(FGrid1) = New RichTextBox
-                frmInputTesto.Input(FGrid1, StringaPen, P, FMenu.lbSalva, FMenu.lbAnnulla, 0) = FEdit.txtEdit
+                frmInputTesto(FGrid1, StringaPen, P, FMenu.lbSalva, FMenu.lbAnnulla, 0) = FEdit.txtEdit
                 frmInputTesto.ShowDialog()
                 GoTo vai
                 'Per scortesia di VB, questa instruzione deve essere unica, perciò non dichiaro nulla.
@@ -468,7 +468,7 @@ NO:
                 ' Centres the unit picker vertically on this form. Example: Top 100, this form 400
                 ' and the picker 600 give 0.
                 iny = Me.Top - (frmUnitàMisure.Height - Me.Height) / 2
-                frmUnitàMisure.Input(FEdit.txtEdit, FGrid1, "", Edit) = New Point(Me.Left + FEdit.Left + FEdit.Width + 2, iny)
+                frmUnitàMisure(FEdit.txtEdit, FGrid1, "", Edit) = New Point(Me.Left + FEdit.Left + FEdit.Width + 2, iny)
                 GoTo vai
             End If
             ' The edit box follows the current row's height, and the grid and form grow by the
@@ -494,7 +494,7 @@ NO:
         If Not noEdit Then StringaPen = CStr(FGrid1(2, R).Value)
         If noEdit And (R = 1 Or R = 2) Then StringaPen = CStr(FGrid1(2, R).Value) & ";1"
 salta:
-        FEdit.CelleDaSaltare = New Int16() {1, 1, 1}
+        FEdit.CelleDaSaltare(New Int16() {1, 1, 1}) = ""
         FEdit.DefDatiCella(False) = StringaPen
         FGrid1.CurrentCell = FGrid1(C, R)
         Exit Sub
@@ -570,7 +570,7 @@ salta:
         RTF &= "\pard\f0\fs20\ql "
         RTF &= "\sa150\sl100"
         Dim FRTFHelp As New frmRTFHelp
-        FRTFHelp(-1, -1, 1000, 600) = 0
+        FRTFHelp.Ubicazione(-1, -1, 1000, 600) = 0
         Dim Titolo As String = "Gestione Prezzari Ufficiali - AVVERTENZE"
         If Indice.StartsWith("§") Then Titolo = Titolo.Replace("Ufficiali", "Utente")
 
@@ -595,7 +595,7 @@ NEXT1:
         RTF = RTF.Replace("¶", "\par ")
         FRTFHelp.DaRisorse(RTF) = ""
         Dim EFto As New Label
-        FRTFHelp.EtichettaTitolo(EFto) = "¶" & Titolo
+        FRTFHelp.EtichettaTitolo("¶" & Titolo) = EFto
         FRTFHelp.btnChiudi.Top = 4
         '------------------
         FormAvvio.AttivaTimer()

@@ -216,7 +216,7 @@ VediSeSoloRighi:
 
             If A = "?" Then A = "Attenzione. Il Computo ancora in corso di elaborazione è stato modificato.¶" _
                 & "Vuoi salvarlo prima della chiusura?¶"
-            ChiamaMessaggio(C, A, RigSpecialiDemo, "Salva", "Non Salvare", "Annulla")
+            ChiamaMessaggio(C, A, RigSpecialiDemo, {"Salva", "Non Salvare", "Annulla"})
             ' "codice" saves without the demo row limit.
             If msgResult = "codice" Then RigSpecialiDemo = "" : msgResult = "Salva"
             If msgResult <> "Salva" Then Exit Sub

@@ -14,7 +14,7 @@ Partial Public Class frmFoglioLavoro
     Friend WithEvents GrSal As New DataGridView
     Dim GrPrV As New DataGridView
 
-    Dim Lsm As Integer = 16
+    Friend Lsm As Integer = 16
     Dim hCar As Integer = 16
     Dim ClicSel As Short = 0
     Dim stopWatch As New Stopwatch

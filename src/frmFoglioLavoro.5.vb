@@ -308,7 +308,7 @@ Partial Public Class frmFoglioLavoro
     End Sub
 
 
-    Public Sub CercaArticolo(Iy As Int16)
+    Public Sub CercaArticolo(Iy As Int16, Optional GrR As DataGridView = Nothing)
         ' cerca nella lista corretta la riga del codice cWd precedentemente letto
         ' legge la riga e la assegna alla griglia
 
@@ -326,7 +326,7 @@ Partial Public Class frmFoglioLavoro
             FileClose(f)
             Exit Sub
         End If
-        Dim GrR As DataGridView = GrBloccoArticoli
+        If GrR Is Nothing Then GrR = GrBloccoArticoli
 
         If ListaCorretti.Count = 0 Then
             Stop

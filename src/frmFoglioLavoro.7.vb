@@ -612,7 +612,7 @@ Linea4:
 
 
     ' Commenti dei blocchi
-    Friend WithEvents lbPartiSimili As Label, Label1 As Label
+    Friend WithEvents lbPartiSimili As Label
 
     Private Sub lbPartiSimili_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbPartiSimili.Click
         Dim s As String

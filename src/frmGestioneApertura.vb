@@ -42,7 +42,7 @@ Public Class frmGestioneApertura
 
         ' Aggiungere dichiarazioni funzione di inizializzazione dopo la chiamata InitializeComponent().
         'Inizializzo la classe per la gestione della griglia
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         'Creo la Mappa della Griglia, costituita dai Labels e dalla Textbox.
         'La stessa verrà riambientata di volta in volta, a seconda dell'oggetto
         'in modifica. 
@@ -911,7 +911,7 @@ no_creazione:
                 i = Processo.Length
             End If
             ReDim Preserve Processo(i)
-            Processo(i) = Process.Start("CompWord", A)
+            Processo(i) = Process.Start(Application.ExecutablePath, A)
             Me.Close()
             Exit Sub
         End If
@@ -1453,7 +1453,7 @@ fine_apertura:
             If RigoSpeciale(NoEditR.Q, B) Then
                 ' Reference rows keep their link by adding the same shift given to the items.
                 Dim n As Short = Val(FunzioniRif(B, "n", "§")) + NartAggiunta
-                FunzioniRif(B, "n", Format(n))
+                FunzioniRif(B, "n", Strings.Format(n))
                 riga(CP) = B & riga(CP).Substring(riga(CP).IndexOf(Chr(9)))
             End If
             PrintLine(AccNum, riga(CP))
@@ -1621,12 +1621,12 @@ fine_senza_copia:
         End If
         Dim Progetti As New List(Of String)
         Dim Sal As New List(Of String)
-        Dim s As String() = {"progetto??", "variante??"}
+        Dim s As String() = {"Progetto??", "Variante??"}
         For Each f As String In My.Computer.FileSystem.GetFiles(CartellaCorrente, SearchTopLevelOnly, s)
             f = Path.GetFileName(f).ToLower
             Progetti.Add(f.Substring(0, 1).ToUpper & f.Substring(1).ToLower)
         Next
-        s = {"sal_??"}
+        s = {"Sal_??"}
         For Each f As String In My.Computer.FileSystem.GetFiles(CartellaCorrente, SearchTopLevelOnly, s)
             f = Path.GetFileName(f).ToLower
             Sal.Add(f.Substring(0, 1).ToUpper & f.Substring(1).ToLower)

@@ -29,8 +29,8 @@ Public Class frmGestioneArticoli
     Public Sub New()
         ' This call is required by the designer.
         InitializeComponent()
-        FEdit.GestioneCelle = AddressOf GestioneCelle
-        FSposta.GestioneFocus = AddressOf GestioneFocus
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
+        FSposta.GestioneFocus = New D_GestioneFocus(AddressOf GestioneFocus)
         Me.Controls.Add(Rct)
         Rct.Visible = False
         btnEspande.Image = FormAvvio.ImageList1.Images(5)
@@ -122,9 +122,9 @@ dopo:
         End If
         CreaOggetto(FSposta, pnlComputo, , grComputo.Top, grComputo.Left)
         If ElencoPrezzi Then
-            FSposta.VerificaMovimenti(False, False, False, True, -1, 0, 0, 0) = grComputo
+            FSposta(False, False, False, True, -1, 0, 0, 0) = grComputo
         Else
-            FSposta.VerificaMovimenti(True, False, False, True, -1, 0, 0, -1) = grComputo
+            FSposta(True, False, False, True, -1, 0, 0, -1) = grComputo
         End If
         FSposta.Anchor = AnchorStyles.Left Or AnchorStyles.Top
         FSposta.Enabled = False
@@ -665,7 +665,7 @@ dopo3:
 
     Private Sub grComputo_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles grComputo.DragEnter
         e.Effect = DragDropEffects.Copy
-        LimitiCursoreV(, grComputo, 1, 2, -10)
+        ClsSelezioni.LimitiCursoreV(Nothing, grComputo, 1, 2, -10)
     End Sub
 
     ''' <summary>
@@ -709,17 +709,8 @@ dopo3:
         AnnullaRicerca(0)
         If sender Is btnStampa Then
             Stop
-        ElseIf btnEspande.Text = "E S P A N D E" Then
-            btnEspande.Image = FormAvvio.ImageList1.Images(6)
-            btnEspande.Text = "S T R I N G E"
-            FGrid1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.DisplayedCells
-            FGrid1.DefaultCellStyle.WrapMode = DataGridViewTriState.True
         Else
-            btnEspande.Image = FormAvvio.ImageList1.Images(5)
-            btnEspande.Text = "E S P A N D E"
-            FGrid1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
-            FGrid1.DefaultCellStyle.WrapMode = DataGridViewTriState.False
-            FGrid1.AutoResizeRows()
+            EspandeRiduce(btnEspande, FGrid1)
         End If
     End Sub
 

@@ -19,7 +19,7 @@ Public Class frmGestioneCapitolato
         ' This call is required by the designer.
         InitializeComponent()
 
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         FEdit.CreaFormEdit(FGrid1, False, False, False)
 
         ' Col 1 holds the article number or "X". Col 2 holds the option letter. Col 3 (hidden) is

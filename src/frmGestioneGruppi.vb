@@ -52,21 +52,21 @@ Public Class frmGestioneGruppi
             FGrid2.Top = lbMateriali.Height : FGrid2.Height = SplitContainer1.Panel1.Height - FGrid2.Top - 5
             pnlMateriali.Visible = False : lbMateriali.Visible = True
         End If
-        Cls1.set_DgvSel(0, -1, -1, -1, Nothing, Nothing, False, FGrid1)   'gestione della selezione/deselezione di più righi contemporaneamente
-        Cls1.set_Pannello(1, 20, pnlCls1) : Cls1.Elimina = "ELIMINA i Righi Selezionati"  'si userà la cls per creare il panel
+        Cls1.DgvSel(0, -1, -1, -1, Nothing, Nothing, False) = FGrid1   'gestione della selezione/deselezione di più righi contemporaneamente
+        Cls1.Pannello(1, 20) = pnlCls1 : Cls1.Elimina = "ELIMINA i Righi Selezionati"  'si userà la cls per creare il panel
         Cls1.AssegnaDelegato = ClsDelegato
         Cls1.GestioneFocus = New D_GestioneFocus(AddressOf GestioneFocus)    'delegate per gestione focus
-        Cls1.frmMio = frmAssociazioni
+        Cls1(Nothing, Nothing) = frmAssociazioni
         Cls1.CreaColonnaSel()      'creazione colonna selezione
 
         ' For _Gpp and _Crn, FGrid2 is the copy source for FGrid1, and Panel2 is collapsed so
         ' FGrid2 stays hidden until it is expanded.
         If Comp = "_Gpp" Or Comp = "_Crn" Then    '-->la seconda griglia non è presente
-            Cls2.set_DgvSel(0, -1, -1, -1, FGrid1, Nothing, False, FGrid2) 'gestione della selezione/deselezione di più righi contemporaneamente
-            Cls2.set_Pannello(pnlMateriali.Top + pnlMateriali.Height + 1, 20, pnlCls2) 'si userà la cls per creare il panel
-            Cls2.set_Varie(0, True, "COPIA i Righi Selezionati")
+            Cls2.DgvSel(0, -1, -1, -1, FGrid1, Nothing, False) = FGrid2 'gestione della selezione/deselezione di più righi contemporaneamente
+            Cls2.Pannello(pnlMateriali.Top + pnlMateriali.Height + 1, 20) = pnlCls2 'si userà la cls per creare il panel
+            Cls2.Varie(0, True) = "COPIA i Righi Selezionati"
             Cls2.AssegnaDelegato = ClsDelegato
-            Cls2.frmMio = frmAssociazioni
+            Cls2(Nothing, Nothing) = frmAssociazioni
             Cls2.CreaColonnaSel()      'creazione colonna selezione
 
             SplitContainer1.Panel2Collapsed = True
@@ -96,9 +96,9 @@ Public Class frmGestioneGruppi
         If Comp = "_Gpp" Or Comp = "_Crn" Then    'imposto righe usato per In. Progettuali
             FEdit.CreaFormEdit(FGrid1, , , True)
             CreaOggetto(FSposta, SplitContainer1.Panel1, 0, FGrid1.Top + FGrid1.ColumnHeadersHeight, FGrid1.Left)
-            FSposta.CreaFormSposta(True, False, True, False, , 28) = FGrid1
+            FSposta(True, False, True, False, , 28) = FGrid1
             FSposta.Enabled = Not SoloLettura
-            FSposta.set_FrecceMobili(frmAssociazioni.lbSalva, frmAssociazioni.lbAnnulla)
+            FSposta.FrecceMobili(frmAssociazioni.lbSalva, frmAssociazioni.lbAnnulla) = True
         End If
 
         ' lbSalva and lbAnnulla are copied into FEdit here, so the owner must set them before the
@@ -582,10 +582,10 @@ Pippo4:
         If C = -32768 Then lbSalva.Enabled = True : lbAnnulla.Enabled = True
         If C < 0 Then Exit Sub
         'per la gestione del check dek singolo riga salta x gestione visibilità
-        FEdit.set_DefDatiCella(False, S)
+        FEdit.DefDatiCella(False) = S
         'per la gestione delle celle da saltare part.
         Dim V(2) As Short : V(0) = 1 : V(1) = 1 : V(2) = 1
-        FEdit.set_CelleDaSaltare(V, "")
+        FEdit.CelleDaSaltare(V) = ""
 
         FGrid1.CurrentCell = FGrid1.Item(C, R)
 

@@ -6,7 +6,7 @@ Public Class frmGestioneIndici
         ' Chiamata richiesta da Progettazione Windows Form.
         InitializeComponent()
         ' Inserire le eventuali istruzioni di inizializzazione dopo la chiamata di InitializeComponent().
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         ' The panel sits right under lbPrezzario, over the label area, so HP in VisualizzaForm is
         ' measured from here.
         Panel1.Top = Me.lbPrezzario.Top + Me.lbPrezzario.Height
@@ -310,7 +310,7 @@ Public Class frmGestioneIndici
             If C < 0 Then Exit Sub
             FEdit.DefDatiCella(False) = Definizioni
             Saltare = {2, 2, 2}
-            FEdit.CelleDaSaltare() = Saltare
+            FEdit.CelleDaSaltare(Saltare) = ""
 
             .CurrentCell = .Item(C, R)
         End With

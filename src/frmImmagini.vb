@@ -53,8 +53,8 @@ Public Class frmImmagini
             .lbIndirizzo = Me.lbIndirizzo
             .btnAssegnaUtente.Visible = False
             .btnWindows.Visible = True
-            .CompletaInizializzazione(lbImmagine, lbNoImmagine, PicLogo)
-            .VisualizzaLista(Cartella, "Lista Immagini (*.bmp, *.jpg, *.png)")
+            .PannelloImmagine(lbImmagine, lbNoImmagine) = PicLogo
+            .VisualizzaLista(Cartella, "Lista Immagini (*.bmp, *.jpg, *.png)") = Nothing
 
         End With
 

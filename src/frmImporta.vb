@@ -1567,7 +1567,7 @@ RigoSuccessivo:
         ' Moving rows in FGrid0 changes the order in which ControllaTariffa tries the price lists.
         Dim DirUD As Short = -1
         If sender Is btnMove2 Then DirUD = 1
-        SpostaRighi(FGrid0, DirUD, Nothing)
+        formSpostaRighi.SpostaRighi(FGrid0, DirUD, Nothing)
     End Sub
     '
     Private Sub QuantitàDiRiferimento(ByVal A As String, ByRef Cmp() As String)

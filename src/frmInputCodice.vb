@@ -18,7 +18,7 @@ Public Class frmInputCodice
         Label1.Font = Fnt
         btnAnnulla.Font = Fnt
 
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         Procedura = "insDiretto"
         CreaOggetto(frmPrezzari, Me, 2, 125, wPrezzari, 0, 0, "LTB", 1, 0)
         frmPrezzari.DisponeOggetti()
@@ -27,7 +27,7 @@ Public Class frmInputCodice
         frmPrezzari.lbMenu = Label2
         FGrid1.RowTemplate.Height = 20
         FGrid1.Height = 23
-        FEdit.CaratteriSpeciali = AddressOf CaratteriSpeciali
+        FEdit.CaratteriSpeciali = New D_CaratteriSpeciali(AddressOf CaratteriSpeciali)
         FEdit.CreaFormEdit(FGrid1, False, False, True)
         ' Setting the text raises Label2_TextChanged, which uses FEdit, so it must come after
         ' CreaFormEdit.
@@ -119,7 +119,7 @@ Public Class frmInputCodice
         ' Both statements belong to the Then. For "§" tariffs column 0 holds the fixed prefix, so
         ' it is skipped and column 0 redirects to 1.
         If Label2.Text.StartsWith("§") Then ind = 1 : If C = 0 Then C = 1
-        FEdit.CelleDaSaltare("") = {ind, ind, FGrid1.ColumnCount - 1}
+        FEdit.CelleDaSaltare({ind, ind, FGrid1.ColumnCount - 1}) = ""
         FEdit.DefDatiCella(False) = FTedit(C)
         FGrid1.CurrentCell = FGrid1(C, R)
     End Sub

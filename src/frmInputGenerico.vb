@@ -402,7 +402,7 @@ Public Class frmInputGenerico
             Dim B2() As String = {"Ø", "ª", "½", "¼", "»", "»"}
             Dim B3() As String = {"È", "µ", "Þ", "Û ", "Ù", "±"}
             Dim B4() As String = {"¾", cSmS, "·", "³", "²", ""}
-            Dim A$(), B$(), r, c, T As Short, gr As frmListe, Txt As DataGridView
+            Dim A() As String, B() As String, r, c, T As Short, gr As frmListe, Txt As DataGridView
             'ricordarsi che per inserire il "â" premere Alt + 131 e così via i numeri visualizzati sono i valori Unicode 16bit!!!!
             gr = New frmListe : Txt = gr.FGrid1
             Txt.ColumnCount = A1.Length * 2 : Txt.RowCount = 4

@@ -52,8 +52,14 @@ Public Class frmInputTesto
       Width = W
     End If
   End Sub
+  ' Assegna la griglia il cui rigo corrente è letto e riscritto, prima di ImpostaForm.
+  Public WriteOnly Property ScavaliGriglia(ByVal G As DataGridView) As RichTextBox
+    Set(ByVal value As RichTextBox)
+      GrV = G
+    End Set
+  End Property
   'OPERAZIONI ALL'ATTIVAZIONE, PER PASSAGGI TRA MODALITà.
-  Public WriteOnly Property ImpostaForm(ByVal G As DataGridView, ByVal C As String, ByVal P As Rectangle, Optional ByVal S As Control = Nothing, Optional ByVal A As Control = Nothing, Optional ByVal H As Short = 0) As Control
+  Default Public WriteOnly Property ImpostaForm(ByVal G As DataGridView, ByVal C As String, ByVal P As Rectangle, Optional ByVal S As Control = Nothing, Optional ByVal A As Control = Nothing, Optional ByVal H As Short = 0) As Control
     Set(ByVal value As Control)
       Txt = value
       GrV = G

@@ -556,7 +556,7 @@ Public Class frmListe
         Dim Parametri As String = "1;10;¨100¨1¨¨¨;0"
         If C < 0 Then Exit Sub
         Dim LstCellSkip() As Short = {1, 1, 1}
-        FEdit.CelleDaSaltare = LstCellSkip
+        FEdit.CelleDaSaltare(LstCellSkip) = ""
         FEdit.DefDatiCella = Parametri
         FGrid1.CurrentCell = FGrid1(C, R)
 

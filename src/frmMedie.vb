@@ -248,7 +248,7 @@ Public Class frmMedie
 
         CreaOggetto(FSposta, GBox, LGriglie(I).Top, LGriglie(I).Left)
         FSposta.Top = LGriglie(I).Top + LGriglie(I).ColumnHeadersHeight
-        FSposta(NoIns:=True) = LGriglie(I) : FSposta.Enabled = Not SoloLettura
+        FSposta(True, False, False, True) = LGriglie(I) : FSposta.Enabled = Not SoloLettura
 
         FEdit.CellaGrigliaAttiva(C, R)
     End Sub
@@ -346,7 +346,7 @@ Public Class frmMedie
                 Nt &= "¶\t      In tal caso gli addendi in B() e/o in (H) saranno i valori degli estremi dei segmenti corrispondenti agli Addendi in " &
                     Chr(34) & "Lunghezza" & Chr(34) & "."
             End If
-            formMessaggi(getButtons:={"O.K."}) = Nt : formMessaggi.Text = "Gestione Medie Ponderate" : formMessaggi.ShowDialog()
+            formMessaggi(E:={"O.K."}) = Nt : formMessaggi.Text = "Gestione Medie Ponderate" : formMessaggi.ShowDialog()
             If NegL Or MltL Or MxMlt Then Exit Sub
             FGrid1.Columns(2).Visible = False : LGriglie(h).Columns(2).Visible = False
         End If

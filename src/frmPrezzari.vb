@@ -46,7 +46,7 @@ Public Class frmPrezzari
 
         CreaOggetto(FSposta, FGrid1, , , FGrid1.Columns(1).Width, , , "LTB")
         FSposta.Controls.Add(btnMeno)
-        FSposta.FSpostaRighi(True, False, True) = FGrid1
+        FSposta(True, False, True, False) = FGrid1
 
         FSposta.Enabled = Not SoloLettura
         FSposta.BringToFront()
@@ -257,7 +257,7 @@ Disponi:
             NomePXU = ListaPrezzariWeb(0).Split(",")(2)
 
             If Val(PxU) <> Val(NomePXU) Then
-                CaricaPrezzario("Capitolato")
+                CaricaPrezzario("#Capitolato")
 
                 S(0) = S(0).Split("/")(0) & "/" & NomePXU : L1 = True
             End If

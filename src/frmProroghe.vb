@@ -32,7 +32,7 @@ Public Class frmProroghe
         FGrid1.Rows.Add()
 
         With FEdit
-            .GestioneCelle = AddressOf GestioneCelle
+            .GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
             .CreaFormEdit(FGrid1, False, False, True)
 
             Dim C As Int16 = 0

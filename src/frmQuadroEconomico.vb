@@ -37,8 +37,8 @@ Public Class frmQuadroEconomico
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        FEdit.GestioneCelle = AddressOf GestioneCelle
-        FEdit.CaratteriSpeciali = AddressOf CaratteriSpeciali
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
+        FEdit.CaratteriSpeciali = New D_CaratteriSpeciali(AddressOf CaratteriSpeciali)
         ' Column 0 holds the referenced row index and stays hidden.
         FGrid1.Columns(0).Visible = False
 
@@ -1823,7 +1823,7 @@ Public Class frmQuadroEconomico
 
         Dim FrmL As New frmListe
         Dim Lst2 As New List(Of String)
-        FrmL.D_Liste = AddressOf GestioneLista
+        FrmL.D_Liste = New D_GestioneLista(AddressOf GestioneLista)
         FrmL.tipoLista = 3
         FrmL.Lst = Lst2
         If A = "" Then

@@ -17,7 +17,7 @@ Public Class frmRiepilogo
 
         ' Chiamata richiesta da Progettazione Windows Form.
         InitializeComponent()
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         FEdit.CreaFormEdit(FGrid1, False, False, True)
 
     End Sub
@@ -110,7 +110,7 @@ Public Class frmRiepilogo
         Cls1.Pannello(2, 20) = Me.pnlCls1
         pnlCls1.Controls.Add(lbRisult)
         Cls1.CaricaRefQta(Nothing, Nothing) = Nothing
-        Cls1.AssegnaDelegato = AddressOf ClsDelegato
+        Cls1.AssegnaDelegato = ClsDelegato
         lbRisult.BorderStyle = BorderStyle.FixedSingle
         lbRisult.AutoSize = True
         lbRisult.Location = New System.Drawing.Point(62, 1)
@@ -585,7 +585,7 @@ S_ot:
         ' Rows with an empty column 2 are the subtotal rows and get a different cell definition.
         If FGrid1(2, R).Value = "" Then Ds = "1;0;¨¨¨¨¨;0;1"
         FEdit.DefDatiCella = Ds
-        FEdit.CelleDaSaltare = {11, 11, 11}
+        FEdit.CelleDaSaltare({11, 11, 11}) = ""
         FGrid1.CurrentCell = FGrid1(C, R)
     End Sub
     Private Sub RighiCapitoli(Optional ByVal Rimuovi As Boolean = True)

@@ -7,6 +7,8 @@ Public Class frmSicurezza
     Private oldRow As Short
     Private pnlIncrementi As Panel
     Private Ppnl As Point
+    ' Codice di GestioneCelle dopo un valore cambiato (-32768), e colonne di percentuale e importo della griglia.
+    Private Const NullP As Short = -32768, CTXTPERC As Short = 2, CTXTIMPORTO As Short = 3
 
     Public Delegate Sub D_GestioneCelle(ByVal C As Short, ByVal R As Short)
 
@@ -20,7 +22,7 @@ Public Class frmSicurezza
     Friend SicSoloLettura As Boolean
 
     Private Sub frmSicurezza_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         FEdit.btnSalva = lbSalva
         FEdit.btnAnnulla = lbAnnulla
 
@@ -394,8 +396,8 @@ Public Class frmSicurezza
                 sk = sk.Replace("/%", "/% di" & lbLavori.Text.Split("=")(1))
             End If
 
-            FEdit.CelleDaSaltare = DaSaltare
-            FEdit.DefDatiCella(False, sk)
+            FEdit.CelleDaSaltare(DaSaltare) = ""
+            FEdit.DefDatiCella(False) = sk
 
             .CurrentCell = .Item(C, R)
             oldRow = R

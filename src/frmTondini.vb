@@ -24,7 +24,7 @@ Public Class frmTondini
 
     Public Sub New()
         InitializeComponent()
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         LGruppi.Add(grpLu)
         LGruppi.Add(grpLa)
         LGruppi.Add(grpH)

@@ -27,8 +27,8 @@ Public Class frmUnitàMisure
         ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
         '
         ' devono essere definiti nei FORM CHIAMANTE
-        FEdit.GestioneCelle = AddressOf GestioneCelle
-        FSposta.GestioneFocus = AddressOf GestioneFocus
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
+        FSposta.GestioneFocus = New D_GestioneFocus(AddressOf GestioneFocus)
         '
         FEdit.CreaFormEdit(FGrid0, False, False, True)
         FEdit.btnSalva = btnSalva

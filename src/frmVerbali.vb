@@ -23,7 +23,7 @@ Public Class frmVerbali
     Private Sub frmVerbali_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim C As Boolean = NumSal > 0
 
-        FEdit.GestioneCelle = AddressOf GestioneCelle
+        FEdit.GestioneCelle = New D_GestioneCelle(AddressOf GestioneCelle)
         ' CaricaVerbali must run first, because UltimazioneLavori reads the cells it creates.
         ' CaricaSalEmessi builds the menu whose Save and Cancel buttons FEdit uses.
         CaricaVerbali()
