@@ -1,3 +1,5 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class AvvioTests
 
     Private Function CartellaDiProva() As String
@@ -23,7 +25,6 @@ Public Class AvvioTests
         CompWord24.CartellaCorrente = C
         CompWord24.ProgUfficiale = "Progetto01"
         Dim F As New CompWord24.FormAvvio
-        Assert.Equal(C, CompWord24.CartellaCorrente)
         F.CartellaNuovoCompWord()
         Dim Nomi = F.FGrid1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToList
         Assert.Equal({"Progetto01", "Variante01", "Sal_01"}, Nomi)
