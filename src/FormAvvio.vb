@@ -277,7 +277,7 @@ Public Class FormAvvio
             If L1.ToLower = ProgUfficiale.ToLower Or (RigaIns = 0 And L1 = "") Then
                 ProgUfficiale = FGrid1.Item(1, RigaIns).Value
                 ' Only a Progetto name can stay official; any other match clears ProgUfficiale.
-                If ProgUfficiale.StartsWith("P") Then FGrid1.Item(0, RigaIns).Value = "X" Else : ProgUfficiale = ""
+                If ProgUfficiale.StartsWith("P") Then FGrid1.Item(0, RigaIns).Value = "X" Else ProgUfficiale = ""
             End If
 
             Dim Scrivi1 As String = ""

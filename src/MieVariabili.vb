@@ -540,6 +540,9 @@ Module MieVariabili
         Frm.TopLevel = False
         Pnl.Controls.Add(Frm)
         If Brd = 0 Then Frm.FormBorderStyle = FormBorderStyle.None Else Frm.FormBorderStyle = FormBorderStyle.FixedSingle
+        ' Mono rebuilds the child windows of a moved form in reverse stacking order; raising them
+        ' again from the last one keeps the order of Controls (no change on Windows).
+        For Each C As Control In CType(Frm, Control).Controls.Cast(Of Control).Reverse.ToArray : C.BringToFront() : Next
         Frm.Location = New Point(L, T)
         If W > 0 Then Frm.Width = W
         If H > 0 Then Frm.Height = H - T - B

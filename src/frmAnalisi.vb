@@ -35,15 +35,15 @@ Public Class frmAnalisi
         Try
 
             ' Legge e aggiorna Indice (Default) Materiali e Trasporti/Noli
-            F = New IO.StreamReader(IO.File.OpenRead(Application.StartupPath & "\Prezzari\#PerAnalisi\Materiali\0_Indice"))
+            F = New IO.StreamReader(IO.File.OpenRead(Application.StartupPath & "\Prezzari\#perAnalisi\Materiali\0_Indice"))
             oldMateriali = F.ReadLine()
             F.Close()
 
-            F = New IO.StreamReader(IO.File.OpenRead(Application.StartupPath & "\Prezzari\#PerAnalisi\Trasporti e Noli\0_Indice"))
+            F = New IO.StreamReader(IO.File.OpenRead(Application.StartupPath & "\Prezzari\#perAnalisi\Trasporti e Noli\0_Indice"))
             oldTrasporti = F.ReadLine()
             F.Close()
 
-            F = New IO.StreamReader(IO.File.OpenRead(Application.StartupPath & "\Prezzari\#PerAnalisi\Mano d'Opera\0_Indice"))
+            F = New IO.StreamReader(IO.File.OpenRead(Application.StartupPath & "\Prezzari\#perAnalisi\Mano d'Opera\0_Indice"))
             oldManodopera = F.ReadLine()
             F.Close()
 
@@ -402,7 +402,7 @@ Public Class frmAnalisi
             ' Every group keeps one empty row at the bottom for new input, and SalvaAnalisi skips
             ' the last row of each grid for that reason.
             FG.Rows.Add()
-            FG.CurrentCell.Selected = False
+            FG.CurrentCell = FG(0, 0) : FG.CurrentCell.Selected = False
 
         Next
 
@@ -491,7 +491,7 @@ Public Class frmAnalisi
 
         If FormArchivi Is Me Then
 
-            F = IO.File.CreateText(Application.StartupPath & "\Prezzari\#PerAnalisi\0_Indice")
+            F = IO.File.CreateText(Application.StartupPath & "\Prezzari\#perAnalisi\0_Indice")
             F.WriteLine(mi.Text)
             F.Flush()
             F.Close()
@@ -539,7 +539,7 @@ Public Class frmAnalisi
         End If
 
         Lb.Text = A & " --> " & F
-        F = Application.StartupPath & "\Prezzari\#PerAnalisi\" & A & "\" & F
+        F = Application.StartupPath & "\Prezzari\#perAnalisi\" & A & "\" & F
 
         Dim p As Panel = Lb.Parent
 
@@ -622,7 +622,7 @@ Public Class frmAnalisi
 
             If Lb Is Nothing Then Lb = lbMateriali
             NomeArchivioSplit(Lb, C, sN)
-            vc = IO.Directory.GetFiles(Application.StartupPath & "\Prezzari\#PerAnalisi\" & C)
+            vc = IO.Directory.GetFiles(Application.StartupPath & "\Prezzari\#perAnalisi\" & C)
 
             Dim vct As String
 

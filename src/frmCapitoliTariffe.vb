@@ -3,7 +3,7 @@ Public Class frmCapitoliTariffe
     Private Sub frmCapitoliTariffe_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Location = Me.Tag
-        Dim texto() As String = LeggeScriveFile(Application.StartupPath & "\Prezzari\" & Indice & "\0_indice", "", "R", True, Nothing)
+        Dim texto() As String = LeggeScriveFile(Application.StartupPath & "\Prezzari\" & Indice & "\0_Indice", "", "R", True, Nothing)
         Dim descr() As String = {}
         Dim chiave As String = ""
         Dim chiave2 As String = ""

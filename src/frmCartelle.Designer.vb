@@ -323,7 +323,7 @@ Partial Class frmCartelle
         Me.GrigliaDir.Name = "GrigliaDir"
         Me.GrigliaDir.ReadOnly = True
         Me.GrigliaDir.RowHeadersVisible = False
-        Me.GrigliaDir.RowTemplate.Height = 16
+        Me.GrigliaDir.RowTemplate.Height = 17
         Me.GrigliaDir.RowTemplate.ReadOnly = True
         Me.GrigliaDir.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.GrigliaDir.Size = New System.Drawing.Size(251, 351)

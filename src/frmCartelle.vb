@@ -91,8 +91,8 @@ Public Class frmCartelle
             lstComputer.Items.Clear()
             Dim Drive() As String = IO.Directory.GetLogicalDrives
             lstComputer.Items.AddRange(Drive)
-            ' B is the drive root of A, e.g. "D:\" for "D:\Doc".
-            B = A.Split("\")(0) & "\"
+            ' B is the drive root of A, e.g. "D:\" for "D:\Doc" ("/" where paths have no drive).
+            B = IO.Directory.GetDirectoryRoot(A)
             GrigliaDir.RowCount = 0
             Dim I As Short = lstComputer.FindStringExact(IO.Directory.GetDirectoryRoot(A))
             Dim D As String = "Il Percorso """ & A & """ che si vuole aprire" & vbCrLf & "è allocato nel disco """ & B & """ che NON "

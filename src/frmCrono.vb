@@ -67,7 +67,7 @@ Public Class frmCrono
         FMenu.AzzeraMenu(Nothing)
         Dim Mn() As String = {"C H I U D I|30",
                   "..[9/§]Raggruppamenti Voci di Computo per:|40",
-                  "-Attività del Crono Programma",
+                  "-Attività del Crono Programma|30",
                   ".."}
 
         CreaOggetto(FMenu, Me, 0, 0, 150, ClientSize.Height, 0, "LTB", 1, 0)
@@ -83,7 +83,7 @@ Public Class frmCrono
 
         Dim Mn As String = formMenu.txtMenu(sender, -1, "")
 
-        If Mn = "chiudi" Or Mn.StartsWith("menu") Then
+        If Mn = "chiudi" Then
             Close()
 
         ElseIf Mn.StartsWith("attivit") Then
@@ -95,6 +95,9 @@ Public Class frmCrono
             FGrid1.CurrentCell = FGrid1(0, R)
 
             Comp = "_Crn"
+            ' Load gives frmAssociazioni this form's bounds too, but under Mono a size set while
+            ' the dialog's window is being mapped is not kept.
+            My.Forms.frmAssociazioni.Bounds = Bounds
             My.Forms.frmAssociazioni.ShowDialog()
             Comp = "computo"
         End If

@@ -123,8 +123,8 @@ Public Class frmEditaArticoli
         Next
         ' fa la selezione delle celle al top delle griglie
         '--------------------------------------------------
-        G1.CurrentCell.Selected = False
-        G2.CurrentCell.Selected = False
+        G1.CurrentCell = G1(0, 0) : G1.CurrentCell.Selected = False
+        G2.CurrentCell = G2(0, 0) : G2.CurrentCell.Selected = False
 
         FEdit.CreaFormEdit(FGrid1, False, False, True)
 
@@ -481,7 +481,7 @@ PassoSuccessivo:
         G.ColumnHeadersVisible = False
         For l As Short = 0 To G.ColumnCount - 1
             If A(l) = -1 Then G.Columns(l).Visible = False : Continue For
-            G.Columns(l).Width = A(l)
+            G.Columns(l).Width = Math.Max(A(l), G.Columns(l).MinimumWidth)
             If A(l) = 0 Then G.Columns(l).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             G.Columns(l).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         Next

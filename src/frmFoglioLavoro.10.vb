@@ -407,7 +407,7 @@ Partial Public Class frmFoglioLavoro
 
                             .Item(0, j).Value = Prz.ToString
                             VC += 1
-                            k = j
+                            k = j + 1
                             Exit For
                         Else
                             SelezionaArticolo(RigoGriglia(ArtInseriti), False, False, True, True)

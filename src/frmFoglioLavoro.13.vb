@@ -8,8 +8,9 @@ Partial Public Class frmFoglioLavoro
         ' Shown once: the message is cleared so later repaints don't repeat it. "¶" marks its line
         ' breaks.
         If NoModifiche And msgNoModifiche <> "" Then
-            MsgBox(msgNoModifiche.Replace("¶", vbCrLf))
+            Dim M As String = msgNoModifiche
             msgNoModifiche = ""
+            MsgBox(M.Replace("¶", vbCrLf))
         End If
         If Riapertura Then
             ' Reset first so the focus handling runs only on the first paint after reopening.

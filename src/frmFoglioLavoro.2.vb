@@ -59,8 +59,8 @@ Partial Public Class frmFoglioLavoro
         picBlocco.Location = New Point(-1, -1)
         picBlocco.Dock = DockStyle.Fill
         TxtWord.BorderStyle = BorderStyle.None
-        ReportTotali.Width = 32767
-        Panel1.Width = 32767
+        ReportTotali.Width = 10000
+        Panel1.Width = 10000
         Grafica.Fonte(0, 8, 1, 0, 0)
         FEdit.txtEdit.Font = Grafica.Fnt
         ColFoglio(0, 1) = Color.White
@@ -72,7 +72,7 @@ Partial Public Class frmFoglioLavoro
         ColFisse(0, 3) = Color.Yellow
         picForm.BackColor = ColFoglio(0, 1)
         picForm.ForeColor = ColFoglio(1, 1)
-        Button3.SetBounds(0, Panel1.Top, 2, 32767)
+        Button3.SetBounds(0, Panel1.Top, 2, 10000)
         Button3.BringToFront()
         Button3.FlatAppearance.BorderColor = ColFoglio(1, 1)
         bt_Cerca.Image = CercaStripButton1.Image

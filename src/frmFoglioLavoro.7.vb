@@ -554,7 +554,7 @@ Linea4:
 
     Public Sub ResizeEvent()
         If Cliente = "" Then Exit Sub
-        If Cliente.Contains("/") Then Exit Sub
+        If Cliente.Contains("/") And IO.Path.DirectorySeparatorChar = "\"c Then Exit Sub
         Dim W As Short
         ' Ridisegna il foglio _____________________________________
         HpicForm()

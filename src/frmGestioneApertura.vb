@@ -484,6 +484,7 @@ Public Class frmGestioneApertura
                         End If
                     ElseIf A.StartsWith(Spc) Then
                         Dim RigaF As Short = FGrid1.Rows.Count - 1
+                        Dir = "Sal_01"
                         For L As Short = RigaF To 0 Step -1
                             Dim V As String = FGrid1.Item(1, L).Value
                             If V.EndsWith("*") Then Continue For

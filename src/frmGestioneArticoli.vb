@@ -380,7 +380,7 @@ dopo:
         Dim currentRow As Short
         If T = "" Then
             If CType(sender.BackColor, Color) = Color.Yellow Then Exit Sub
-            T = formMenu.txtMenu(sender)
+            T = formMenu.txtMenu(sender, -1)
         End If
         If T = "menuprecedente" Then
             Me.Close()
@@ -393,7 +393,7 @@ dopo:
                 SalvaCapitoloPrezzario()
             Else
                 NuoviArticoli = True
-                Me.Visible = False
+                Me.Close()
             End If
         Else
             AnnullaRicerca(-1)
@@ -1381,7 +1381,7 @@ dopo:
                 ss = ss.Replace("0.00", .Item(1, 5).Value) : ss = ss.Replace("¶", .Item(1, 6).Value)
                 s = FGrid1.Item(1, RigoCodice + 2).Value : FGrid1.Item(1, RigoCodice + 2).Value = "/ " + .Item(1, 3).Value + ss
                 If s <> FGrid1.Item(1, RigoCodice + 2).Value Then Differenze = True
-                If frmEditaArticoli.txtAnalisi.Visible Then
+                If Indice = "Prezzi Interni" Or Indice.StartsWith("§") Then
                     FGrid1.Item(0, RigoCodice + 3).Value = "Analisi Prezzo"
                     s = frmEditaArticoli.txtAnalisi.Text
                     If s <> FGrid1.Item(2, RigoCodice + 3).Value Then Differenze = True

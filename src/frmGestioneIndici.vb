@@ -178,7 +178,7 @@ Public Class frmGestioneIndici
             FileClose(hf)
 
             ' PzE is the full path of the selected chapter file.
-            PzE = Application.StartupPath & "\prezzari\" & Indice & "\" & PercorsoCorrente & FileCorrente
+            PzE = Application.StartupPath & "\Prezzari\" & Indice & "\" & PercorsoCorrente & FileCorrente
         End If
 
         If Indice.StartsWith("§") Then

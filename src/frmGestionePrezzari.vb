@@ -139,7 +139,7 @@ Public Class frmGestionePrezzari
 
         'creo il file prefisso01 0_Indice == solo la prima
         'aggiungo la riga in grid
-        Dim path As String = Application.StartupPath & "\prezzari\"
+        Dim path As String = Application.StartupPath & "\Prezzari\"
         Dim prefisso As String = txtPrefisso.Text
         ' User lists are stored under a "§" name, e.g. "Opere" becomes folder prezzari\§Opere.
         Dim np As String = "§" & txtUtente.Text

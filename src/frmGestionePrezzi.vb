@@ -109,7 +109,7 @@ Public Class frmGestionePrezzi
 #Region "Griglia"
     Private Sub ImpostaGriglia()
         ' Width 0 hides the column, -1 fills the remaining width.
-        Dim LC() As Short = {30, 45, 110, 40, 65, -1, 85, 75, 75, 75, 50, 50, 50, 50, 110, 0}
+        Dim LC() As Short = {30, 45, 110, 40, 65, -1, 85, 75, 75, 75, 62, 62, 62, 62, 110, 0}
         Dim DTesta() As String = {"N.", "N.P.", "Articolo", "U.M.", "Quantità", "Descrizione", "Importo", _
                                   "Prezzo Prezzario", "Prezzo PROGETTO", "Prezzo CONTRATTO", "% M.O. Prezzario", "% M.O. PROGETTO", _
                                   "% Sic. Prezzario", "% Sic. PROGETTO", "Prezzario", "Chiave"}
@@ -202,7 +202,7 @@ Public Class frmGestionePrezzi
         If C < 0 Or R < 0 Then Exit Sub
         If C < cPrzProgetto Then C = cPrzProgetto
         If C > cSicProgetto Then C = cSicProgetto
-        Dim Formato As String = "1;0;¨¨¨¨¨;0;1"
+        Dim Formato As String = "3;0;¨¨¨¨¨;0;1"
         If Modificabile And CStr(FGrid1(FGrid1.ColumnCount - 1, R).Value) <> "" Then
             If C = cPrzProgetto Or (C = cPrzContratto And offertaPrezzi) Then Formato = "3;0;14¨11.2¨2¨,;0"
             If C = cMdoProgetto Or C = cSicProgetto Then Formato = "3;0;5¨2.2¨2¨.;0"

@@ -1586,7 +1586,7 @@ Public Class frmQuadroEconomico
         PrintLine(Fl, "{\f1\fs20\b " & TpF & "}}}")
 
         FileClose(Fl)
-        TpF = System.IO.Path.GetDirectoryName(MieVariabili.Cliente) & "\AttiDefinitivi\" & System.IO.Path.GetFileName(MieVariabili.Cliente) & "_ElencoPrezzi.Rtf"
+        TpF = System.IO.Path.GetDirectoryName(MieVariabili.Cliente) & "\AttiDefinitivi\" & System.IO.Path.GetFileName(MieVariabili.Cliente) & "_QuadroEconomico.Rtf"
         DocumentoInWord(TpF)
 
     End Sub

@@ -1,0 +1,207 @@
+' Jobs 9, 10, 11 and 16 (price lists, web download, price analysis, article by code). The lists
+' live in the program folder (Application.StartupPath\Prezzari); the download tests need the FTP
+' stand-in that tests/run starts.
+Public Class PrezzariTests
+    Implements IDisposable
+
+    Private ReadOnly SP As String = Application.StartupPath & "\Prezzari\"
+    Private ReadOnly CiEraSP As Boolean = Directory.Exists(SP), CiEraDef As Boolean = File.Exists(CompWord24.FileDef)
+    Private ReadOnly OldIOB As String = CompWord24.IngObneNix, OldTemp As String = CompWord24.FileTemp
+
+    ' The user folder (IngObneNix, its Temp\FileTemp) in a temp folder; the price lists and DatiDef
+    ' that a test made in the program folder are removed afterwards.
+    Public Sub New()
+        CompWord24.IngObneNix = Path.Combine(Path.GetTempPath(), "cw24_" & Guid.NewGuid.ToString("N")) & "\"
+        CompWord24.FileTemp = CompWord24.IngObneNix & "Temp\FileTemp"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Directory.Exists(CompWord24.IngObneNix) Then Directory.Delete(CompWord24.IngObneNix, True)
+        CompWord24.IngObneNix = OldIOB : CompWord24.FileTemp = OldTemp
+        If Not CiEraSP AndAlso Directory.Exists(SP) Then Directory.Delete(SP, True)
+        If Not CiEraDef Then File.Delete(CompWord24.FileDef)
+    End Sub
+    ' The program's default form instances (frmPrezzari, frmGestioneIndici, ...).
+    Private Shared ReadOnly MF As CompWord24.My.MyProject.MyForms = CompWord24.My.MyProject.Forms
+
+    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
+        Return O.GetType.GetMethod(Nome, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(O, A)
+    End Function
+
+    ' Answers the next message box (the program's MsgBox calls) with R, and keeps its text.
+    Private Shared Testi As New List(Of String)
+    Private Shared Sub Risponde(R As DialogResult)
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                   If Not F.GetType.Name.Contains("MessageBox") Then Continue For
+                                   Dim C = F.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                   If C IsNot Nothing Then Testi.Add(CStr(C.GetValue(F)))
+                                   F.DialogResult = R : T.Stop()
+                               Next
+                           End Sub
+        T.Start()
+    End Sub
+
+    ' The web list from the stand-in and one downloaded price list, as the first start leaves them.
+    Private Sub Prepara(Optional Nome As String = "Prova Edile 2024")
+        ' The test host does not read the program's config: its download-server settings are
+        ' taken from CompWord24.exe.config.
+        If CompWord24.My.MySettings.Default.ServerFTP = "" Then
+            Dim X = System.Xml.Linq.XDocument.Load(GetType(CompWord24.FormAvvio).Assembly.Location & ".config")
+            For Each S In X.Descendants("setting").Where(Function(e) e.Attribute("name").Value.EndsWith("FTP"))
+                CompWord24.My.MySettings.Default(S.Attribute("name").Value) = S.Element("value").Value
+            Next
+        End If
+        Directory.CreateDirectory(CompWord24.IngObneNix & "Temp")
+        If CompWord24.ListaPrezzariWeb.Count = 0 Then Chiama(New CompWord24.FormAvvio, "VerificaVersioneProgramma", "download", "Prezzari/0_Lista")
+        If Not File.Exists(SP & Nome & "\0_Indice") Then MF.frmPrezzari.CaricaPrezzario(Nome, False)
+        If Not File.Exists(CompWord24.FileDef) Then MF.frmPrezzari.LeggeTariffe()
+    End Sub
+
+    ' Rule: a chapter file is a run of 4-line records (code, reduced text, price/unit, analysis),
+    ' shown one grid row per line and written back line for line.
+    <Fact>
+    Public Sub ApreCapitolo_RecordDiQuattroRigheLettoEScrittoUgualeAlFile()
+        Prepara()
+        Dim F As String = SP & "Prova Edile 2024\E01", G As New DataGridView With {.ColumnCount = 3, .AllowUserToAddRows = False}
+        CompWord24.ApreCapitolo(F, G, Nothing)
+        Dim Righe() As String = File.ReadAllLines(F)
+        Assert.Equal(Righe.Length, G.RowCount)
+        Assert.Equal(0, G.RowCount Mod 4)
+        Assert.Equal({"E01.001", "Testo Ridotto", "6,85", "Analisi Prezzo"}, {0, 1, 2, 3}.Select(Function(r) CStr(G(0, r).Value)))
+        Assert.StartsWith("/ Mc --> ", CStr(G(1, 2).Value))
+        For R As Short = 0 To G.RowCount - 1
+            Dim S As String = ""
+            CompWord24.LeggeRigoGriglia(S, G, R, 0)
+            Assert.Equal(Righe(R), S.TrimEnd)
+        Next
+    End Sub
+
+    ' Job 9: a user list made in Gestione Prezzari (§<name>\0_Indice and its first chapter), a
+    ' chapter added and deleted in frmGestioneIndici, and the list order saved to DatiDef.
+    <Fact>
+    Public Sub GestionePrezzari_PrezzarioUtenteCapitoliEDatiDef()
+        Prepara()
+        Dim Nome As String = "Prova" & Guid.NewGuid.ToString("N").Substring(0, 6), Dir As String = SP & "§" & Nome
+        Dim Def As String = If(File.Exists(CompWord24.FileDef), File.ReadAllText(CompWord24.FileDef), Nothing)
+        Dim OldIndice As String = CompWord24.Indice
+        Try
+            If MF.frmPrezzari.FGrid1.RowCount = 0 Then MF.frmPrezzari.FGrid1.Rows.Add("Prova Edile 2024", "", "", "1")
+            Dim GP As New CompWord24.frmGestionePrezzari
+            GP.txtPrefisso.Text = "ZQ" : GP.txtUtente.Text = Nome
+            Chiama(GP, "Button1_Click", Nothing, EventArgs.Empty)
+            Assert.Equal({"//ZQ01", "ZQ01" & vbTab & "Descrizione prezzi gruppo 01"}, File.ReadAllLines(Dir & "\0_Indice"))
+            Assert.Equal(4, File.ReadAllLines(Dir & "\ZQ01").Length)
+            Assert.Equal("§" & Nome, MF.frmPrezzari.FGrid1(2, 0).Value)
+
+            ' The chapter index: read, one chapter added (ZQ02, with its empty 4-line chapter).
+            CompWord24.Indice = "§" & Nome
+            Dim GI As CompWord24.frmGestioneIndici = MF.frmGestioneIndici
+            GI.PopolaGrigliaIndice("", Nothing, False)
+            Assert.Equal(1, GI.FGrid1.RowCount)
+            Chiama(GI, "btnAggiunge_Click", Nothing, EventArgs.Empty)
+            Assert.Equal({"ZQ01", "ZQ02"}, File.ReadAllLines(Dir & "\0_Indice").Skip(1).Where(Function(l) l <> "").Select(Function(l) l.Split(vbTab)(0)))
+            Assert.Equal({"ZQ02 001", "Testo Ridotto"}, File.ReadAllLines(Dir & "\ZQ02").Take(2))
+            GI.PopolaGrigliaIndice("", Nothing, False)
+            Assert.Equal(2, GI.FGrid1.RowCount)
+            ' The last chapter is deleted after the confirmation.
+            Risponde(DialogResult.Yes)
+            Chiama(GI, "btnElimina_Click", Nothing, EventArgs.Empty)
+            Assert.False(File.Exists(Dir & "\ZQ02"))
+            Assert.Equal(2, File.ReadAllLines(Dir & "\0_Indice").Count(Function(l) l <> ""))
+
+            ' The list order is what DatiDef keeps (line 2), user lists included.
+            MF.FormAvvio.SalvaDefault(1, MF.frmPrezzari.FGrid1, Nothing)
+            Assert.StartsWith("§" & Nome & "/", File.ReadAllLines(CompWord24.FileDef)(1))
+        Finally
+            CompWord24.Indice = OldIndice
+            MF.frmPrezzari.FGrid1.Rows.RemoveAt(0)
+            If Def Is Nothing Then File.Delete(CompWord24.FileDef) Else File.WriteAllText(CompWord24.FileDef, Def)
+            If Directory.Exists(Dir) Then Directory.Delete(Dir, True)
+        End Try
+    End Sub
+
+    ' Job 10: the web list comes from the stand-in's Prezzari/0_Lista, a list is downloaded and
+    ' unzipped, and an article whose list is missing downloads it by itself.
+    <Fact>
+    Public Sub CaricaPrezzario_ScaricaDallaListaWebEQuandoManca()
+        Prepara()
+        Assert.Equal("Prezzari,01/01/2024,1", CompWord24.ListaPrezzariWeb(0))
+        Assert.Equal({"Prova Edile 2024", "15/01/2024", "1"}, CompWord24.ListaPrezzariWeb.Skip(1).Take(3))
+        Dim Nome As String = "Prova Stradale 2024", OldIndice As String = CompWord24.Indice
+        Try
+            If Directory.Exists(SP & Nome) Then Directory.Delete(SP & Nome, True)
+            ' An article of the missing list, opened from the worksheet's article list.
+            Dim GA As CompWord24.frmGestioneArticoli = MF.frmGestioneArticoli
+            GA.grComputo.Rows.Add("1", "S01.002", Nome & "¥?¥")
+            GA.grComputo.Rows.Add()
+            GA.grComputo.CurrentCell = GA.grComputo(1, 0)
+            CompWord24.Indice = Nome : CompWord24.Articolo = "S01.002"
+            GA.btnApreArticolo_Click(Nothing, Nothing)
+            Assert.Equal({"0_Indice", "0_Unità.txt", "S01", "S02", "SchemaCodice.Txt"}, Directory.GetFiles(SP & Nome).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
+            Assert.Equal(Nome, MF.frmPrezzari.FGrid1(0, 0).Value)
+            Assert.Contains(Nome & "/1", File.ReadAllLines(CompWord24.FileDef)(1))
+            Assert.Contains("S01.002", GA.FGrid1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+            GA.grComputo.Rows.Clear()
+        Finally
+            CompWord24.Indice = OldIndice : CompWord24.Articolo = ""
+        End Try
+    End Sub
+
+    ' Job 11 and its rule: the analysis read from its saved form, the totals (materials, transport,
+    ' labour, then safety, overhead and profit) and SALVA back into the article editor.
+    <Fact>
+    Public Sub Analisi_TotaliESalvaNellArticolo()
+        Prepara()
+        Dim OldIndice As String = CompWord24.Indice
+        CompWord24.Indice = "§Analisi"
+        Dim EA As CompWord24.frmEditaArticoli = MF.frmEditaArticoli
+        Dim AN As CompWord24.frmAnalisi = MF.frmAnalisi
+        Try
+            ' The article editor's grid as its Load leaves it: label, value, format per row.
+            EA.FGrid1.ColumnCount = 3
+            For Each V As String In {"UT01 002", "Intonaco civile", "", "Mq", "0,00", "0.00", "2.00"}
+                EA.FGrid1.Rows.Add("", V, "")
+            Next
+            EA.FGrid1.CurrentCell = EA.FGrid1(1, 0)
+            Dim A As String = "Cemento¥Q.li¥2¥14,50¥29,00¶Autocarro¥Ore¥0.5¥58,00¥29,00¶Operaio comune¥Ore¥1¥30,60¥30,60¶2.00¥10¥15¥"
+            AN.Grd = EA.FGrid1
+            AN.LeggeAnalisi(A)
+            AN.Show()
+            ' 88,60 net; +2% safety = 90,372; +15% overhead = 13,56; +10% profit on 103,932 = 10,3932.
+            Assert.Equal("88,60", AN.lbTot0.Text)
+            Assert.Equal("114,33", AN.lbImporto.Text)
+            Dim L As New Label With {.Text = "S A L V A"}
+            AN.ClicMenu(L, EventArgs.Empty)
+            Assert.Equal("114,33", EA.FGrid1(1, 4).Value)
+            Assert.EndsWith("¶2.00¥10¥15¥", EA.txtAnalisi.Text)
+        Finally
+            CompWord24.Indice = OldIndice
+            AN.Dispose() : EA.Dispose()
+        End Try
+    End Sub
+
+    ' Job 16 and its rule: the chapter index leads a typed code to its chapter file, where the
+    ' article must stand as "code<tab>"; a code that the chapter does not hold is refused.
+    <Fact>
+    Public Sub InputCodice_CodiceTrovatoNelCapitoloOppureRifiutato()
+        Prepara()
+        Dim OldIndice As String = CompWord24.Indice
+        Try
+            Assert.Equal("Prova Edile 2024" & vbTab & "An|00.|000", File.ReadAllLines(SP & "Prova Edile 2024\SchemaCodice.Txt")(0))
+            CompWord24.Indice = "Prova Edile 2024"
+            For Each Codice As String In {"E02.003", "E02.009"}
+                CompWord24.Articolo = Codice
+                Dim P As Short = 0
+                CompWord24.LeggePercorsoArticolo(P, "")
+                Assert.Equal(-1S, P)
+                Assert.Equal(SP & "Prova Edile 2024\E02", CompWord24.PzE)
+                Assert.Equal(Codice = "E02.003", File.ReadAllText(CompWord24.PzE).Contains(Codice & vbTab))
+            Next
+        Finally
+            CompWord24.Indice = OldIndice : CompWord24.Articolo = ""
+        End Try
+    End Sub
+
+End Class
