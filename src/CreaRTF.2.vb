@@ -63,7 +63,7 @@ Partial Module CreaRTF
         
         PrintLine(Fl, "\trowd")
         PrintLine(Fl, "\trgaph70\trrh-260\trkeep\trbrdrt\brdrs\brdrw10\trbrdrl\brdrs\brdrw10\trbrdrb\brdrs\brdrw10\trbrdrr\brdrs\brdrw10\trbrdrh\brdrs\brdrw10\trbrdrv\brdrs\brdrw10")
-        Dim X() As String = {505, 4474, 7167, 8301, 9435, 10711}
+        Dim X() As String = {505, 4474, 6246, 7167, 8301, 9435, 10711}
         If TipoStampa = "sLibretto" Then X = {765, 1270, 7081, 8073, 9207, 10341}
         
         Dim RigoTot As Single

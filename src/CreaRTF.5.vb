@@ -57,6 +57,8 @@ Partial Module CreaRTF
     End Sub
 
     Public Sub SalvaComeDOC(ByVal Cl As String)
+        ' The RTF declares code page 1252: text written in another default encoding is turned into it.
+        IO.File.WriteAllText(FileTemp & ".Doc", IO.File.ReadAllText(FileTemp & ".Doc", Text.Encoding.Default), Text.Encoding.GetEncoding(1252))
         Dim FraseGrafici As String = ""
         If Comp = "grafico" Then
             FraseGrafici = vbCrLf & vbCrLf & "Attenzione!"

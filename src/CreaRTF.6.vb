@@ -185,14 +185,14 @@ Partial Module CreaRTF
         If frmStampaDocumenti.chFinale.Checked Then D2 = "relativo allo Stato Finale dei Lavori"
 
 
-        If Flag = "consegna" Then D1 = "PROCESSO VERBALE DI CONSEGNA DEI LAVORI" : D2 = ""
+        If Flag = "consegna" Then D1 = "PROCESSO VERBALE DI CONSEGNA DEI LAVORI" : D2 = "" : D3 = "_Consegna.Rtf"
         If Flag = "sospensione" Or Flag = "ripresa" Then
-            D1 = "PROCESSO VERBALE di " & Flag.ToUpper & " dei LAVORI n° " & nV.ToString : D2 = ""
+            D1 = "PROCESSO VERBALE di " & Flag.ToUpper & " dei LAVORI n° " & nV.ToString : D2 = "" : D3 = "_" & Flag & nV.ToString("00") & ".Rtf"
             ' Horizontal scaling of the title: 130% by default and 120% for the longer suspension
             ' and completion titles.
             If Flag = "sospensione" Then P3 = "120"
         End If
-        If Flag = "ultimazione" Then D1 = "PROCESSO VERBALE DI ULTIMAZIONE DEI LAVORI" : D2 = "" : P3 = "120"
+        If Flag = "ultimazione" Then D1 = "PROCESSO VERBALE DI ULTIMAZIONE DEI LAVORI" : D2 = "" : P3 = "120" : D3 = "_Ultimazione.Rtf"
 
         If Flag = "lettere" Then Stop : D2 = ""
         If Flag = "sottomissione" Then
@@ -237,9 +237,9 @@ Partial Module CreaRTF
                 PrintLine(Fl, "{" & "\par\par\par\par\par\par\par\par\par\par" &
                       "\par\par\par\par\par\par\par\par\par\par}")
             Else
-                D3 = "\par\par\par"
-                If D2 = "" Then D3 = "\par"
-                PrintLine(Fl, "{" & "\par\f1\fs24 " & D2 & D3 & "}")
+                D1 = "\par\par\par"
+                If D2 = "" Then D1 = "\par"
+                PrintLine(Fl, "{" & "\par\f1\fs24 " & D2 & D1 & "}")
                 ImportiRTF(Fl, NF, lbI, Flag, Riga1)
                 If Flag = "consegna" Then
                     PrintLine(Fl, "\pard\s15" & NF & "\nowidctlpar\widctlpar\adjustright")

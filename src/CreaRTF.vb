@@ -62,7 +62,7 @@ Partial Module CreaRTF
         TipoStampa = A
         Dim NPagine, FL As Short
         FL = FreeFile()
-        FileOpen(FL, FileTemp & ".doc", OpenMode.Output)
+        FileOpen(FL, FileTemp & ".Doc", OpenMode.Output)
         TuttiRTF(A.Substring(1).ToLower, FL, 0)
         Dim Avz As Double ' Avanzamento foglio
         Dim RSA As Single

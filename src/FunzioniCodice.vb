@@ -21,7 +21,7 @@ Module FunzioniCodice
         Dim Index As Int16
         Dim CodDef As String
 
-        IndiceNomeProgramma(FormAvvio.NomeProgetto, Index)
+        IndiceNomeProgramma(CodDef, Index)
         Dim PosizioneCodice As Int16
 
         PosizioneCodice = Index

@@ -51,6 +51,7 @@ Module MieVariabili
                 If Form Is frmCapitoli Then frmCapitoli.SommaImporti()
                 If Form Is frmRiepilogo Then frmRiepilogo.SommaImportiArticoli() : G.Tag = ""
                 If Form Is FrmCaricaCapitoli Then FrmCaricaCapitoli.btnCaricaCapitoli()
+                If A = "varie" AndAlso TypeOf Form Is frmCopiaArticoli Then frmCopiaArticoli.CopiaArticoliSelezionati()
             Case "down"
                 If Form Is frmFoglioLavoro Then frmFoglioLavoro.SelezionaArticolo(G.CurrentCell.RowIndex, False, False, True, False)
             Case "up"
@@ -508,7 +509,12 @@ Module MieVariabili
             S = S.Substring(0, 1).ToUpper & S.Substring(1).ToLower
             Cliente = CartellaCorrente & "\" & S
             SaveRecentFiles()
+            ' The worksheet is made while the opening form still lives, and the opening form's
+            ' messages are handled before the worksheet's loop starts: Mono gives new menus the
+            ' form of the running dialog as owner, and ends a dialog shown while those messages wait.
+            Dim FL As Form = frmFoglioLavoro
             frmGestioneApertura.Dispose()
+            Application.DoEvents()
             frmFoglioLavoro.ShowDialog()
             Exit Sub
         ElseIf Cliente.StartsWith("*") Then
@@ -516,7 +522,8 @@ Module MieVariabili
             Dim N As Int16 = 0
             If Processo IsNot Nothing Then N = Processo.Length
             ReDim Preserve Processo(N)
-            Processo(N) = Process.Start(Application.ExecutablePath, S)
+            ' Quoted, the path reaches the new process whole (Mono reads an unquoted "\" as an escape).
+            Processo(N) = Process.Start(Application.ExecutablePath, """" & S & """")
             frmGestioneApertura.Dispose()
             Exit Sub
         Else

@@ -92,11 +92,11 @@ Module ShellExecute
         End Select
     End Function
     ''' <summary>
-    ''' TopMost is cleared first so the Explorer window can come in front of F. T is appended to the
-    ''' command line as given.
+    ''' TopMost is cleared first so the Explorer window can come in front of F. T is the folder
+    ''' opened, through ShellExecute "Open" (on Windows, Explorer).
     ''' </summary>
     Public Sub FinestraDiWindows(ByVal T As String, Optional ByVal F As Form = Nothing)
         If F IsNot Nothing Then F.TopMost = False
-        Shell("explorer.exe " & T, (AppWinStyle.NormalFocus))
+        ShellDocument(T)
     End Sub
 End Module

@@ -47,6 +47,9 @@ Friend Class frmCodice
         ' Label1 becomes visible only after a successful activation, so cancelling before then
         ' clears CodiceCreato; after it, the code is kept.
         If Label1.Visible = False Then FunzioniCodice.CodiceCreato = ""
+        ' Closed before it is disposed: Mono enables the forms under a dialog again only when the
+        ' dialog closes.
+        Me.Close()
         Me.Dispose()
     End Sub
 
@@ -56,7 +59,7 @@ Friend Class frmCodice
         Dim IndProd As Short
 
         Chiave = Me.lbHardWare.Text
-        FunzioniCodice.IndiceNomeProgramma(FormAvvio.NomeProgetto, IndProd)
+        FunzioniCodice.IndiceNomeProgramma(Chiave, IndProd)
         FunzioniCodice.CreaCodice(Chiave, IndProd)
         ' BxUtente_TextChanged has already stripped dashes, so a code typed as ABC-1234 compares
         ' as ABC1234.

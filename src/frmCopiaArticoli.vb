@@ -69,4 +69,36 @@ Public Class frmCopiaArticoli
     Public Sub AnnullaSelezioni()
         Cls1.lbSel.ImageIndex = 12
     End Sub
+
+    ''' <summary>
+    ''' "COPIA gli Articoli selezionati": each ticked code row and the three rows after it go to the
+    ''' end of the chapter open above (file CopiaPrezzi(1)), which is written at once, since leaving
+    ''' the copy reloads it. The empty chapter's placeholder article is replaced; into Prezzi
+    ''' Interni the codes become Pft numbers following the highest one.
+    ''' </summary>
+    Public Sub CopiaArticoliSelezionati()
+        Dim G As DataGridView = frmGestioneArticoli.FGrid1, Pft As Short = 0, Cod As String
+        If G.RowCount = 4 AndAlso G.Item(0, 2).Value = "0,00" Then G.Rows.Clear()
+        For R As Short = 0 To G.RowCount - 1
+            Cod = G.Item(0, R).Value
+            If Cod IsNot Nothing AndAlso Cod.StartsWith("Pft") Then Pft = Math.Max(Pft, Val(Cod.Substring(3)))
+        Next
+        For R As Short = 0 To FGrid1.RowCount - 4
+            If FGrid1.Item(0, R).Tag <> "1" Then Continue For
+            Cod = FGrid1.Item(1, R).Value
+            If CopiaPrezzi(0) = "Prezzi Interni" Then Pft += 1 : Cod = "Pft" & Pft.ToString("000")
+            G.Rows.Add(Cod, FGrid1.Item(2, R).Value, FGrid1.Item(3, R).Value)
+            For K As Short = R + 1 To R + 3
+                G.Rows.Add(FGrid1.Item(1, K).Value, FGrid1.Item(2, K).Value, FGrid1.Item(3, K).Value)
+            Next
+            FGrid1.Item(0, R).Tag = "" : FGrid1.Item(0, R).Value = FormAvvio.ImageList1.Images(18)
+        Next
+        AnnullaSelezioni()
+        Dim NF As Short = FreeFile()
+        FileOpen(NF, CopiaPrezzi(1), OpenMode.Output)
+        For R As Short = 0 To G.RowCount - 1
+            LeggeRigoGriglia(Cod, G, R, 0) : PrintLine(NF, Cod.TrimEnd)
+        Next
+        FileClose(NF)
+    End Sub
 End Class

@@ -16,7 +16,7 @@ Partial Public Class frmFoglioLavoro
         GrPrV.AllowUserToAddRows = False
         GrPrV.ColumnCount = GrSal.ColumnCount
         Dim d As String = Path.GetDirectoryName(Cliente) & "\"
-        Dim SAL As String = d & "SAL_" & I.ToString("00")
+        Dim SAL As String = d & "Sal_" & I.ToString("00")
         Dim Prg As String = SAL & "_Prg"
         Dim A() As String, ListaArt() As String
         Dim Griglia As DataGridView, Capitoli As String

@@ -587,6 +587,9 @@ proc1:
                     RadioButton1.Visible = False
                     RadioButton2.Visible = False
                     Label10.Visible = True
+                    ' The cell editor stays hidden beside the comparison panel (as lbIndirizzo_TextChanged
+                    ' leaves it); on Mono, its moving with the narrowed grid widens the grid again.
+                    FEdit.Visible = False
                     VisualizzaColonne(2)
                     btnRaffronto.Visible = True
                     CambiaMenu(4, sender)
@@ -1334,7 +1337,7 @@ fine_apertura:
             End If
             ' With AllDialogs, cancelling in the shell dialog raises OperationCanceledException to
             ' the caller.
-            My.Computer.FileSystem.DeleteFile(V, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            FileIO.FileSystem.DeleteFile(V, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
         End If
         Dim FE() As String = {"Art", "Prg", "Gpp", "Ctg", "Crn", "Qdr", "Pcl", "CdO", "Cap1", "Cap1", "Vsi", "Sic"}
         Dim i As Short
@@ -1347,7 +1350,7 @@ fine_apertura:
             If Copia Then
                 FileCopy(A, NuovoComputo & "_" & FE(i))
             Else
-                My.Computer.FileSystem.DeleteFile(A, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                FileIO.FileSystem.DeleteFile(A, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
             End If
         Next
     End Sub

@@ -194,7 +194,9 @@ dopo:
                 frmGestioneIndici.PopolaGrigliaIndice(, , True)
                 PzE = "§" & CopiaPrezzi(1)
                 PercorsoCorrente = ""
-                frmPrezzari.SelezionaIndice()
+                ' Brings the list's row back as the current one (the source list picked for the
+                ' copy is still selected).
+                frmPrezzari.SelezionaIndice(, True, Indice)
             End If
             CopiaPrezzi = {"", "", ""}
             CambiaMenu(0)

@@ -59,9 +59,10 @@ Public Class frmGestioneIndici
             If B.Contains(A) Then FGrid1.CurrentCell = Me.FGrid1(1, R + 1)
         End If
         ' User lists, whose names start with "§", and internal prices open the chapter in the
-        ' frmCopiaArticoli grid instead.
+        ' frmCopiaArticoli grid instead, always read anew (PzE may already name it while that grid
+        ' still shows another chapter).
         If CopiaPrezzi(0).StartsWith("§") Or CopiaPrezzi(0) = "Prezzi Interni" Then
-            PZ = frmCopiaArticoli.FGrid1 : frmCopiaArticoli.AnnullaSelezioni()
+            PZ = frmCopiaArticoli.FGrid1 : frmCopiaArticoli.AnnullaSelezioni() : PzE = ""
         End If
         frmGestioneArticoli.AnnullaRicerca(-1)
         FunzioniCompword.ApreCapitolo("", PZ, C)

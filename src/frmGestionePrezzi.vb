@@ -259,8 +259,10 @@ Public Class frmGestionePrezzi
         Next
         If FMenu.lbSalva IsNot Nothing Then FMenu.lbSalva.Enabled = False : FMenu.lbAnnulla.Enabled = False
         If Cambiati = 0 Then Exit Sub
-        ' Recalculates the amounts and totals and marks the computo as changed.
+        ' Recalculates the amounts and totals and marks the computo as changed; the totals of
+        ' _Prg (amount of the works, safety and labour) follow, as after any change of the sheet.
         frmFoglioLavoro.AggiornaComputo(False, True)
+        frmFoglioLavoro.AggiornaPrimirighi()
         CaricaGriglia()
     End Sub
 #End Region

@@ -41,7 +41,7 @@ Public Class frmOpzioniStampe
 
         Select Case T
             ' TopMost is cleared so the Explorer window is not hidden behind this form.
-            Case "cartellaat" : Me.TopMost = False : Call Shell("explorer.exe """ & Path.GetDirectoryName(MieVariabili.Cliente) & "\AttiDefinitivi""", 1)
+            Case "cartellaat" : Me.TopMost = False : FinestraDiWindows(Path.GetDirectoryName(MieVariabili.Cliente) & "\AttiDefinitivi")
             Case "chiudi" : Me.Dispose() : Exit Sub
             Case "comefilede" : Stampe(1) : Me.Dispose() : Exit Sub
             Case "comefilete" : Stampe(2) : Me.Dispose() : Exit Sub

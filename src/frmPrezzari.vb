@@ -606,6 +606,11 @@ Disponi:
         File.Delete(Nfile)
 
         If Flag Then
+            ' A list downloaded again (its newer version) takes the place of its old row.
+            If ListaPrezzari.IndexOf(Indice) > -1 Then ListaPrezzari.RemoveRange(ListaPrezzari.IndexOf(Indice), 2)
+            For Each Rw As DataGridViewRow In FGrid1.Rows
+                If Rw.Cells(0).Value = Indice Then FGrid1.Rows.Remove(Rw) : Exit For
+            Next
             FGrid1.Rows.Insert(0, Indice, "", "", ListaPrezzariWeb(B + 2))
             ListaPrezzari.Insert(0, ListaPrezzariWeb(B + 2)) : ListaPrezzari.Insert(0, Indice)
             FormAvvio.SalvaDefault(1, FGrid1, Nothing)

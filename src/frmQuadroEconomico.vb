@@ -955,6 +955,8 @@ Public Class frmQuadroEconomico
 
         Select Case Tipo
             Case "_Qdr"
+                ' The first line is the available amount, as SalvaQuadro writes it.
+                PrintLine(Fl, "")
                 PrintLine(Fl, "*" & vbTab & vbTab & "1" & vbTab & vbTab & "Lavori in economia previsti in progetto ed esclusi dall'applato")
                 PrintLine(Fl, "*" & vbTab & vbTab & "2" & vbTab & vbTab & "Indagini")
                 PrintLine(Fl, "*" & vbTab & vbTab & vbTab & "1" & vbTab & "Indagini geologiche")
@@ -1627,7 +1629,7 @@ Public Class frmQuadroEconomico
                 If B2 <> "" Then A &= ", " & B2
                 If B3 <> "" Then A &= ", " & B3
             Else
-                M = M.Substring(0, 1)
+                M = Mid(M, 1, 1)
                 If Val(M) = 1 Then A = "Come da Capitolo Oneri Sicurezza del Computo Metrico"
                 If Val(M) = 2 Then A = "Derivante dall'applicazione delle incidenze percentuali assegnate alle singoli Voci di Computo"
                 If Val(M) = 3 Then A = "Derivante dal Raggruppamento degli articoli contenuti nel Computo relativi alla Sicurezza"

@@ -28,13 +28,13 @@ Public Class frmSicurezza
 
         Dim Larghezze() As Short = {18, 18, -1, 100}
         For i As Short = 0 To Larghezze.Length - 1
-            FGrid1.Columns.Item(i).Width = Larghezze(i)
+            If Larghezze(i) > 0 Then FGrid1.Columns.Item(i).Width = Larghezze(i)
             If Larghezze(i) = -1 Then
                 FGrid1.Columns.Item(i).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             End If
         Next
         For i As Short = 0 To Larghezze.Length - 1
-            FGrid2.Columns.Item(i).Width = Larghezze(i)
+            If Larghezze(i) > 0 Then FGrid2.Columns.Item(i).Width = Larghezze(i)
             If Larghezze(i) = -1 Then
                 FGrid2.Columns.Item(i).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             End If

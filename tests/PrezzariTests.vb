@@ -56,6 +56,7 @@ Public Class PrezzariTests
         Directory.CreateDirectory(CompWord24.IngObneNix & "Temp")
         If CompWord24.ListaPrezzariWeb.Count = 0 Then Chiama(New CompWord24.FormAvvio, "VerificaVersioneProgramma", "download", "Prezzari/0_Lista")
         If Not File.Exists(SP & Nome & "\0_Indice") Then MF.frmPrezzari.CaricaPrezzario(Nome, False)
+        If Not Directory.Exists(SP & "#perAnalisi") Then MF.frmPrezzari.CaricaPrezzario("#perAnalisi", False)
         If Not File.Exists(CompWord24.FileDef) Then MF.frmPrezzari.LeggeTariffe()
     End Sub
 
@@ -143,6 +144,10 @@ Public Class PrezzariTests
             Assert.Equal(Nome, MF.frmPrezzari.FGrid1(0, 0).Value)
             Assert.Contains(Nome & "/1", File.ReadAllLines(CompWord24.FileDef)(1))
             Assert.Contains("S01.002", GA.FGrid1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+            ' Downloaded again, as "Lista Prezzari da Web" OK does, the list keeps a single row.
+            CompWord24.Indice = Nome
+            MF.frmPrezzari.CaricaPrezzario(Nome, True)
+            Assert.Single(File.ReadAllLines(CompWord24.FileDef)(1).Split(","c).Where(Function(p) p.StartsWith(Nome & "/")))
             GA.grComputo.Rows.Clear()
         Finally
             CompWord24.Indice = OldIndice : CompWord24.Articolo = ""
@@ -175,10 +180,52 @@ Public Class PrezzariTests
             Dim L As New Label With {.Text = "S A L V A"}
             AN.ClicMenu(L, EventArgs.Empty)
             Assert.Equal("114,33", EA.FGrid1(1, 4).Value)
-            Assert.EndsWith("¶2.00¥10¥15¥", EA.txtAnalisi.Text)
+            ' The three sections come back as they were read (the form still lives: its archive,
+            ' #perAnalisi, is installed and the caret's native call is found).
+            Assert.Equal(A, EA.txtAnalisi.Text)
         Finally
             CompWord24.Indice = OldIndice
             AN.Dispose() : EA.Dispose()
+        End Try
+    End Sub
+
+    ' Job 9, "COPIA da PREZZARI": with a user list's chapter open, the chapter picked in the index
+    ' of another list fills the copy grid (even when PzE already names it), and "COPIA gli Articoli
+    ' selezionati" writes the ticked articles, 4 rows each, into the user chapter in place of its
+    ' empty placeholder; into Prezzi Interni the code becomes the next Pft number.
+    <Fact>
+    Public Sub CopiaDaPrezzari_ArticoliSelezionatiNelCapitoloUtente()
+        Prepara()
+        Dim Dir As String = SP & "§Copia" & Guid.NewGuid.ToString("N").Substring(0, 6), Cap As String = Dir & "\ZC01"
+        Dim OldIndice As String = CompWord24.Indice, OldPzE As String = CompWord24.PzE
+        Dim GA As CompWord24.frmGestioneArticoli = MF.frmGestioneArticoli, CA As CompWord24.frmCopiaArticoli = MF.frmCopiaArticoli
+        Try
+            Directory.CreateDirectory(Dir)
+            File.WriteAllLines(Cap, {"ZC01 001" & vbTab & "vuoto", "Testo Ridotto", "0,00" & vbTab & "/ Mc  --> Manodopera=0.00% • Sicurezza=0.00%", "Analisi Prezzo"})
+            CompWord24.Indice = Path.GetFileName(Dir) : CompWord24.PzE = ""
+            GA.ImpostaGriglia()
+            CompWord24.ApreCapitolo(Cap, GA.FGrid1)
+            ' Copy mode as "COPIA da PREZZARI" starts it: the copy grid shows the user chapter.
+            CompWord24.CopiaPrezzi = {CompWord24.Indice, Cap, "tariffe"}
+            CompWord24.ApreCapitolo(Cap, CA.FGrid1)
+            CompWord24.Indice = "Prova Edile 2024"
+            MF.frmGestioneIndici.PopolaGrigliaIndice("", Nothing, False)
+            Dim E01 As String = CompWord24.PzE
+            MF.frmGestioneIndici.FGrid1_CellMouseUp(Nothing, Nothing)
+            Assert.Equal("E01.001", CA.FGrid1(1, 0).Value)
+            CA.FGrid1(0, 0).Tag = "1"
+            CompWord24.ClsDelegato.Invoke(CA.FGrid1, "varie")
+            Assert.Equal(File.ReadAllLines(E01).Take(4), File.ReadAllLines(Cap))
+            Assert.Equal(E01, CompWord24.PzE)
+            CompWord24.CopiaPrezzi(0) = "Prezzi Interni"
+            CA.FGrid1(0, 4).Tag = "1"
+            CompWord24.ClsDelegato.Invoke(CA.FGrid1, "varie")
+            Assert.Equal("Pft001" & vbTab & CStr(CA.FGrid1(2, 4).Value), File.ReadAllLines(Cap)(4))
+        Finally
+            CompWord24.CopiaPrezzi = {"", "", ""}
+            CompWord24.Indice = OldIndice : CompWord24.PzE = OldPzE
+            GA.FGrid1.Rows.Clear() : CA.Dispose()
+            If Directory.Exists(Dir) Then Directory.Delete(Dir, True)
         End Try
     End Sub
 
@@ -202,6 +249,17 @@ Public Class PrezzariTests
         Finally
             CompWord24.Indice = OldIndice : CompWord24.Articolo = ""
         End Try
+    End Sub
+
+    ' Download failure path: a file the server doesn't hold leaves the server's error in place of
+    ' the local path, and no file behind.
+    <Fact>
+    Public Sub Download_FileAssente_RestituisceLErroreENonLasciaFile()
+        Prepara()
+        Dim Esito As String = CompWord24.FileTemp
+        Dim Ftp As New CompWord24.clsGestioneFTP(Nothing, "download", "d", Esito, "Prezzari/Nessun Prezzario.Zip")
+        Assert.Contains("(550)", Esito)
+        Assert.False(File.Exists(CompWord24.FileTemp))
     End Sub
 
 End Class

@@ -1,0 +1,125 @@
+Imports System.Reflection
+
+' Jobs 24 (Dati GENERALI, page frmDatiProgetto) and 25 (Gestione Prezzi) from the worksheet.
+Public Class DatiPrezziTests
+    Implements IDisposable
+
+    Private ReadOnly OldIOB As String = CompWord24.IngObneNix, OldCartella As String = CompWord24.CartellaCorrente
+    Private ReadOnly OldProgetto As String = CompWord24.dProgetto, OldGara As String = CompWord24.dGara, OldIncrementi As String = CompWord24.dIncrementi
+    Private ReadOnly C As String = Path.Combine(Path.GetTempPath(), "cw24dp_" & Guid.NewGuid.ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(C)
+        CompWord24.IngObneNix = C & "/IOB/"
+        Directory.CreateDirectory(CompWord24.IngObneNix & "Temp")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CompWord24.IngObneNix = OldIOB : CompWord24.CartellaCorrente = OldCartella
+        CompWord24.dProgetto = OldProgetto : CompWord24.dGara = OldGara : CompWord24.dIncrementi = OldIncrementi
+        Directory.Delete(C, True)
+    End Sub
+
+    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
+        Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, O, A)
+    End Function
+
+    ' A new work made by "CREA il Nuovo Lavoro" (btnCrea_Click), its Progetto01 in the worksheet.
+    Private Function ApreNuovoLavoro() As CompWord24.frmFoglioLavoro
+        Dim GA As New CompWord24.frmGestioneApertura
+        GA.lbCartella.Text = C
+        GA.txtLavoro.Text = "Prova"
+        Try
+            Chiama(GA, "btnCrea_Click", Nothing, EventArgs.Empty)
+        Catch ex As TargetInvocationException
+            ' The folder list shown after the creation is job 4's concern.
+        End Try
+        CompWord24.CartellaCorrente = Path.Combine(C, "Prova_cwd24")
+        CompWord24.Cliente = CompWord24.CartellaCorrente & "\Progetto01"
+        CompWord24.DatiGeneraliLegge()
+        CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
+        Dim FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
+        Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+        Return FL
+    End Function
+
+    ' The page of a new work folder, with its two buttons as frmDatiGenerali gives them.
+    Private Function PaginaDati() As CompWord24.frmDatiProgetto
+        CompWord24.CartellaCorrente = C
+        CompWord24.ProgUfficiale = "Progetto01"
+        ' As FormAvvio sets it at the program's start.
+        CompWord24.nfi.NumberDecimalSeparator = "."
+        CompWord24.dProgetto = "¶¶¶¶¶¶¶¶¶" : CompWord24.dGara = "¶" : CompWord24.dIncrementi = "¥¶¥¶¥"
+        Return New CompWord24.frmDatiProgetto With {.lbSalva = New Button, .lbAnnulla = New Button}
+    End Function
+
+    ' Job 24: the fields typed in "Dati GENERALI" are saved to DatiGenerali and read back.
+    <Fact>
+    Public Sub DatiGenerali_SalvatiERilettiDaDatiGeneraliLegge()
+        Dim F = PaginaDati()
+        F.txtLavori.Text = "Lavori di prova"
+        F.optRibasso.Checked = True
+        F.txtPercentuale.Text = "12,5"
+        F.txtIncremento1.Text = "5"
+        F.SalvaAnnulla("s")
+        F.Dispose()
+        CompWord24.dProgetto = "" : CompWord24.dGara = "" : CompWord24.dIncrementi = ""
+        CompWord24.DatiGeneraliLegge()
+        Assert.Equal("Progetto01", CompWord24.ProgUfficiale)
+        Assert.Equal("Lavori di prova", CompWord24.DatiProgetto(1, 2))
+        Assert.Equal("-¶12.500", CompWord24.dGara)
+        Assert.Equal(-12.5F, CompWord24.prcRibasso)
+        Assert.Equal("5¥Incremento n. 1¶¥¶¥", CompWord24.dIncrementi)
+    End Sub
+
+    ' Rule of job 24: a ribasso with no rate is refused (T = "cancel") and nothing is saved.
+    <Fact>
+    Public Sub RibassoSenzaPercentuale_AnnullaSenzaSalvare()
+        Dim F = PaginaDati()
+        F.txtLavori.Text = "Lavori di prova"
+        F.optRibasso.Checked = True
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each M As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                   If M.GetType.Name.Contains("MessageBox") Then M.DialogResult = DialogResult.OK : T.Stop()
+                               Next
+                           End Sub
+        T.Start()
+        Dim Esito As String = "s"
+        F.SalvaAnnulla(Esito)
+        F.Dispose()
+        Assert.Equal("cancel", Esito)
+        Assert.Equal("¶", CompWord24.dGara)
+        Assert.Equal("¶¶¶¶¶¶¶¶¶", CompWord24.dProgetto)
+        Assert.False(File.Exists(Path.Combine(C, "DatiGenerali")))
+    End Sub
+
+    ' Job 25: a project price typed in "Gestione Prezzi" and saved goes into the article's record,
+    ' the computo's amounts and, with the worksheet's SALVA, into ArticoliLavoro.
+    <Fact>
+    Public Sub GestionePrezzi_PrezzoDiProgettoNelRecordEnelComputo()
+        Dim FL = ApreNuovoLavoro()
+        Dim Chiudi As New Timer With {.Interval = 300}
+        AddHandler Chiudi.Tick, Sub(o, e)
+                                    Chiudi.Stop()
+                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
+                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo")
+                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
+                                End Sub
+        Chiudi.Start()
+        Chiama(FL, "InserisciArticoli")
+        Dim P As New CompWord24.frmGestionePrezzi
+        P.Show()
+        Assert.Equal("10,00", P.FGrid1(7, 0).Value)
+        P.FGrid1(8, 0).Value = "12,50"
+        Chiama(P, "SalvaPrezzi")
+        P.Dispose()
+        Dim K As Integer = CompWord24.ListaCorretti.IndexOf("Prova¶A.001¶")
+        Assert.Equal("12.50", CompWord24.ListaCorretti(K + 1).Split(vbTab)(7))
+        Assert.Equal("12.50", CompWord24.GrRiepiloghi(8, 1).Value)
+        FL.SalvaComputo(1, "")
+        Assert.Contains(vbTab & "12.50" & vbTab, File.ReadAllText(Path.Combine(CompWord24.CartellaCorrente, "ArticoliLavoro")))
+        FL.Dispose()
+    End Sub
+
+End Class

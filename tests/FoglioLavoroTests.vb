@@ -1,0 +1,100 @@
+Imports System.Reflection
+
+Public Class FoglioLavoroTests
+    Implements IDisposable
+
+    ' The globals the tests set are put back after each test.
+    Private ReadOnly Salvati() As String = {CompWord24.IngObneNix, CompWord24.CartellaCorrente, CompWord24.Cliente}
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CompWord24.IngObneNix = Salvati(0) : CompWord24.CartellaCorrente = Salvati(1) : CompWord24.Cliente = Salvati(2)
+    End Sub
+
+    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
+        Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, O, A)
+    End Function
+
+    ' A new work folder made by the opening dialog's "CREA il Nuovo Lavoro" (btnCrea_Click), with
+    ' its Progetto01 opened in the worksheet as the opening dialog does (the computo list first).
+    Private Shared Function ApreNuovoLavoro() As CompWord24.frmFoglioLavoro
+        Dim C As String = Path.Combine(Path.GetTempPath(), "cw24fl_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(C)
+        CompWord24.IngObneNix = C & "/IOB/"
+        Directory.CreateDirectory(CompWord24.IngObneNix & "Temp")
+        Dim GA As New CompWord24.frmGestioneApertura
+        GA.lbCartella.Text = C
+        GA.txtLavoro.Text = "Prova"
+        Try
+            Chiama(GA, "btnCrea_Click", Nothing, EventArgs.Empty)
+        Catch ex As TargetInvocationException
+            ' What follows the creation (the folder list of the dialog) is not this test's concern.
+        End Try
+        CompWord24.CartellaCorrente = Path.Combine(C, "Prova_cwd24")
+        CompWord24.Cliente = CompWord24.CartellaCorrente & "\Progetto01"
+        CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
+        Dim FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
+        Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+        Return FL
+    End Function
+
+    ' Job 14: the sheet of a computo kept under a path with "/" is drawn (ResizeEvent) and opens
+    ' editable.
+    <Fact>
+    Public Sub NuovoComputo_SiApreModificabileEConIlFoglioDisegnato()
+        Dim FL = ApreNuovoLavoro()
+        Assert.False(CompWord24.NoModifiche)
+        Assert.NotNull(FL.picForm.Image)
+        Assert.EndsWith("þ010101", CStr(CompWord24.Module1.lstQ(1).Item(0, 0).Value).TrimEnd)
+        FL.Dispose()
+    End Sub
+
+    ' Job 15: two articles dropped in one visit of frmGestioneArticoli and kept with "SALVA e
+    ' CHIUDI" are numbered 1 and 2 in the order of the list, the worksheet is enabled again, and
+    ' SALVA writes the computo, _Art and ArticoliLavoro.
+    <Fact>
+    Public Sub InserisciArticoli_DueArticoliNumerati1e2_ESalva()
+        Dim FL = ApreNuovoLavoro()
+        Dim Chiudi As New Timer With {.Interval = 300}
+        AddHandler Chiudi.Tick, Sub(o, e)
+                                    Chiudi.Stop()
+                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
+                                    ' As grComputo_DragDrop inserts them, before the trailing empty row.
+                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo")
+                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.002", "Prova¥?¥5,50¥/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 3.00%¥Secondo articolo¥Secondo")
+                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
+                                End Sub
+        Chiudi.Start()
+        Chiama(FL, "InserisciArticoli")
+        Assert.True(FL.Enabled)
+        FL.SalvaComputo(1, "")
+        Dim Cartella As String = CompWord24.CartellaCorrente
+        Dim Art() As String = File.ReadAllLines(Path.Combine(Cartella, "Progetto01_Art"))
+        Assert.StartsWith("1" & vbTab & "Prova¶A.001¶", Art(0))
+        Assert.StartsWith("2" & vbTab & "Prova¶A.002¶", Art(1))
+        Dim Righi() As String = File.ReadAllLines(Path.Combine(Cartella, "Progetto01"))
+        Assert.Equal({"1", "2"}, Righi.Where(Function(r) r.Contains("œ")).Select(Function(r) r.Split(" "c)(0)).ToArray)
+        Assert.Contains("Prova¶A.002¶", File.ReadAllText(Path.Combine(Cartella, "ArticoliLavoro")))
+        FL.Dispose()
+    End Sub
+
+    ' Job 14 (demo): the save stops at the 50th row with a quantity; RighiPerDemo gives its
+    ' "chapter/row", and "" while there are fewer.
+    <Fact>
+    Public Sub RighiPerDemo_IlCinquantesimoRigoConQuantità()
+        Dim FL = ApreNuovoLavoro()
+        Dim G As DataGridView = CompWord24.Module1.lstQ(1)
+        For R As Integer = 1 To 49
+            G.Rows.Add({"misura " & R, Chr(15), "", "1", "", "", "=", "1.00"})
+        Next
+        Dim Max As Short
+        Assert.Equal("", Chiama(FL, "RighiPerDemo", Max))
+        G.Rows.Add({"commento", Chr(15)})
+        G.Rows.Add({"misura 50", Chr(15), "", "2", "", "", "=", "2.00"})
+        Dim Args() As Object = {Max}
+        Dim Rigo As String = FL.GetType.InvokeMember("RighiPerDemo", BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, FL, Args)
+        Assert.Equal(50S, Args(0))
+        Assert.Equal("1/" & (G.RowCount - 1).ToString, Rigo)
+        FL.Dispose()
+    End Sub
+
+End Class
