@@ -515,14 +515,14 @@ Stop
 
         Dim MyFile As New List(Of String), MyFileSal As New List(Of String)
 
-        Dim estensioni() As String = {"progetto??", "variante??"}
+        Dim estensioni() As String = {"Progetto??", "Variante??"}
         For Each PathFil As String In My.Computer.FileSystem.GetFiles( _
             CartellaCorrente, FileIO.SearchOption.SearchTopLevelOnly, estensioni)
             MyFile.Add((IO.Path.GetFileName(PathFil).ToLower).Substring(0, 1).ToUpper & (IO.Path.GetFileName(PathFil).ToLower).Substring(1).ToLower)
         Next
 
 
-        Dim estSal() As String = {"sal_??"}
+        Dim estSal() As String = {"Sal_??"}
         For Each PathFil As String In My.Computer.FileSystem.GetFiles( _
             CartellaCorrente, FileIO.SearchOption.SearchTopLevelOnly, estSal)
             MyFileSal.Add((IO.Path.GetFileName(PathFil).ToLower).Substring(0, 1).ToUpper & (IO.Path.GetFileName(PathFil).ToLower).Substring(1).ToLower)

@@ -229,6 +229,8 @@ Public Class frmElencoPrezzi
         With frmRiepilogo.FGrid1
             .ColumnCount = 13
             frmRiepilogo.CaricaGriglia(Nothing, Nothing, Nothing)
+            ' The summary form is not shown here, so its grid has no current cell until one is set.
+            .CurrentCell = .Item(1, 0)
             frmRiepilogo.FGrid1_ColumnHeaderMouseClick(Me, Nothing)
 
             Dim OfVecc As String = ""
@@ -540,6 +542,7 @@ AccodaDoc:
             txTitolo = FGrid1.Item(4, I).Value
             CompattaLire(txTitolo)
             Diconsi(txTitolo, 1, 0, "")
+            If T.StartsWith("senza") Then txTitolo = "" : Preszzo = ""
             If Unita <> "N" Then
                 ' UnitaMisura entries are "¥"-separated items of "code<tab>name". Unit "N" is
                 ' printed as it stands.

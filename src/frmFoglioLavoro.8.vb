@@ -10,7 +10,7 @@ Partial Public Class frmFoglioLavoro
         Dim s As Short
         Dim e1 As Short
 
-        Application.DoEvents()
+        ' No DoEvents here: under Mono it runs the keys typed after this one first, so fast typing landed reversed.
         iTime = -1
 
         If ModSel Or SelFrecce Then
@@ -417,7 +417,7 @@ riga2:
             Exit Sub
         End If
 
-        Application.DoEvents()
+        ' No DoEvents here either (see txtWord_KeyDown).
 
         testo = GrSub(0, RigoCorrente).Value
         s = CShort(TxtWord.SelectionStart)

@@ -440,7 +440,7 @@ Partial Public Class frmFoglioLavoro
 
         ssCapRibassoL.Text = TIS & " x " & RibS & "% ="
         ssCapRibasso.Text = Formatta((Y - SC - MC) * Val(RibS) / 100, "", "")
-        ssCapNetto.Text = Formatta(Val(CompattaMoneta(ssCapLordo.Text)) - Val(CompattaMoneta(ssCapRibasso.Text)), "", "")
+        ssCapNetto.Text = Formatta(Val(CompattaMoneta(ssCapLordo.Text)) - Math.Sign(-prcRibasso) * Val(CompattaMoneta(ssCapRibasso.Text)), "", "")
         '***************************************************************
         '***************************************************************
 

@@ -871,7 +871,13 @@ no_creazione:
         Else
             FormAvvio.CaricaListe(lbIndirizzo.Text, "")
             RaffrontoInCorso = True
+            ' The comparison reads the two computi through Cliente and with RaffrontoInCorso (no
+            ' recalculation): afterwards the computo open before is current again, and computi
+            ' opened later are recalculated.
+            Dim ClienteOriginale As String = Cliente
             frmRaffronto.ShowDialog()
+            RaffrontoInCorso = False
+            Cliente = ClienteOriginale
         End If
     End Sub
     ''' <summary>

@@ -42,9 +42,10 @@ Public Class frmOpzioniStampe
         Select Case T
             ' TopMost is cleared so the Explorer window is not hidden behind this form.
             Case "cartellaat" : Me.TopMost = False : FinestraDiWindows(Path.GetDirectoryName(MieVariabili.Cliente) & "\AttiDefinitivi")
-            Case "chiudi" : Me.Dispose() : Exit Sub
-            Case "comefilede" : Stampe(1) : Me.Dispose() : Exit Sub
-            Case "comefilete" : Stampe(2) : Me.Dispose() : Exit Sub
+            ' Closed before disposed: Mono enables the forms under a dialog again only when it closes.
+            Case "chiudi" : Me.Close() : Me.Dispose() : Exit Sub
+            Case "comefilede" : Stampe(1) : Me.Close() : Me.Dispose() : Exit Sub
+            Case "comefilete" : Stampe(2) : Me.Close() : Me.Dispose() : Exit Sub
         End Select
     End Sub
     Public Sub AprePerWord(ByRef Fl As Short)

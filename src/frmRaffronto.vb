@@ -45,6 +45,8 @@ Public Class frmRaffronto
     End Sub
 
     Private Sub frmRaffronto_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The menu is made in New, before ShowDialog: Mono's ShowDialog disables it with the open forms.
+        FMenu.Enabled = True
         FGrid2.DoubleBuffered(True)
         FGrid3.DoubleBuffered(True)
         FGrid1.DoubleBuffered(True)

@@ -21,6 +21,7 @@ Public Class frmStampaDocumenti
         ' A SAL document defaults to today's date. Otherwise it uses the first "¶" field of
         ' PrimiRighi(1).
         If NumSal > 0 Then lbDataDoc.Text = Date.Parse(Now).ToString("dd/MM/yyyy")
+        lbNota.Text = ""
     End Sub
 
 
