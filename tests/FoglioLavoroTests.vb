@@ -97,4 +97,75 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Drops two articles (10,00 and 5,50 the unit) from frmGestioneArticoli into the sheet, as
+    ' job 15 does, and returns the sheet.
+    Private Shared Function ConDueArticoli() As CompWord24.frmFoglioLavoro
+        Dim FL = ApreNuovoLavoro()
+        Dim Chiudi As New Timer With {.Interval = 300}
+        AddHandler Chiudi.Tick, Sub(o, e)
+                                    Chiudi.Stop()
+                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
+                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo")
+                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.002", "Prova¥?¥5,50¥/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 3.00%¥Secondo articolo¥Secondo")
+                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
+                                End Sub
+        Chiudi.Start()
+        Chiama(FL, "InserisciArticoli")
+        Return FL
+    End Function
+
+    ' A value typed in a measure cell, as lbDelegato_TextChanged stores it: the cell, the row's
+    ' quantity (QuantitàRigo) and the amount of the row's article (ModificaQuantità).
+    Private Shared Sub Misura(FL As CompWord24.frmFoglioLavoro, Rigo As Integer, Col As Integer, Valore As String)
+        ' The click on the row makes its article the current one (Prz).
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Rigo - FL.PrimoRigo) * 16), -1S, Nothing)
+        CompWord24.Module1.lstQ(1)(Col, Rigo).Value = Valore
+        FL.QuantitàRigo(CShort(Rigo), "/")
+        Chiama(FL, "ModificaQuantità", CShort(Rigo), CShort(Col), 0.0F)
+        FL.AggiornaPrimirighi()
+    End Sub
+
+    ' Job 14: quantities 3 x 10 x 2.5 under the first article and 2 x 3 under the second give rows
+    ' of 75 and 6, amounts 750,00 and 33,00, a total of 783,00, and SALVA keeps them.
+    <Fact>
+    Public Sub Misure_QuantitàPerPrezzoNelleRigheENelTotale()
+        Dim FL = ConDueArticoli()
+        Dim G As DataGridView = CompWord24.Module1.lstQ(1)
+        Dim Testate = G.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(0).Value).Contains("œ")).Select(Function(r) r.Index).ToArray
+        Misura(FL, Testate(0) + 1, 3, "3") : Misura(FL, Testate(0) + 1, 4, "10") : Misura(FL, Testate(0) + 1, 5, "2.5")
+        Misura(FL, Testate(1) + 1, 3, "2") : Misura(FL, Testate(1) + 1, 4, "3")
+        Assert.Equal("75.00", G(7, Testate(0) + 1).Value)
+        Assert.Equal("6.00", G(7, Testate(1) + 1).Value)
+        FL.SalvaComputo(1, "")
+        Dim Art() As String = File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Art"))
+        Assert.EndsWith(vbTab & "75.00" & vbTab & "750.00", Art(0))
+        Assert.EndsWith(vbTab & "6.00" & vbTab & "33.00", Art(1))
+        Assert.Equal("783.00", File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Prg"))(4).Split("¶"c)(0))
+        FL.Dispose()
+    End Sub
+
+    ' Job 21: a 10% discount is taken off the total and the chapter net alike, and an increase of
+    ' 10% is added to both (the chapter's net used to subtract it).
+    <Fact>
+    Public Sub Ribasso_EAumento_TotaleECapitoloNetti()
+        Dim Rib As Single = CompWord24.prcRibasso
+        Dim FL = ConDueArticoli()
+        Dim G As DataGridView = CompWord24.Module1.lstQ(1)
+        Dim T = G.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).Contains("œ")).Index
+        Misura(FL, T + 1, 3, "100")
+        Try
+            For Each P As Single In {-10, 10}
+                CompWord24.prcRibasso = P
+                Chiama(FL, "ReportImportiComputo")
+                Assert.Equal("1.000,00", FL.ssTotLordo.Text)
+                Assert.Equal("100,00", FL.ssTotRibasso.Text)
+                Assert.Equal(If(P < 0, "900,00", "1.100,00"), FL.ssTotNetto.Text)
+                Assert.Equal(FL.ssTotNetto.Text, FL.ssCapNetto.Text)
+            Next
+        Finally
+            CompWord24.prcRibasso = Rib
+        End Try
+        FL.Dispose()
+    End Sub
+
 End Class
