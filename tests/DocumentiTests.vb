@@ -1,0 +1,357 @@
+Imports System.Reflection
+
+Public Class DocumentiTests
+
+    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
+        Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.OptionalParamBinding, Nothing, O, A)
+    End Function
+
+    ' Articles of the test list: code, unit price, unit, text.
+    Private Shared ReadOnly Articoli()() As String = {
+        ({"E01.001", "6.85", "Mc", "Scavo di sbancamento"}),
+        ({"E02.001", "152.30", "Mc", "Calcestruzzo C25/30"}),
+        ({"E02.003", "1.65", "Kg", "Acciaio per armature"}),
+        ({"E01.003", "145.60", "Mc", "Demolizione di muratura"})}
+
+    ' Writes a computo as the worksheet saves it: one article row ("n  œ") per article, followed
+    ' by its measure rows (text, parti uguali, L, B, H, quantity), and its _Art list.
+    Private Shared Sub ScriveComputo(C As String, Nome As String, Misure()() As String)
+        Dim Righi As New List(Of String) From {ChrW(160) & "/" & ChrW(160) & "/þ010101" & vbTab & ChrW(15), vbTab & ChrW(15)}
+        Dim Art As New List(Of String)
+        For N As Integer = 1 To Misure.Length
+            Dim M() As String = Misure(N - 1)
+            Art.Add(N & vbTab & "Prova Edile 2024¶" & Articoli(CInt(M(0)))(0) & "¶" & vbTab & "1" & vbTab & Righi.Count & vbTab & M(6) & vbTab)
+            Righi.Add(N.ToString.PadRight(30) & "œ" & vbTab & ChrW(15))
+            Righi.Add(M(1) & vbTab & ChrW(15) & vbTab & M(2) & vbTab & M(3) & vbTab & M(4) & vbTab & M(5) & vbTab & "=" & vbTab & M(6))
+            Righi.Add(vbTab & ChrW(15))
+        Next
+        Righi.Add(ChrW(17))
+        File.WriteAllText(Path.Combine(C, Nome), String.Join(vbCrLf, Righi) & vbCrLf)
+        File.WriteAllText(Path.Combine(C, Nome & "_Art"), String.Join(vbCrLf, Art) & vbCrLf)
+    End Sub
+
+    ' A work folder made by the opening dialog ("CREA il Nuovo Lavoro"), its Progetto01 of 2.910,06
+    ' (60 Mc of scavo, 7,20 Mc of calcestruzzo, 850 Kg of acciaio), and the computi named in Altri
+    ' added by the dialog (CreaNuovoComputo) with their own measures.
+    Private Shared Function Lavoro(ParamArray Altri() As String) As String
+        Dim T As String = Path.Combine(Path.GetTempPath(), "cw24doc_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(T)
+        CompWord24.IngObneNix = T & "/IOB/"
+        CompWord24.FileTemp = CompWord24.IngObneNix & "Temp\FileTemp"
+        Directory.CreateDirectory(CompWord24.IngObneNix & "Temp")
+        Dim GA As New CompWord24.frmGestioneApertura
+        GA.lbCartella.Text = T
+        GA.txtLavoro.Text = "Scuola"
+        Try
+            Chiama(GA, "btnCrea_Click", Nothing, EventArgs.Empty)
+        Catch ex As TargetInvocationException
+            ' What follows the creation (the folder list of the dialog) is not this test's concern.
+        End Try
+        Dim C As String = Path.Combine(T, "Scuola_cwd24")
+        Dim Lista As New List(Of String)
+        For Each A In Articoli
+            Lista.Add("Prova Edile 2024¶" & A(0) & "¶")
+            Lista.Add(vbTab & vbTab & A(1) & vbTab & vbTab & vbTab & A(2) & New String(CChar(vbTab), 8) & A(3) & vbTab & A(3) & New String(CChar(vbTab), 4) & "20.00" & vbTab & vbTab & "2.00")
+        Next
+        File.WriteAllText(Path.Combine(C, "ArticoliLavoro"), String.Join(vbCrLf, Lista) & vbCrLf)
+        ScriveComputo(C, "Progetto01", {({"0", "Scavo", "", "12.00", "5.00", "1.00", "60.00"}),
+                                        ({"1", "Plinti", "4", "1.50", "1.50", "0.80", "7.20"}),
+                                        ({"2", "Armature", "", "", "", "850", "850.00"})})
+        Dim Prg() As String = File.ReadAllLines(Path.Combine(C, "Progetto01_Prg"))
+        Prg(4) = "2910.06¶2910.06" & Prg(4).Substring(1)
+        File.WriteAllLines(Path.Combine(C, "Progetto01_Prg"), Prg)
+        CompWord24.CartellaCorrente = C
+        CompWord24.ProgUfficiale = "Progetto01"
+        CompWord24.DatiGeneraliLegge()
+        For Each N In Altri
+            CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
+            GA = New CompWord24.frmGestioneApertura
+            GA.GetType.GetField("NuovoComputo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(GA, C & "\" & N)
+            Try
+                Chiama(GA, "CreaNuovoComputo", "")
+            Catch ex As TargetInvocationException
+                ' Only the files matter here, not the dialog's list.
+            End Try
+            If N.StartsWith("V") Then
+                ScriveComputo(C, N, {({"0", "Scavo", "", "14.00", "5.00", "1.00", "70.00"}),
+                                     ({"1", "Plinti", "4", "1.50", "1.50", "0.80", "7.20"}),
+                                     ({"2", "Armature", "", "", "", "850", "850.00"}),
+                                     ({"3", "Tramezzo", "", "4.00", "0.20", "3.00", "2.40"})})
+            Else
+                ScriveComputo(C, N, {({"0", "Scavo", "", "12.00", "5.00", "1.00", "60.00"}),
+                                     ({"1", "Plinti nord", "2", "1.50", "1.50", "0.80", "3.60"}),
+                                     ({"2", "Armature nord", "", "", "", "400", "400.00"})})
+            End If
+        Next
+        Return C
+    End Function
+
+    ' Opens a computo in the worksheet as the opening dialog does.
+    Private Shared Function Apre(C As String, Computo As String) As CompWord24.frmFoglioLavoro
+        CompWord24.Cliente = C & "\" & Computo
+        CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
+        Dim FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
+        Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+        Return FL
+    End Function
+
+    ' PRINT: message boxes are answered, and frmOpzioniStampe "come file DEFINITIVO" (Stampe(1)),
+    ' which copies IOB\Temp\FileTemp.Doc to its AttiDefinitivi name and hands it to the word
+    ' processor. Aperti keeps the names of the documents made so far (one timer for the class).
+    Private Shared Aperti As New List(Of String)
+    Private Shared Risponde As Timer
+
+    Public Sub New()
+        If Risponde IsNot Nothing Then Exit Sub
+        Risponde = New Timer With {.Interval = 100}
+        AddHandler Risponde.Tick, Sub()
+                                      For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+                                          If F.GetType.Name = "MessageBoxForm" Then F.DialogResult = DialogResult.Yes : Exit Sub
+                                          If TypeOf F Is CompWord24.frmOpzioniStampe AndAlso F.Visible Then
+                                              Aperti.Add(CStr(F.GetType.GetField("Cl", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)).Replace("\", "/"))
+                                              Try
+                                                  Chiama(F, "Stampe", 1S)
+                                              Catch ex As TargetInvocationException When TypeOf ex.InnerException Is DllNotFoundException
+                                                  ' Without the shell stand-in the file is copied all the same.
+                                              End Try
+                                              F.Dispose()
+                                              Exit Sub
+                                          End If
+                                      Next
+                                  End Sub
+        Risponde.Start()
+    End Sub
+
+    ' The document, read as the code page its RTF header declares.
+    Private Function Documento(C As String, Nome As String) As String
+        Dim F As String = C & "/AttiDefinitivi/" & Nome
+        Assert.Contains(F, Aperti)
+        Dim Testo As String = File.ReadAllText(F, System.Text.Encoding.GetEncoding(1252))
+        Assert.StartsWith("{\rtf1\ansi\ansicpg1252", Testo)
+        Return Testo
+    End Function
+
+    Private Shared Function Etichetta(T As String) As Label
+        Return New Label With {.Text = T}
+    End Function
+
+    ' Job 30 and PRINT: "S T A M P A" of frmStampaDocumenti writes the computo with each article's
+    ' quantity, price and amount, in code page 1252 ("Quantità", "€").
+    <Fact>
+    Public Sub StampaComputo_ArticoliImportiETotale()
+        Dim C As String = Lavoro()
+        Apre(C, "Progetto01")
+        CompWord24.My.MyProject.Forms.frmStampaDocumenti.StampaDocumenti("computo")
+        Dim Testo As String = Documento(C, "Progetto01.Rtf")
+        For Each Importo In {"60.00", "411,00", "152,30", "1.096,56", "1.402,50", "TOTALE COMPUTO", "2.910,06", "Quantità", "€"}
+            Assert.Contains(Importo, Testo)
+        Next
+        CompWord24.My.MyProject.Forms.frmStampaDocumenti.Dispose()
+        CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
+    End Sub
+
+    ' Job 30: the dates of the verbali are saved to DatiGenerali, and "Consegna" prints the
+    ' verbale with the start date, the contract days and the completion date they give.
+    <Fact>
+    Public Sub VerbaleDiConsegna_DateSalvateEStampate()
+        Dim C As String = Lavoro()
+        Apre(C, "Progetto01")
+        Dim V = CompWord24.My.MyProject.Forms.frmVerbali
+        V.Show()
+        V.GrConsegna(2, 0).Value = "01/03/2025"
+        V.GrConsegna(2, 1).Value = "03/03/2025"
+        V.GrGiorni(1, 1).Value = "120"
+        Chiama(V, "UltimazioneLavori")
+        V.SalvaAnnulla("salva")
+        Assert.Contains("01/03/2025¥03/03/2025", File.ReadAllText(C & "/DatiGenerali"))
+        Chiama(V, "btnStampa_Click", V.btnStampaCo, EventArgs.Empty)
+        Dim Testo As String = Documento(C, "Progetto01_Consegna.Rtf")
+        For Each Dato In {"PROCESSO VERBALE DI CONSEGNA DEI LAVORI", "03/03/2025", "120", "30/06/2025"}
+            Assert.Contains(Dato, Testo)
+        Next
+        V.Dispose()
+        CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
+    End Sub
+
+    ' Job 27: the default quadro starts with its "Lavori in economia" row (the first line of a _Qdr
+    ' is the available amount); B sums its sub-items into their sub-chapter and A + B is the total.
+    ' SALVA writes <computo>_Qdr, STAMPA the quadro with the amounts.
+    <Fact>
+    Public Sub QuadroEconomico_SommeSalvaEStampa()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        FL.chRibasso_Click(FL.chIncrementi, Nothing)
+        Dim Q = CompWord24.My.MyProject.Forms.frmQuadroEconomico
+        Q.Show()
+        Dim G As DataGridView = Q.FGrid1
+        Dim Rigo = Function(T As String) G.Rows.Cast(Of DataGridViewRow).First(Function(r) (CStr(r.Cells(4).Value) & "").Trim = T).Index
+        Assert.True(Rigo("Lavori in economia previsti in progetto ed esclusi dall'applato") > 0)
+        G(7, Rigo("Indagini geologiche")).Value = "1.000,00"
+        G(7, Rigo("Rilievi")).Value = "500,00"
+        G(8, Rigo("Per Imprevisti")).Value = "200,00"
+        Chiama(Q, "CalcolaRighi", 0S)
+        Assert.Equal("1.500,00", G(8, Rigo("Indagini")).Value)
+        Assert.Equal("1.700,00", G(9, Rigo("SOMME A DISPOSIZIONE DELL'AMMINISTRAZIONE:")).Value)
+        Assert.Equal("4.610,06", Q.lbTotale.Text)
+        Chiama(Q, "SalvaQuadro")
+        Assert.Contains("Indagini geologiche", File.ReadAllText(C & "/Progetto01_Qdr"))
+        Chiama(Q, "ImportoBaseAsta")
+        Chiama(Q, "AnteprimaDiStampa")
+        Dim Testo As String = Documento(C, "Progetto01_QuadroEconomico.Rtf")
+        For Each Importo In {"IMPORTO dei LAVORI di PROGETTO", "2.910,06", "1.500,00", "1.700,00", "4.610,06"}
+            Assert.Contains(Importo, Testo)
+        Next
+        Q.Dispose()
+        FL.Dispose()
+    End Sub
+
+    ' Job 26: the Elenco Prezzi "Con Importi" gives each price in figures and words, "Senza
+    ' Importi" the same list with the prices left blank.
+    <Fact>
+    Public Sub ElencoPrezzi_ConESenzaImporti()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        Dim E = CompWord24.My.MyProject.Forms.frmElencoPrezzi
+        E.Show()
+        Chiama(E, "ClicMenu", Etichetta("Con Importi"), EventArgs.Empty)
+        Dim Testo As String = Documento(C, "Progetto01_ElencoPrezzi.Rtf")
+        For Each Dato In {"E01.001", "6,85", "E02.001", "152,30", "E02.003", "1,65"}
+            Assert.Contains(Dato, Testo)
+        Next
+        File.Delete(C & "/AttiDefinitivi/Progetto01_ElencoPrezzi.Rtf")
+        Chiama(E, "ClicMenu", Etichetta("Senza Importi"), EventArgs.Empty)
+        Testo = Documento(C, "Progetto01_ElencoPrezzi.Rtf")
+        Assert.Contains("E02.001", Testo)
+        Assert.DoesNotContain("152,30", Testo)
+        E.Dispose()
+        CompWord24.My.MyProject.Forms.frmRiepilogo.Dispose()
+        FL.Dispose()
+    End Sub
+
+    ' Job 26 (variant): a variant of 3.328,00 over a contract of 2.910,06 with a new article
+    ' gets the Atto di Sottomissione with that article's price and the greater amount.
+    <Fact>
+    Public Sub AttoDiSottomissione_NuoviPrezziEMaggioreImporto()
+        Dim C As String = Lavoro("Variante01")
+        Dim FL = Apre(C, "Variante01")
+        Dim E = CompWord24.My.MyProject.Forms.frmElencoPrezzi
+        E.AttoAggiuntivo = True
+        E.Show()
+        Chiama(E, "ClicMenu", Etichetta("Atto di Sottomissione"), EventArgs.Empty)
+        Dim Testo As String = Documento(C, "Variante01_AttoAggiuntivo.Rtf")
+        For Each Dato In {"ATTO DI SOTTOMISSIONE", "E01.003", "145,60", "2.910,06", "3.328,00", "417,94"}
+            Assert.Contains(Dato, Testo)
+        Next
+        Assert.DoesNotContain("152,30", Testo)
+        E.Dispose()
+        CompWord24.My.MyProject.Forms.frmRiepilogo.Dispose()
+        FL.Dispose()
+    End Sub
+
+    ' Job 31: the documents of SAL 1 (60 Mc of scavo, 3,60 Mc of calcestruzzo, 400 Kg of acciaio:
+    ' 1.619,28 of a 2.910,06 contract), each under its AttiDefinitivi name.
+    <Fact>
+    Public Sub DocumentiSal_LibrettoStatoRegistroSommario()
+        Dim C As String = Lavoro("Sal_01")
+        Apre(C, "Sal_01")
+        ' As the worksheet's "DOCUMENTI CONTABILI" does before showing frmStampaDocumenti.
+        CompWord24.My.MyProject.Forms.frmQuantitàSal.ScriveQuantitàSal(0)
+        Dim S = CompWord24.My.MyProject.Forms.frmStampaDocumenti
+        For Each D In {({"libretto", "Libretto01.Rtf", "LIBRETTO DELLE MISURE", "3.60", "400.00"}),
+                       ({"sal", "SAL01.Rtf", "STATO AVANZAMENTO LAVORI n", "548,28", "1.619,28"}),
+                       ({"registro", "Registro01.Rtf", "Registro di Contabilit", "548,28", "1.619,28"}),
+                       ({"sommario", "Sommario01.Rtf", "SOMMARIO", "548,28", "1.619,28"})}
+            S.StampaDocumenti(D(0))
+            Dim Testo As String = Documento(C, D(1))
+            For Each Dato In D.Skip(2)
+                Assert.Contains(Dato, Testo)
+            Next
+        Next
+        S.Dispose()
+        CompWord24.My.MyProject.Forms.frmQuantitàSal.Dispose()
+        CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
+    End Sub
+
+    ' Job 31: the certificate of payment of SAL 1: 1.619,28 less the 0,5% for accidents (8,10)
+    ' leaves 1.611,18, rounded to 1.611,00; STAMPA prints it.
+    <Fact>
+    Public Sub CertificatoDiPagamento_RitenuteEStampa()
+        Dim C As String = Lavoro("Sal_01")
+        Apre(C, "Sal_01")
+        Dim K = CompWord24.My.MyProject.Forms.frmCertificato
+        K.Show()
+        Assert.Equal("1.619,28", K.lbTotaleLordo.Text)
+        Assert.Equal("8,10", K.lbInfortuni.Text)
+        Assert.Equal("1.611,18", K.txtDaPagare.Text)
+        Assert.Equal("1.611,00", K.txtTonda.Text)
+        Chiama(K, "ClicMenu", Etichetta("S T A M P A"), EventArgs.Empty)
+        Dim Testo As String = Documento(C, "Certificato01.Rtf")
+        For Each Importo In {"CERTIFICATO n", "1.619,28", "8,10", "1.611,18", "1.611,00"}
+            Assert.Contains(Importo, Testo)
+        Next
+        K.Dispose()
+        CompWord24.My.MyProject.Forms.frmStampaDocumenti.Dispose()
+        CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
+    End Sub
+
+    ' Job 32: the quantities of SAL 1 against the project (450 Kg of acciaio still to account)
+    ' printed by frmQuantitàSal, and the amounts of the SALs with a 10% ribasso on 1.619,28.
+    <Fact>
+    Public Sub QuantitaEImportiSal_RestiERibasso()
+        Dim C As String = Lavoro("Sal_01")
+        Apre(C, "Sal_01")
+        Dim Q = CompWord24.My.MyProject.Forms.frmQuantitàSal
+        Dim Eccedenti As Short = 0
+        Q.ScriveQuantitàSal(Eccedenti)
+        Assert.Equal(0S, Eccedenti)
+        Chiama(Q, "StampaResoconto")
+        Dim Testo As String = Documento(C, "Sal_01_TabellaRiassuntiva.Rtf")
+        For Each Dato In {"E02.003", "850.00", "400.00", "450.00", "3.60"}
+            Assert.Contains(Dato, Testo)
+        Next
+        Q.Dispose()
+        CompWord24.prcRibasso = -10
+        Try
+            Dim R As New CompWord24.frmReportSal
+            R.CaricaDatiSal()
+            Assert.Equal({"01", "1.619,28", "161,93", "1.457,35"}, {R.FGrid1(0, 0).Value, R.FGrid1(1, 0).Value, R.FGrid1(4, 0).Value, R.FGrid1(5, 0).Value})
+            R.Dispose()
+        Finally
+            CompWord24.prcRibasso = 0
+        End Try
+        CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
+    End Sub
+
+    ' Job 28: with one option ticked under each numbered article, SALVA writes <computo>_Cap and
+    ' "STAMPA Capitolato" writes the Capitolato with the chosen clauses (the parts come from the
+    ' download server when the program's Capitolato folder is missing, as the worksheet does).
+    <Fact>
+    Public Sub Capitolato_SalvaEStampa()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        If Not Directory.Exists(Application.StartupPath & "/Capitolato") Then
+            ' The test host does not read the program's config: the download server is the program's.
+            Dim X = System.Xml.Linq.XDocument.Load(GetType(CompWord24.FormAvvio).Assembly.Location & ".config")
+            For Each S In X.Descendants("setting").Where(Function(e) e.Attribute("name").Value.EndsWith("FTP"))
+                CompWord24.My.MySettings.Default(S.Attribute("name").Value) = S.Element("value").Value
+            Next
+            CompWord24.My.MyProject.Forms.frmPrezzari.CaricaPrezzario("#Capitolato", False)
+        End If
+        FL.chRibasso_Click(FL.chIncrementi, Nothing)
+        Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
+        K.Show()
+        Dim G As DataGridView = K.FGrid1
+        For R As Integer = 0 To G.RowCount - 2
+            If Val(CStr(G(1, R).Value)) > 0 Then G(1, R + 1).Value = "X"
+        Next
+        K.SalvaAnnulla("salva")
+        Assert.Contains("X" & vbTab & "contratto stipulato a misura", File.ReadAllText(C & "/Progetto01_Cap"))
+        K.ClicMenu(Etichetta("STAMPA Capitolato"), EventArgs.Empty)
+        Dim Testo As String = Documento(C, "Capitolato.Rtf")
+        Assert.Contains("Modalit\'e0 di stipulazione del contratto", Testo)
+        Assert.Contains("a misura", Testo)
+        K.Dispose()
+        FL.Dispose()
+    End Sub
+
+End Class
