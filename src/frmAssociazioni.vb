@@ -717,6 +717,7 @@ ProxElemento:
     GrGruppi.RowCount = 0
     Txt = LeggeScriveFile(T, "", "R", False, Nothing)
     frmGestioneGruppi.CaricaRaggruppamenti("", Txt)
+    FGrid1.RowCount = 0 : FGrid2.RowCount = 0
     CaricaArticoli(-1)
   End Sub
 

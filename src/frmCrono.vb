@@ -48,12 +48,13 @@ Public Class frmCrono
 
         If FGrid1.RowCount = 0 Then CaricaRaggruppamento()
 
-        ' As in frmGestioneCapitolato, frmAssociazioni is hosted and closed at once: loading it
-        ' works the group amounts out again from the computo's current articles.
+        ' As in frmGestioneCapitolato, frmAssociazioni is hosted and dropped at once: loading it
+        ' works the group amounts out again from the computo's current articles. Mono ignores
+        ' Close on a hosted form while a modal form (the worksheet) is active, so it is disposed.
         Comp = "_Crn"
         CreaOggetto(My.Forms.frmAssociazioni, Me, FMenu.Width, 0, Me.Width - FMenu.Width, Me.Height, 0, "R", 1, 0)
         DaRaggruppamenti(My.Forms.frmGestioneGruppi.FGrid1)
-        My.Forms.frmAssociazioni.Close()
+        My.Forms.frmAssociazioni.Dispose()
         Comp = "computo"
 
         CenterToScreen()

@@ -611,6 +611,7 @@ Public Class frmVerbali
                 Exit Sub
             End If
         End If
+        DataUltimazione = lbDataUltimazione.Text
 
         FMenu.lbSalva.Enabled = True
         FMenu.lbAnnulla.Enabled = True
