@@ -444,10 +444,11 @@ Partial Class frmFoglioLavoro
             Prz += 1
             Exit Sub
         End If
-        If Prz = 0 Then
+        ' A chapter with no prices yet (ControlloIncolla has set Prz to its first) takes the same way.
+        If Prz = 0 Or FGrid1.RowCount = 0 Then
             'Possibile solo se chiamata da Prossima Quantità. Aggiunge il 1. Pr. del nuovo Sottocapiotolo:
             If FGrid1.RowCount = 0 Then
-                RPR = NumPrezSub(SubCor) + 1
+                RPR = NumPrezSub(SubCor) + 1 : Prz = 0
                 GoTo 1
             ElseIf FGrid1.RowCount > 0 Then
                 SelezionaArticolo(0, False, False, True, False)

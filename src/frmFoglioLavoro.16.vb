@@ -238,11 +238,12 @@ Partial Public Class frmFoglioLavoro
                 If m1.ToString.ToLower.Contains("corp") Then m1 = "Acorpo"
                 P(6) = m1
                 P(3) = .Item(1, 4).Value : CompattaLire(P(3)) : P(2) = Articolo : P(16) = ""
-                Dim M3 As Object = FGrid1.CurrentCell.RowIndex
+                ' With no current article (Prz = 0) the new one is the chapter's first: list row 0.
+                Dim M3 As Object = If(FGrid1.CurrentCell Is Nothing, -1, FGrid1.CurrentCell.RowIndex)
                 If Nuovo Then
                     Call InserimentoDiretto(P)
                     Call GrigliaArticoli()
-                    If Prz = r + 1 Then M3 += 1
+                    If Prz = r + 1 Or M3 < 0 Then M3 += 1
                 Else
                     'Eliminare il denominatore
                     If m = "Acorpo" And m <> P(6) Then lstQ(SubCor).Item(0, RigoCorrente + 1).Value = ""
@@ -260,7 +261,7 @@ Partial Public Class frmFoglioLavoro
                     End If
                     GrRiepiloghi.Item(6, Prz).Value = P(6)
                     GrRiepiloghi.Item(3, Prz).Value = P(3)
-                    Call AggiornaComputo(False, True)
+                    Call AggiornaComputo(False, True) : AggiornaPrimirighi()
                 End If
                 FMenu.lbSalva.Enabled = True : FMenu.lbAnnulla.Enabled = True
                 FGrid1.CurrentCell = FGrid1.Item(3, M3)

@@ -12,7 +12,7 @@ Partial Public Class frmFoglioLavoro
         Dim Rigo As String
 
         GrBloccoRighi.RowCount = 0 : GrBloccoArticoli.RowCount = 0
-        NomeFile = IngObneNix & "temp\Blocco_Cwd"
+        NomeFile = IngObneNix & "Temp\Blocco_Cwd"
         Testi = LeggeScriveFile(NomeFile, "", "R", True, Nothing)
         grbl = GrBloccoRighi
         I = 0 : strCerca = "" : strSost = ""

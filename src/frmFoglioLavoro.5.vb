@@ -263,7 +263,7 @@ Partial Public Class frmFoglioLavoro
 
         Dim Intest As String = ""
         Dim ss As Int16 = FreeFile()
-        Dim Pth As String = IngObneNix & "temp\Blocco_Cwd"
+        Dim Pth As String = IngObneNix & "Temp\Blocco_Cwd"
 
         If C = -1 Then
             If Dir(Pth) = "" Then Exit Sub

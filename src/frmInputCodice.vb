@@ -237,7 +237,7 @@ Public Class frmInputCodice
                 If e2.KeyChar = " " Then
                     ' Space moves to the next cell, wrapping to column 0.
                     c += 1 : If c = FGrid1.ColumnCount Then c = 0
-                    Call GestioneCelle(c, r)
+                    FEdit.CellaGrigliaAttiva(c, r)
                 End If
                 Exit Sub
             End If

@@ -10,6 +10,12 @@ Public Class CronoTests
     Private ReadOnly Tot As Double = CompWord24.TotalGen(0)
     Private ReadOnly Incrementi As String = CompWord24.dIncrementi
 
+    ' An exception in a timer of the test's GUI stays in the test host: without a handler, Mono's
+    ' Application.Exit closes the opening dialog, whose End ends the test host.
+    Shared Sub New()
+        AddHandler Application.ThreadException, Sub(o, e) System.Diagnostics.Debug.WriteLine(e.Exception)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         CompWord24.IngObneNix = Salvati(0) : CompWord24.CartellaCorrente = Salvati(1) : CompWord24.Cliente = Salvati(2) : CompWord24.Comp = Salvati(3)
         CompWord24.TotalGen(0) = Tot : CompWord24.dIncrementi = Incrementi

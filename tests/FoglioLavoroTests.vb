@@ -168,4 +168,104 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Fills the article editor (frmEditaArticoli) that SenzaCodice opens, as a user types text,
+    ' unit and price, and presses "Salva e Chiudi"; an empty price leaves it as it was.
+    Private Shared Sub CompilaEditor(Testo As String, Unità As String, Prezzo As String)
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim G = CompWord24.My.MyProject.Forms.frmEditaArticoli.FGrid1
+                               If Testo <> "" Then G(1, 1).Value = Testo : G(1, 3).Value = Unità
+                               G(1, 4).Value = Prezzo
+                               CompWord24.My.MyProject.Forms.frmEditaArticoli.btnOK.PerformClick()
+                           End Sub
+        T.Start()
+    End Sub
+
+    ' The row of the n-th article heading in the sheet.
+    Private Shared Function Testata(n As Integer) As Integer
+        Return CompWord24.Module1.lstQ(1).Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(0).Value).Contains("œ")).ElementAt(n - 1).Index
+    End Function
+
+    ' Job 17: F2 in a new (empty) computo adds article 1 "SenzaCodice" (mc, 12,50); 2 x 3 x 4 = 24
+    ' gives 300,00. EDITA on its heading changes the price to 15,00: 360,00 in the sheet, in _Art
+    ' and in the total of _Prg.
+    <Fact>
+    Public Sub SenzaCodice_NuovoInCapitoloVuoto_EModificaPrezzo()
+        Dim FL = ApreNuovoLavoro()
+        ' Shown, as the opening dialog shows it: SenzaCodice scrolls the sheet to its end.
+        FL.Show()
+        CompilaEditor("Scavo a mano", "mc", "12,50")
+        Chiama(FL, "SenzaCodice", True)
+        Assert.Equal({"1", "SenzaCodice", "mc", "12,50"}, {FL.FGrid1(2, 0).Value, FL.FGrid1(3, 0).Value, FL.FGrid1(5, 0).Value, FL.FGrid1(6, 0).Value})
+        Misura(FL, Testata(1) + 1, 3, "2") : Misura(FL, Testata(1) + 1, 4, "3") : Misura(FL, Testata(1) + 1, 5, "4")
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("300,00", FL.ssTotLordo.Text)
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Testata(1) - FL.PrimoRigo) * 16), -1S, Nothing)
+        CompilaEditor("", "", "15,00")
+        Chiama(FL, "lbEditSC_Click", FL.lbEditSC, EventArgs.Empty)
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("360,00", FL.ssTotLordo.Text)
+        FL.SalvaComputo(1, "")
+        Assert.EndsWith(vbTab & "24.00" & vbTab & "360.00" & vbTab & "Scavo a mano" & vbTab & "15.00" & vbTab & "mc" & vbTab & vbTab, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Art"))(0))
+        Assert.Equal("360.00", File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Prg"))(4).Split("¶"c)(0))
+        FL.Dispose()
+    End Sub
+
+    ' Selects the whole of article n ("Tutto", bt_SelArticolo) as a click on its heading does.
+    Private Shared Sub SelezionaArticolo(FL As CompWord24.frmFoglioLavoro, n As Integer)
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Testata(n) - FL.PrimoRigo) * 16), -1S, Nothing)
+        Chiama(FL, "bt_SelTutto_Click", FL.bt_SelArticolo, EventArgs.Empty)
+    End Sub
+
+    ' Job 18: a selected article (750,00 of 783,00) deleted with Del (bt_Elimina, confirmed)
+    ' leaves article 2, renumbered 1, and its 33,00.
+    <Fact>
+    Public Sub Blocco_EliminaArticoloSelezionato()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("783,00", FL.ssTotLordo.Text)
+        SelezionaArticolo(FL, 1)
+        Assert.True(CompWord24.Module1.ModSel)
+        Dim Sì As New Timer With {.Interval = 300}
+        AddHandler Sì.Tick, Sub(o, e)
+                                Sì.Stop()
+                                SendKeys.Send("{ENTER}")
+                            End Sub
+        Sì.Start()
+        Chiama(FL, "bt_Taglia_Click", FL.bt_Elimina, EventArgs.Empty)
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("33,00", FL.ssTotLordo.Text)
+        Assert.Equal({"1"}, FL.FGrid1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray)
+        Assert.Equal("A.002", CStr(CompWord24.Module1.GrRiepiloghi(2, 1).Value))
+        FL.Dispose()
+    End Sub
+
+    ' Job 18, the block: "Copia" writes IOB\Temp\Blocco_Cwd, the article's summary row (its
+    ' computo in field 13) then its rows with an empty first field; "Incolla il Blocco
+    ' Memorizzato" on the last row reads it back as article 3, the same 75 x 10,00.
+    <Fact>
+    Public Sub Blocco_CopiaScriveBloccoCwdEIncollaLoRilegge()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        SelezionaArticolo(FL, 1)
+        Chiama(FL, "bt_Copia_Click", FL.bt_Copia, EventArgs.Empty)
+        Dim B() As String = File.ReadAllLines(CompWord24.IngObneNix & "Temp/Blocco_Cwd")
+        Assert.Equal(2, B.Length)
+        Dim Art() As String = B(0).Split(vbTab)
+        Assert.Equal({"A.001", "10.00", "Mc"}, {Art(2), Art(3), Art(6)})
+        Assert.Equal(CompWord24.Cliente, Art(13))
+        Dim Rigo() As String = B(1).Split(vbTab)
+        Assert.Equal({"", "", ChrW(15), "Mc", "75.00"}, {Rigo(0), Rigo(1), Rigo(2), Rigo(6), Rigo(8)})
+        Dim G As DataGridView = CompWord24.Module1.lstQ(1)
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((G.RowCount - 1 - FL.PrimoRigo) * 16), -1S, Nothing)
+        Chiama(FL, "bt_Incolla_Click", FL.bt_Incolla, EventArgs.Empty)
+        Assert.Equal({"1", "2", "3"}, FL.FGrid1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray)
+        Assert.Equal("75.00", G(7, Testata(3) + 1).Value)
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("1.533,00", FL.ssTotLordo.Text)
+        FL.Dispose()
+    End Sub
+
 End Class
