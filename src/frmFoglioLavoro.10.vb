@@ -401,8 +401,10 @@ Partial Public Class frmFoglioLavoro
 
                         If ArtInseriti = 0 Then
                             ClicSuRigo(VLinea(0) + 1, (lstQ(SubCor).RowCount - 2) * hCar, -1, Nothing)
-                            If VC = 0 Then Prz = NumPrezSub(SubCor) + 1
-                            InserimentoDiretto(Dati, True, True)
+                            ' Prz is still the chapter's last price here, so ControlloIncolla can move the
+                            ' cursor and ProssimoArticolo gives the next number. In an empty chapter
+                            ' ControlloIncolla sets Prz itself.
+                            InserimentoDiretto(Dati, True, FGrid1.RowCount = 0)
                             FGrid1.CurrentCell = FGrid1(3, FGrid1.RowCount - 1)
 
                             .Item(0, j).Value = Prz.ToString

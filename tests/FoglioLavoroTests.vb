@@ -114,6 +114,29 @@ Public Class FoglioLavoroTests
         Return FL
     End Function
 
+    ' Job 15, a second visit: an article dropped after the two already in the chapter is appended
+    ' as number 3, after them in the sheet.
+    <Fact>
+    Public Sub InserisciArticoli_SecondaVoltaInCapitoloConArticoli_Numero3()
+        Dim FL = ConDueArticoli()
+        Dim Chiudi As New Timer With {.Interval = 300}
+        AddHandler Chiudi.Tick, Sub(o, e)
+                                    Chiudi.Stop()
+                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
+                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.003", "Prova¥?¥2,00¥/ Kg --> Mano d'Opera= 10.00% • Sicurezza= 1.00%¥Terzo articolo¥Terzo")
+                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
+                                End Sub
+        Chiudi.Start()
+        ' The list "Prova" is not in the archive: with no Indice the dialog opens without asking for it.
+        CompWord24.Indice = ""
+        Chiama(FL, "InserisciArticoli")
+        FL.SalvaComputo(1, "")
+        Dim Righi() As String = File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01"))
+        Assert.Equal({"1", "2", "3"}, Righi.Where(Function(r) r.Contains("œ")).Select(Function(r) r.Split(" "c)(0)).ToArray)
+        Assert.StartsWith("3" & vbTab & "Prova¶A.003¶", File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Art"))(2))
+        FL.Dispose()
+    End Sub
+
     ' A value typed in a measure cell, as lbDelegato_TextChanged stores it: the cell, the row's
     ' quantity (QuantitàRigo) and the amount of the row's article (ModificaQuantità).
     Private Shared Sub Misura(FL As CompWord24.frmFoglioLavoro, Rigo As Integer, Col As Integer, Valore As String)
@@ -267,5 +290,6 @@ Public Class FoglioLavoroTests
         Assert.Equal("1.533,00", FL.ssTotLordo.Text)
         FL.Dispose()
     End Sub
+
 
 End Class
