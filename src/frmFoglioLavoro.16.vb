@@ -208,8 +208,8 @@ Partial Public Class frmFoglioLavoro
             btnImportoExtra.Text = "Importo Extra = " & ImportoExtra
         End If
         ' Gross total is the previous SAL totals plus the general total plus the extra: 1000 +
-        ' 5000 + "-0.25" gives 5999.75. Val reads only a period as decimal separator.
-        ssTotLordo.Text = Formatta(TotSalPrecedenti(0) + TotalGen(0) + Val(ImportoExtra), "", "0,00")
+        ' 5000 + "-0,25" gives 5999.75.
+        ssTotLordo.Text = Formatta(TotSalPrecedenti(0) + TotalGen(0) + Val(CompattaMoneta(ImportoExtra)), "", "0,00")
     End Sub
 
     ''' <summary>

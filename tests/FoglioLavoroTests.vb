@@ -291,5 +291,30 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 20: "Importo Extra" 12,34 typed in frmInputGenerico reaches ImportoExtra, the button and
+    ' the gross total (783,00 + 12,34), and the totals worked again keep it.
+    <Fact>
+    Public Sub ImportoExtra_SiAggiungeAlTotaleLordo()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        Chiama(FL, "ReportImportiComputo")
+        Dim T As New Timer With {.Interval = 500}, N As Integer
+        AddHandler T.Tick, Sub(o, e)
+                               N += 1
+                               If N = 1 Then SendKeys.Send("{END}{BS 4}12,34{ENTER}") Else T.Stop() : CompWord24.My.MyProject.Forms.frmInputGenerico.btnOK.PerformClick()
+                           End Sub
+        T.Start()
+        Try
+            Chiama(FL, "btnImportoExtra_Click", FL.btnImportoExtra, EventArgs.Empty)
+            Assert.Equal("12,34", CompWord24.Module1.ImportoExtra)
+            Assert.Equal("Importo Extra = 12,34", FL.btnImportoExtra.Text)
+            Assert.Equal("795,34", FL.ssTotLordo.Text)
+            Chiama(FL, "ReportImportiComputo")
+            Assert.Equal("795,34", FL.ssTotLordo.Text)
+        Finally
+            CompWord24.Module1.ImportoExtra = ""
+        End Try
+        FL.Dispose()
+    End Sub
 
 End Class
