@@ -317,4 +317,50 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 19: "Elimina righi vuoti" (btnStringe) removes an empty measure row, keeps the one just
+    ' above a heading, and moves the next heading's sheet row (GrRiepiloghi col. 5, FGrid1 col. 1) up.
+    <Fact>
+    Public Sub Stringe_TogliRighiVuotiEAggiornaLaTestata()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        Dim G As DataGridView = CompWord24.Module1.lstQ(1)
+        G.Rows.Insert(Testata(1) + 2, {"", ChrW(15)}) : G.Rows.Insert(Testata(1) + 2, {"", ChrW(15)})
+        ' As the sheet keeps it when rows are added.
+        CompWord24.Module1.GrRiepiloghi(5, 2).Value = Testata(2).ToString : FL.FGrid1(1, 1).Value = Testata(2).ToString
+        Dim Righi As Integer = G.RowCount
+        Chiama(FL, "btnStringe_Click", FL.btnStringe, EventArgs.Empty)
+        ' Of the two, the one just above article 2 stays.
+        Assert.Equal(Righi - 1, G.RowCount)
+        Assert.Equal({Testata(2).ToString, Testata(2).ToString}, {CStr(CompWord24.Module1.GrRiepiloghi(5, 2).Value), CStr(FL.FGrid1(1, 1).Value)})
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("783,00", FL.ssTotLordo.Text)
+        FL.Dispose()
+    End Sub
+
+    ' Job 22: a chapter added with "Nuovo" in frmCapitoli and saved goes before the first one in
+    ' the worksheet's list and in the computo (chapter lines hold "þ"), and the computo reopens
+    ' with both.
+    <Fact>
+    Public Sub Capitoli_NuovoCapitoloSalvatoNelComputoENellaRiapertura()
+        Dim FL = ApreNuovoLavoro()
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                               FC.ClicMenu(New Label With {.Text = "Nuovo"}, EventArgs.Empty)
+                               FC.FGrid1(10, FC.FGrid1.CurrentCell.RowIndex).Value = Space(8) & "Scavi"
+                               FC.ClicMenu(New Label With {.Text = "Salva"}, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        Assert.Equal(2, FL.GrCapitoli.RowCount)
+        FL.SalvaComputo(1, "")
+        Assert.Equal({"Scavi", ""}, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Where(Function(r) r.Contains("þ")).Select(Function(r) r.Split("þ"c)(0).Split("/"c)(2)).ToArray)
+        FL.Dispose()
+        FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
+        Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+        Assert.Equal(2, FL.GrCapitoli.RowCount)
+        FL.Dispose()
+    End Sub
+
 End Class
