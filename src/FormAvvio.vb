@@ -318,11 +318,12 @@ Public Class FormAvvio
             End If
             ' Field 4 holds the total and field 5 the lump-sum part, so column 4 shows their
             ' difference. A total of 1000.00 with a lump sum of 250.00 gives 750 and 250. For a
-            ' SAL, "-1.00" in field 5 counts as zero and leaves column 5 blank.
+            ' SAL, "-1.00" or an empty field 5 (no lump-sum line) counts as zero and leaves column
+            ' 5 blank.
             FGrid1.Item(4, RigaIns).Value = Formatta(Val(Appo2) - Val(Appo), "", "")
             FGrid1.Item(5, RigaIns).Value = Formatta(Val(Appo), "", "")
             If L1.StartsWith("S") Then
-                If Sp3(5) = "-1.00" Then
+                If Sp3(5) = "-1.00" Or Sp3(5) = "" Then
                     FGrid1.Item(5, RigaIns).Value = ""
                 Else
                     If Val(Appo) = 0 Then FGrid1.Item(5, RigaIns).Value = "0,00"

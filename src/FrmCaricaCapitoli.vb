@@ -201,16 +201,16 @@ Public Class FrmCaricaCapitoli
 
     Private Sub lbIndirizzo_TextChanged(sender As Object, e As System.EventArgs) Handles lbIndirizzo.TextChanged
         Dim Path1 As String 'Indirizzo alla cartella di gestione
-        Path1 = lbIndirizzo.Text.ToLower
+        Path1 = lbIndirizzo.Text
         ' The list is emptied on every change of address. Paths that are not work folders leave it
         ' empty.
         FGrid1.RowCount = 0
-        If Path1.Contains("\") = False Then
+        If Path1.Contains(IO.Path.DirectorySeparatorChar) = False Then
             Exit Sub
         End If
         Dim Trovati As String()
-        ' Only folders whose name ends in "_cwd" are listed.
-        If Path1.EndsWith("_cwd") = False Then
+        ' Only folders whose name ends in "_cwd" or "_cwd24" are listed.
+        If Path1.ToLower.EndsWith("_cwd") = False And Path1.ToLower.EndsWith("_cwd24") = False Then
         ElseIf IO.Directory.Exists(Path1) = False Then
             MsgBox("La Cartella selezionata" & vbCrLf & Path1 & vbCrLf & "è stata eliminata nel corso di questa sessione di lavoro")
             sender = Nothing

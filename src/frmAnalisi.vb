@@ -501,10 +501,9 @@ Public Class frmAnalisi
 
         Else
 
-            ' This relies on the text form of the parent menu. For a submenu the third
-            ' comma-separated part holds "Text:" and the folder name; for the top-level menu it is
-            ' empty.
-            vcr = mi.Parent.ToString.Split(",")
+            ' The third part holds "Text:" and the folder name for a submenu, and is empty for the
+            ' top-level menu (as in the Windows text form of the parent menu; Mono's differs).
+            vcr = {"", "", If(TypeOf mi.Parent Is MenuItem, "Text: " & CType(mi.Parent, MenuItem).Text, "")}
             ReDim Preserve vcr(2)
 
             Lb = frmEditaArchivi.lbMateriali1

@@ -36,7 +36,7 @@ Public Class frmCertificato
             ' The discount is taken on the amount net of safety and labour. Example: 100.000 with
             ' safety 5.000, labour 15.000 and prcRibasso -10 gives -8.000 and a contract of
             ' 92.000. A negative prcRibasso is a discount and a positive one an increase.
-            Importi(1) = ((Imp - Sic - Mdo) * prcRibasso / 100).ToString
+            Importi(1) = ((Imp - Sic - Mdo) * prcRibasso / 100).ToString(nfi)
             Importi(2) = Formatta(Imp + Val(Importi(1)))
             If PrimiRighi(6).StartsWith("V") Then FGrid0.Columns(1).HeaderText = "Importo Variante"
         Else

@@ -89,7 +89,7 @@ Partial Class frmEditaArchivi
         Me.FGrid2.RowHeadersDefaultCellStyle = DataGridViewCellStyle20
         Me.FGrid2.RowHeadersVisible = False
         Me.FGrid2.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.FGrid2.RowTemplate.Height = 18
+        Me.FGrid2.RowTemplate.Height = 19
         Me.FGrid2.RowTemplate.ReadOnly = True
         Me.FGrid2.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.FGrid2.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
@@ -142,7 +142,7 @@ Partial Class frmEditaArchivi
         Me.FGrid1.RowHeadersDefaultCellStyle = DataGridViewCellStyle5
         Me.FGrid1.RowHeadersVisible = False
         Me.FGrid1.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.FGrid1.RowTemplate.Height = 18
+        Me.FGrid1.RowTemplate.Height = 19
         Me.FGrid1.RowTemplate.ReadOnly = True
         Me.FGrid1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.FGrid1.ShowCellToolTips = False

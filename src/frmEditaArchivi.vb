@@ -67,7 +67,7 @@ Public Class frmEditaArchivi
                              "[btn9]ANNULLA MODIFICHE", _
                              "[btn9]Stampa"}
         MieVariabili.CreaOggetto(FMenu, Me, 0, 0, X, ClientSize.Height, 0, "LTB", 1, 0)
-        FMenu.CreaListaMenu(LM, 0)
+        FMenu.CreaListaMenu(LM, 0) : FEdit.btnSalva = FMenu.lbSalva
         For Each V As Control In FMenu.Controls : AddHandler V.Click, AddressOf ClicMenu : Next
     End Sub
     Sub ClicMenu(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -88,6 +88,10 @@ Public Class frmEditaArchivi
             Dim Nome As String = Prec.Substring(Prec.IndexOf(">") + 2)
             Prec = Prec.Substring(0, Prec.IndexOf("-") - 1)
             Dim lb As New Label : lb.Name = "lbProvvisoria" : lb.Text = Nome
+            ' The typed name comes back into lb through the OK callback; StringaFormato gives the
+            ' label column its width (ImpostaGriglia fills the file-name row itself).
+            frmInputGenerico.GrigliaChiamante(New Action(Of DataGridView, Control)(Sub(G, C) C.Text = CStr(G(2, 0).Value))) = lb
+            frmInputGenerico.StringaFormato({}, {}) = {}
             frmInputGenerico.ControlloChiamante = lb : frmInputGenerico.ShowDialog()
             ' An unchanged name, ignoring case, ends the save here and frees the temporary label.
             If lb.Text.ToLower = Nome.ToLower Then lb.Dispose() : Exit Sub
@@ -97,9 +101,16 @@ Public Class frmEditaArchivi
                 ' Names are compared ignoring case, as Windows file names are.
                 If lb.Text.ToLower = IO.Path.GetFileName(lst(I)).ToLower Then
                     MsgBox("Un File con questo nome già esiste.")
-                    Exit For
+                    Exit Sub
                 End If
             Next
+            ' The archive is written as it is read: description, unit and price per line.
+            Dim NF As Short = FreeFile()
+            FileOpen(NF, S & Prec & "\" & lb.Text, OpenMode.Output)
+            For R As Short = 0 To FGrid1.RowCount - 1
+                If CStr(FGrid1(1, R).Value) <> "" Then PrintLine(NF, FGrid1(1, R).Value & vbTab & FGrid1(2, R).Value & vbTab & FGrid1(3, R).Value)
+            Next : FileClose(NF)
+            FMenu.lbSalva.Enabled = False
         End If
     End Sub
 #End Region
@@ -196,7 +207,7 @@ Public Class frmEditaArchivi
     End Sub
 #Region "SALVA ARCHIVIO"
     Private Sub SalvaArchivio()
-        Debugger.Break()
+        ClicMenu(FMenu.lbSalva, Nothing)     ' The same save as the SALVA button.
     End Sub
 #End Region
 
@@ -220,7 +231,7 @@ Public Class frmEditaArchivi
         End If
         ' Outside frmAnalisi, Dati has only indexes 0 and 1, so only columns 0 and 1 can be
         ' handled. Column 0 is always turned into 1 above.
-        If FormChiamante Is frmAnalisi Then Dati = {"", "1;10;¨200¨1¨1¨¨;1", "1;11;¨10¨1¨1¨¨ %;0", "1;0;" & "14¨!¨?¨,;0"}
+        If FormChiamante Is frmAnalisi Then Dati = {"", "1;10;¨200¨1¨1¨¨;1", "1;11;¨10¨1¨1¨¨ %;0", "1;0;" & "14¨0.0¨?¨,;0"}
         FEdit.DefDatiCella(False) = Dati(C)
         FEdit.CelleDaSaltare(New Short() {1, 1, CShort(FGrid1.ColumnCount - 1)}) = ""
 

@@ -192,7 +192,7 @@ Partial Public Class frmFoglioLavoro
         datiSub(5, SubCor) = InizBl
         datiSub(6, SubCor) = FineBl
         frmCapitoli.ShowDialog()
-        ApreSUB(True)
+        ApreSUB(True) : AggiornaPrimirighi()
         GrCapitoli_CellMouseMove(Nothing, Nothing)
     End Sub
     Private Sub picBlocco_DoubleClick(sender As Object, e As EventArgs) Handles picBlocco.DoubleClick

@@ -411,7 +411,7 @@ Partial Public Class frmFoglioLavoro
             For I = 0 To lstQ(SubCor).RowCount - 1
                 LeggeRigoGriglia(VL, lstQ(SubCor), I, 0, 0)
                 If RigoSpeciale(NoEditR.C, VL) Then Exit For
-                lstQ(0).Rows.Add(VL)
+                lstQ(0).Rows.Add(VL.Split(ChrW(9)))
             Next
             '-----------------------------------------------------
             ' ORGANIZZAZIONE DI ESPIANTO
@@ -423,7 +423,7 @@ Partial Public Class frmFoglioLavoro
                 If ID1 < ord Then ID1 = ord
                 MovimentoR(I) = Val(G(1, I).Value)
                 LeggeRigoGriglia(VL, lstQ(SubCor), ord, 0, 0)
-                lstQ(0).Rows.Add(VL)
+                lstQ(0).Rows.Add(VL.Split(ChrW(9)))
                 For J = ord + 1 To lstQ(SubCor).RowCount - 1
                     LeggeRigoGriglia(VL, lstQ(SubCor), J, 0, 0)
                     If RigoSpeciale(NoEditR.C, VL) Then Exit For
@@ -455,7 +455,7 @@ Partial Public Class frmFoglioLavoro
             Next
             ' The sort runs after every key is written, because it reorders rows and the P0
             ' indices would stop matching.
-            GrRiepiloghi.Sort(GrRiepiloghi.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
+            GrRiepiloghi.Rows.RemoveAt(0) : GrRiepiloghi.Sort(GrRiepiloghi.Columns(0), System.ComponentModel.ListSortDirection.Ascending) : GrRiepiloghi.Rows.Insert(0)
             J = ord1 + numPrez
             I = 0
             ' Title rows are renumbered in sheet order from ord1 + numPrez + 1, and after the

@@ -340,7 +340,7 @@ Partial Public Class frmFoglioLavoro
                 ' The first five characters become the new chapter number, left-aligned and
                 ' space-padded: 3 becomes "3    ".
                 Mid(Riga, 1, 5) = Qta
-                GrigliaCapitolo.Rows.Add(Riga, vbTab, ChrW(15))
+                GrigliaCapitolo.Rows.Add(Riga.Split(vbTab)(0), ChrW(15))
 
             Else
                 If RigoSpeciale(NoEditR.Q, Riga) Then QuantitàVoce_Legge(Tr, Riga, Scarto)

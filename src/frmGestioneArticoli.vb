@@ -905,6 +905,7 @@ dopo:
         If s = "" Then Exit Sub
         If s.EndsWith("_cwd24") = False Then
         Else
+            s = lbIndirizzo.Text    ' The folder as written: file names may be case-sensitive.
             If Directory.Exists(s) = False Then
                 MsgBox("La Cartella selezionata" & vbCrLf & s & vbCrLf & "è stata eliminata nel corso di questa sessione di lavoro")
                 sender = Nothing : Exit Sub
@@ -1138,7 +1139,8 @@ dopo:
     End Sub
 
     Private Sub GestioneCelle(ByVal C As Short, ByVal R As Short)
-        If FEdit.Tag = "no" Then Exit Sub
+        ' Negative codes are FormEdit's notices (-32767 once the editor is placed), not cells.
+        If FEdit.Tag = "no" Or C < 0 Then Exit Sub
         FEdit.CelleDaSaltare(New Short() {1, 1, 1}) = ""
         FEdit.DefDatiCella(False) = "0;0;¨¨¨¨¨;0;1"
         FGrid1.CurrentCell = FGrid1.Item(C, R)

@@ -142,7 +142,9 @@ Public Class frmGestioneCapitolato
         Comp = "_Gpp"
         CreaOggetto(My.Forms.frmAssociazioni, Me, FMenu.Width, 0, Me.Width - FMenu.Width, Me.Height, 0, "R", 1, 0)
         LeggeLavorazioniOmogenee()
-        My.Forms.frmAssociazioni.Close()
+        ' Mono ignores Close on a hosted form while a modal form (the worksheet) is active: the
+        ' next CreaOggetto would take this same instance, its _Gpp groups, as the _Ctg ones.
+        My.Forms.frmAssociazioni.Dispose()
 
         LavOmogenee = ""
         ' Both lists use the same FileTemp, so each is removed after reading.
@@ -156,7 +158,8 @@ Public Class frmGestioneCapitolato
         My.Forms.frmAssociazioni.SalvaRaggruppamenti(0)
         LeggeCategorieGenerali()
 
-        My.Forms.frmAssociazioni.Close()
+        My.Forms.frmAssociazioni.Dispose()
+        Comp = "computo"
         CategGenerali = ""
         If IO.File.Exists(FileTemp) Then
             LeggeScriveFile(FileTemp, CategGenerali, "R", True, Nothing)

@@ -515,9 +515,11 @@ Public Class frmVerbali
         GrGiorni.Rows.Add(New Object() {"Data Ultimazione Effettiva Lavori"})
         GrGiorni(0, 8).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
         GrGiorni(0, 8).Style.ForeColor = Color.Blue
-        ' Field 5 of the days section is shown as the effective completion date only when a SAL
-        ' exists and it is closed.
-        If NumSal > 0 And frmStampaDocumenti.chChiuso.Checked Then lbDataUltimazione.Text = vvv(5)
+        ' The effective completion date is the last field of the days section (SalvaAnnulla adds it
+        ' after the six values). The closed flags are only read on frmStampaDocumenti's first paint,
+        ' where OperazioniConsentite shows the date on the last or final SAL and clears it otherwise.
+        DataUltimazione = vvv(vvv.Length - 1)
+        If NumSal > 0 Then lbDataUltimazione.Text = DataUltimazione
         '
         GrGiorni(0, 0).Selected = False
         If GrSospensioni.RowCount > 0 Then GrSospensioni(0, 0).Selected = False
@@ -786,6 +788,7 @@ Public Class frmVerbali
                 ' otherwise it is cleared.
                 If frmStampaDocumenti.chUltimo.Checked Or frmStampaDocumenti.chFinale.Checked Then
                     a += " e l'assegnazione della DATA della Ultimazione Effettiva dei Lavori."
+                    lbDataUltimazione.Text = DataUltimazione
                     lbDataUltimazione.Enabled = True
                     lbDataUltimazione.BackColor = Color.Yellow
                 Else

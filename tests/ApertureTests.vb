@@ -267,7 +267,9 @@ Public Class ApertureTests
     End Sub
 
     ' Job 7: an old "_cwd" folder is copied as "_cwd24" and converted: general data from 0_dgl,
-    ' each computo with its _Prg, listed with the official project.
+    ' each computo with its _Prg, listed with the official project; the articles of Progetto01_Prz
+    ' (number, code, price, sheet and row, unit, quantity, texts, list, incidences) go to
+    ' ArticoliLavoro and Progetto01_Art, and the worksheet prices the converted computo with them.
     <Fact>
     Public Sub ConverteCartellaVecchia_InUnaCartella_cwd24()
         Dim V As String = Path.Combine(Base, "Vecchio_cwd")
@@ -276,9 +278,19 @@ Public Class ApertureTests
             "Rigo sopra" & Chr(1) & "Rigo sotto" & Chr(2) & "Ing. Verdi", "1,1", "Ing. Bianchi, Progettista", "Lavori alla scuola",
             "Comune di Prova", "Via Roma 1", "Prova", "Impresa Srl", "CIG 1", """a"",""b"",""c""", """365"",""20/09/2013"",""01/02/201502/02/2015""",
             """1"",""2"",""3"",""4"",""5"",""6""", "riga sei", "riga sette", """x""", "°"}) & vbCrLf)
+        ' Progetto01 holds an article of a list (E01.001) and one without code, with their measures.
+        Dim Articoli() As String = {"1".PadRight(30) & "œ" & vbTab & ChrW(15), "Scavo" & vbTab & ChrW(15) & vbTab & vbTab & "12.00" & vbTab & "5.00" & vbTab & "1.00" & vbTab & "=" & vbTab & "60.00", vbTab & ChrW(15),
+                                    "2".PadRight(30) & "œ" & vbTab & ChrW(15), "Tramezzo" & vbTab & ChrW(15) & vbTab & vbTab & "4.00" & vbTab & "0.20" & vbTab & "3.00" & vbTab & "=" & vbTab & "2.40", vbTab & ChrW(15)}
         For Each N In {"Progetto01", "Variante01"}
-            File.WriteAllText(Path.Combine(V, N), String.Join(vbCrLf, {"Mario Rossi", "01/01/2015", "", "1000-/5", "", "     ", ChrW(160) & "/" & ChrW(160) & "/þ010101" & vbTab & ChrW(15), vbTab & ChrW(15), ChrW(17)}) & vbCrLf)
+            File.WriteAllText(Path.Combine(V, N), String.Join(vbCrLf, {"Mario Rossi", "01/01/2015", "", "1000-/5", "", "     ", ChrW(160) & "/" & ChrW(160) & "/þ010101" & vbTab & ChrW(15), vbTab & ChrW(15)}.
+                              Concat(If(N = "Progetto01", Articoli, New String() {})).Concat({ChrW(17).ToString})) & vbCrLf)
         Next
+        ' Progetto01_Prz, a row per article: number, price code, code, price, sheet and row of the
+        ' article, unit, quantity, project and contract prices, ..., long and short text, list,
+        ' reference, ..., labour and safety incidences.
+        File.WriteAllLines(Path.Combine(V, "Progetto01_Prz"), {
+            String.Join(vbTab, {"1", "", "E01.001", "6.85", "1", "2", "Mc", "60.00", "", "", "", "", "", "", "Scavo di sbancamento", "Scavo", "Prova Edile 2024", "", "", "", "", "28.00", "2.50"}),
+            String.Join(vbTab, {"2", "", "", "100.00", "1", "5", "Mq", "2.40", "", "", "", "", "", "", "Tramezzo in laterizio", "Tramezzo", "", "", "", "", "", "30.00", "1.00"})})
         Dim GA = Apertura(V)
         GA.Hide()
         Risponde(DialogResult.OK)
@@ -303,7 +315,13 @@ Public Class ApertureTests
         Dim N24 As String = V & "24"
         Assert.Equal("Progetto01", File.ReadAllLines(Path.Combine(N24, "DatiGenerali"))(0))
         Assert.True(File.Exists(Path.Combine(N24, "Variante01_Prg")))
-        Assert.False(File.Exists(Path.Combine(N24, "0_dgl")))
+        Assert.False(File.Exists(Path.Combine(N24, "0_dgl")) Or File.Exists(Path.Combine(N24, "Progetto01_Prz")))
+        Dim Art() As String = File.ReadAllLines(Path.Combine(N24, "ArticoliLavoro"))
+        Assert.Equal("Prova Edile 2024¶E01.001¶", Art(0))
+        Assert.Equal(vbTab & vbTab & "6.85" & vbTab & vbTab & vbTab & "Mc" & New String(vbTab(0), 8) & "Scavo di sbancamento" & vbTab & "Scavo" & New String(vbTab(0), 4) & "28.00" & vbTab & vbTab & "2.50", Art(1))
+        Assert.Equal("1" & vbTab & "Prova Edile 2024¶E01.001¶" & vbTab & "1" & vbTab & "2" & vbTab & "60.00", File.ReadAllLines(Path.Combine(N24, "Progetto01_Art"))(0))
+        ' 60 Mc at 6,85 and 2,40 Mq at 100,00.
+        Assert.StartsWith("651.00¶", File.ReadAllLines(Path.Combine(N24, "Progetto01_Prg"))(4))
         Assert.Equal({"X", "Progetto01"}, {CStr(MF.FormAvvio.FGrid1(0, 0).Value), CStr(MF.FormAvvio.FGrid1(1, 0).Value)})
         Assert.Contains("correttamente convertita", Messaggi.Last)
         GA.Dispose()

@@ -1,6 +1,7 @@
 Imports System.Reflection
 
-' Jobs 24 (Dati GENERALI, page frmDatiProgetto) and 25 (Gestione Prezzi) from the worksheet.
+' Jobs 24 (Dati GENERALI: pages frmDatiProgetto, frmComputiRiferimento and frmSicurezza) and 25 (Gestione
+' Prezzi) from the worksheet.
 Public Class DatiPrezziTests
     Implements IDisposable
 
@@ -35,7 +36,12 @@ Public Class DatiPrezziTests
             ' The folder list shown after the creation is job 4's concern.
         End Try
         CompWord24.CartellaCorrente = Path.Combine(C, "Prova_cwd24")
-        CompWord24.Cliente = CompWord24.CartellaCorrente & "\Progetto01"
+        Return Apre("Progetto01")
+    End Function
+
+    ' A computo of the work opened in the worksheet, as the opening dialog does.
+    Private Shared Function Apre(Computo As String) As CompWord24.frmFoglioLavoro
+        CompWord24.Cliente = CompWord24.CartellaCorrente & "\" & Computo
         CompWord24.DatiGeneraliLegge()
         CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
         Dim FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
@@ -119,6 +125,65 @@ Public Class DatiPrezziTests
         Assert.Equal("12.50", CompWord24.GrRiepiloghi(8, 1).Value)
         FL.SalvaComputo(1, "")
         Assert.Contains(vbTab & "12.50" & vbTab, File.ReadAllText(Path.Combine(CompWord24.CartellaCorrente, "ArticoliLavoro")))
+        FL.Dispose()
+    End Sub
+
+    ' Job 24 on a SAL: "Computo Di RIFERIMENTO" (frmDatiGenerali page 1) gives the last SAL's reference
+    ' cell the official project and the variants; the one chosen is saved to the SAL's _Prg (line 6)
+    ' and read back when the SAL is opened again (and listed as "V01").
+    <Fact>
+    Public Sub ComputoDiRiferimento_DelSalSalvatoERiletto()
+        Dim FL = ApreNuovoLavoro()
+        FL.Dispose()
+        Dim C As String = CompWord24.CartellaCorrente
+        For Each N In {"Variante01", "Sal_01"}
+            CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
+            Dim GA As New CompWord24.frmGestioneApertura
+            GA.GetType.GetField("NuovoComputo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(GA, C & "\" & N)
+            Try
+                Chiama(GA, "CreaNuovoComputo", "")
+            Catch ex As TargetInvocationException
+                ' Only the files matter here, not the dialog's list.
+            End Try
+        Next
+        Dim Scelte As String = "", Salvato As Boolean
+        ' The reference menu stays open (a modal menu loop) until an entry is clicked: the second
+        ' timer picks "Variante01" and closes it as a click does.
+        Dim Sceglie As New Timer With {.Interval = 300}
+        AddHandler Sceglie.Tick, Sub()
+                                     Dim M = CompWord24.My.MyProject.Forms.frmComputiRiferimento.FGrid1.ContextMenu
+                                     If M Is Nothing Then Exit Sub
+                                     Sceglie.Stop()
+                                     Scelte = String.Join(",", M.MenuItems.Cast(Of MenuItem).Select(Function(x) x.Text))
+                                     M.MenuItems.Cast(Of MenuItem).First(Function(x) x.Text = "Variante01").PerformClick()
+                                     CType(GetType(Menu).GetField("Wnd", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(M), Control).Hide()
+                                 End Sub
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub()
+                               Dim R = CompWord24.My.MyProject.Forms.frmComputiRiferimento
+                               If Not R.Visible Then Exit Sub
+                               T.Stop()
+                               ' A click on the last SAL's cell of "Computi di Riferimento per i SAL".
+                               Dim G = R.FGrid1
+                               G.CurrentCell = G("rif", G.RowCount - 1)
+                               Dim A As New DataGridViewCellMouseEventArgs(G.CurrentCell.ColumnIndex, G.RowCount - 1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                               Sceglie.Start()
+                               Chiama(R, "FGrid1_CellMouseMove", G, A)
+                               Chiama(R, "FGrid1_CellMouseUp", G, A)
+                               Salvato = R.lbSalva.Enabled
+                               CompWord24.My.MyProject.Forms.frmDatiGenerali.ClicMenu(R.lbSalva, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        FL = Apre("Sal_01")
+        Chiama(FL, "ClicMenu", New Label With {.Text = "Computo Di RIFERIMENTO"}, EventArgs.Empty, "")
+        Assert.Equal("Progetto01,Variante01", Scelte)
+        Assert.True(Salvato)
+        Assert.Equal("Variante01", File.ReadAllLines(Path.Combine(C, "Sal_01_Prg"))(6))
+        FL.Dispose()
+        CompWord24.PrimiRighi(6) = ""
+        FL = Apre("Sal_01")
+        Assert.Equal("Variante01", CompWord24.PrimiRighi(6))
+        Assert.Equal("V01", CompWord24.My.MyProject.Forms.FormAvvio.FGrid1(2, 2).Value)
         FL.Dispose()
     End Sub
 

@@ -322,27 +322,34 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
+    ' The parts of the Capitolato come from the download server when the program's folder is
+    ' missing, as the worksheet does.
+    Private Shared Sub ScaricaCapitolato()
+        If Directory.Exists(Application.StartupPath & "/Capitolato") Then Exit Sub
+        ' The test host does not read the program's config: the download server is the program's.
+        Dim X = System.Xml.Linq.XDocument.Load(GetType(CompWord24.FormAvvio).Assembly.Location & ".config")
+        For Each S In X.Descendants("setting").Where(Function(e) e.Attribute("name").Value.EndsWith("FTP"))
+            CompWord24.My.MySettings.Default(S.Attribute("name").Value) = S.Element("value").Value
+        Next
+        CompWord24.My.MyProject.Forms.frmPrezzari.CaricaPrezzario("#Capitolato", False)
+    End Sub
+
     ' Job 28: with one option ticked under each numbered article, SALVA writes <computo>_Cap and
-    ' "STAMPA Capitolato" writes the Capitolato with the chosen clauses (the parts come from the
-    ' download server when the program's Capitolato folder is missing, as the worksheet does).
+    ' "STAMPA Capitolato" writes the Capitolato with the chosen clauses and their values.
     <Fact>
     Public Sub Capitolato_SalvaEStampa()
         Dim C As String = Lavoro()
         Dim FL = Apre(C, "Progetto01")
-        If Not Directory.Exists(Application.StartupPath & "/Capitolato") Then
-            ' The test host does not read the program's config: the download server is the program's.
-            Dim X = System.Xml.Linq.XDocument.Load(GetType(CompWord24.FormAvvio).Assembly.Location & ".config")
-            For Each S In X.Descendants("setting").Where(Function(e) e.Attribute("name").Value.EndsWith("FTP"))
-                CompWord24.My.MySettings.Default(S.Attribute("name").Value) = S.Element("value").Value
-            Next
-            CompWord24.My.MyProject.Forms.frmPrezzari.CaricaPrezzario("#Capitolato", False)
-        End If
+        ScaricaCapitolato()
         FL.chRibasso_Click(FL.chIncrementi, Nothing)
         Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
         K.Show()
         Dim G As DataGridView = K.FGrid1
+        ' Art. 10 and 12 get their first option as a click on its box does, and its value.
         For R As Integer = 0 To G.RowCount - 2
-            If Val(CStr(G(1, R).Value)) > 0 Then G(1, R + 1).Value = "X"
+            If Val(CStr(G(1, R).Value)) < 10 Then Continue For
+            Chiama(K, "FGrid1_CellMouseUp", G, New DataGridViewCellMouseEventArgs(1, R + 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+            G(6, R + 2).Value = If(Val(CStr(G(1, R).Value)) = 10, "120", "1")
         Next
         K.SalvaAnnulla("salva")
         Assert.Contains("X" & vbTab & "contratto stipulato a misura", File.ReadAllText(C & "/Progetto01_Cap"))
@@ -350,8 +357,120 @@ Public Class DocumentiTests
         Dim Testo As String = Documento(C, "Capitolato.Rtf")
         Assert.Contains("Modalit\'e0 di stipulazione del contratto", Testo)
         Assert.Contains("a misura", Testo)
+        Assert.Contains("in giorni 120", Testo)
+        Assert.Contains("pari al 1", Testo)
         K.Dispose()
         FL.Dispose()
+    End Sub
+
+    ' Job 28 from the worksheet, which the program shows modally: the Lavorazioni Omogenee of
+    ' <computo>_Gpp fill Art. 14 and are not taken as the Categorie Generali, nor saved to _Ctg.
+    <Fact>
+    Public Sub Capitolato_LavorazioniOmogeneeNonCategorie()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        ScaricaCapitolato()
+        File.WriteAllText(C & "/Progetto01_Gpp", "Strutture in cemento armato" & vbTab & vbTab & "2.499,06" & vbTab & "2¥1¥E02.001¥¶3¥1¥E02.003¥" & vbCrLf)
+        FL.chRibasso_Click(FL.chIncrementi, Nothing)
+        Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
+        Dim Categorie As String = "", Lavorazioni As String = ""
+        AddHandler K.Shown, Sub()
+                                Categorie = CStr(K.FGrid1(5, 4).Value)
+                                Lavorazioni = CStr(K.FGrid1(5, K.FGrid1.RowCount - 1).Value)
+                                K.BeginInvoke(Sub() K.DialogResult = DialogResult.Cancel)
+                            End Sub
+        Dim Foglio As New Form
+        AddHandler Foglio.Shown, Sub()
+                                     K.ShowDialog()
+                                     Foglio.DialogResult = DialogResult.Cancel
+                                 End Sub
+        Foglio.ShowDialog()
+        Assert.Contains("Strutture in cemento armato", Lavorazioni)
+        Assert.Contains("2.499,06", Lavorazioni)
+        Assert.Contains("CATEGORIA PREVALENTE", Categorie)
+        Assert.DoesNotContain("Strutture", Categorie)
+        Assert.DoesNotContain("Strutture", File.ReadAllText(C & "/Progetto01_Ctg"))
+        Assert.Equal("computo", CompWord24.Comp)
+        Foglio.Dispose()
+        FL.Dispose()
+    End Sub
+
+    ' Job 30: the Ultimazione date picked on the last SAL is saved to DatiGenerali and, after the
+    ' program is started again, shown once more and printed in the Ultimazione verbale.
+    <Fact>
+    Public Sub VerbaleDiUltimazione_DataRiletta()
+        Dim C As String = Lavoro("Sal_01")
+        Apre(C, "Sal_01")
+        Dim MF = CompWord24.My.MyProject.Forms
+        MF.frmStampaDocumenti.Show()
+        Dim V = MF.frmVerbali
+        MF.frmStampaDocumenti.chUltimo.Checked = True
+        Chiama(MF.frmStampaDocumenti, "chChiuso_Click", MF.frmStampaDocumenti.chUltimo, EventArgs.Empty)
+        V.GrConsegna(2, 0).Value = "01/03/2025"
+        V.GrConsegna(2, 1).Value = "03/03/2025"
+        V.GrGiorni(1, 1).Value = "120"
+        Chiama(V, "UltimazioneLavori")
+        ' The date is picked in the calendar.
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               Dim K = Application.OpenForms.OfType(Of CompWord24.frmCalendario).FirstOrDefault
+                               If K Is Nothing OrElse Not K.Visible Then Return
+                               T.Stop()
+                               K.Label2.Text = "20/06/2025"
+                               K.DialogResult = DialogResult.OK
+                           End Sub
+        T.Start()
+        Chiama(V, "lbDataUltimazione_Click", V.lbDataUltimazione, EventArgs.Empty)
+        T.Stop()
+        V.SalvaAnnulla("salva")
+        Assert.Contains("¥30/06/2025¥¥20/06/2025", File.ReadAllText(C & "/DatiGenerali"))
+        MF.frmStampaDocumenti.Dispose()
+        MF.frmFoglioLavoro.Dispose()
+        ' Started again: nothing of the session is left.
+        CompWord24.DataUltimazione = Nothing
+        CompWord24.DatiGeneraliLegge()
+        Apre(C, "Sal_01")
+        MF.frmStampaDocumenti.Show()
+        Chiama(MF.frmStampaDocumenti, "frmDocumentiContabili_Paint", MF.frmStampaDocumenti, Nothing)
+        V = MF.frmVerbali
+        Assert.Equal("20/06/2025", V.lbDataUltimazione.Text)
+        Chiama(V, "btnStampa_Click", V.btnStampaUl, EventArgs.Empty)
+        Dim Testo As String = Documento(C, "Sal_01_Ultimazione.Rtf")
+        For Each Dato In {"PROCESSO VERBALE DI ULTIMAZIONE DEI LAVORI", "VENTI", "GIUGNO", "\ul 20/06/2025", "30/06/2025"}
+            Assert.Contains(Dato, Testo)
+        Next
+        MF.frmStampaDocumenti.Dispose()
+        MF.frmFoglioLavoro.Dispose()
+    End Sub
+
+    ' Job 31 with a 10% ribasso saved in the general data (job 24): the contract of 2.910,06 is
+    ' 291,01 less (2.619,05), SAL 1 of 1.619,28 is 161,93 less, and the certificate prints both.
+    <Fact>
+    Public Sub CertificatoDiPagamento_ConRibasso()
+        Dim C As String = Lavoro("Sal_01")
+        CompWord24.dGara = "-¶10"
+        CompWord24.DatiGeneraliSalva()
+        CompWord24.DatiGeneraliLegge()
+        Try
+            Apre(C, "Sal_01")
+            ' A certificate left open by another test was worked out on that test's data.
+            If CompWord24.My.MyProject.Forms.m_frmCertificato IsNot Nothing Then CompWord24.My.MyProject.Forms.m_frmCertificato.Dispose()
+            Dim K = CompWord24.My.MyProject.Forms.frmCertificato
+            K.Show()
+            Assert.Equal({"10.000%", "291,01", "2.619,05"}, {K.FGrid0(2, 0).Value, K.FGrid0(5, 0).Value, K.FGrid0(6, 0).Value})
+            Assert.Equal("1.457,35", K.lbTotaleNetto.Text)
+            Chiama(K, "ClicMenu", Etichetta("S T A M P A"), EventArgs.Empty)
+            Dim Testo As String = Documento(C, "Certificato01.Rtf")
+            For Each Dato In {"Euro\~2.619,05", "Ribasso d'Appalto (10.000%)", "-161,93", "1.457,35"}
+                Assert.Contains(Dato, Testo)
+            Next
+            K.Dispose()
+        Finally
+            CompWord24.prcRibasso = 0
+            CompWord24.dGara = "¶"
+        End Try
+        CompWord24.My.MyProject.Forms.frmStampaDocumenti.Dispose()
+        CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
 End Class

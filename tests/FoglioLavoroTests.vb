@@ -363,4 +363,253 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Saves the sheet and shows it as the opening dialog does: Load reads the computo back from
+    ' its file, and the sheet is visible (lbDelegato_TextChanged works only then).
+    Private Shared Sub SalvaEMostra(FL As CompWord24.frmFoglioLavoro)
+        FL.SalvaComputo(1, "")
+        FL.Show()
+    End Sub
+
+    ' Job 18, cut into another computo: in the reloaded sheet "Taglia" of the right-click menu
+    ' (ComandiSel_Click, confirmed) takes article 1 (75 x 10,00) out, leaving 33,00, and writes
+    ' IOB\Temp\Blocco_Cwd; in a second work folder "Incolla il Blocco Memorizzato" makes it article
+    ' 1 there, 750,00 in the sheet and in _Art.
+    <Fact>
+    Public Sub Blocco_TagliaDalMenuEIncollaInAltroComputo()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        SalvaEMostra(FL)
+        Dim IOB As String = CompWord24.IngObneNix
+        SelezionaArticolo(FL, 1)
+        Dim Sì As New Timer With {.Interval = 300}
+        AddHandler Sì.Tick, Sub(o, e)
+                                Sì.Stop()
+                                SendKeys.Send("{ENTER}")
+                            End Sub
+        Sì.Start()
+        Chiama(FL, "ComandiSel_Click", New MenuItem("Taglia"), EventArgs.Empty)
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("33,00", FL.ssTotLordo.Text)
+        Assert.StartsWith("   1" & vbTab & vbTab & "A.001" & vbTab & "10.00", File.ReadAllLines(IOB & "Temp/Blocco_Cwd")(0))
+        FL.Dispose()
+        FL = ApreNuovoLavoro()
+        CompWord24.IngObneNix = IOB
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((CompWord24.Module1.lstQ(1).RowCount - 1 - FL.PrimoRigo) * 16), -1S, Nothing)
+        Chiama(FL, "bt_Incolla_Click", FL.bt_Incolla, EventArgs.Empty)
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("750,00", FL.ssTotLordo.Text)
+        FL.SalvaComputo(1, "")
+        Assert.Equal("1" & vbTab & "Prova¶A.001¶" & vbTab & "1" & vbTab & "2" & vbTab & "75.00" & vbTab & "750.00", File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Art"))(0))
+        FL.Dispose()
+    End Sub
+
+    ' Job 19, quantity from another article: "Q" on the empty row under article 2 (6 x 5,50) and a
+    ' double click on article 1 in frmRiepilogo add its 75: 81 x 5,50 = 445,50, total 1.195,50;
+    ' frmListaRiferimenti lists the link, and 80 typed for article 1 carries over: 86 x 5,50 =
+    ' 473,00, total 1.273,00, kept in _Art.
+    <Fact>
+    Public Sub QuantitàDiCuiAl_DaAltroArticolo_ELista()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        SalvaEMostra(FL)
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Testata(2) + 2 - FL.PrimoRigo) * 16), -1S, Nothing)
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim R = CompWord24.My.MyProject.Forms.frmRiepilogo
+                               R.FGrid1.CurrentCell = R.FGrid1(2, 0)
+                               Chiama(R, "FGrid1_CellMouseDoubleClick", R.FGrid1, New DataGridViewCellMouseEventArgs(2, 0, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnMedie_Click", FL.btnQuantitaDiCuiAl, EventArgs.Empty)
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("1.195,50", FL.ssTotLordo.Text)
+        Dim Lista() As String = Nothing
+        Dim L As New Timer With {.Interval = 300}
+        AddHandler L.Tick, Sub(o, e)
+                               L.Stop()
+                               Dim R = CompWord24.My.MyProject.Forms.frmListaRiferimenti
+                               Lista = {CStr(R.FGrid1(0, 0).Value), CStr(R.FGrid1(4, 0).Value), CStr(R.FGrid1(8, 0).Value)}
+                               R.btnChiudi.PerformClick()
+                           End Sub
+        L.Start()
+        Chiama(FL, "btnQuantitaVociLista_Click", FL.btnQuantitaVociLista, EventArgs.Empty)
+        Assert.Equal({"A.002", "A.001", "75.00"}, Lista)
+        Misura(FL, Testata(1) + 1, 3, "80")
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("1.273,00", FL.ssTotLordo.Text)
+        FL.SalvaComputo(1, "")
+        Assert.EndsWith(vbTab & "86.00" & vbTab & "473.00", File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Art"))(1))
+        FL.Dispose()
+    End Sub
+
+    ' Job 19, move articles: in frmSpostaArticoli article 2 moved up (formSpostaRighi's arrow) and
+    ' "OK" makes A.002 number 1 and A.001 number 2 in the sheet, the list and _Art, each with its
+    ' amount (33,00 and 750,00), total 783,00.
+    <Fact>
+    Public Sub SpostaArticoli_SecondoInTesta()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        SalvaEMostra(FL)
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim S = CompWord24.My.MyProject.Forms.frmSpostaArticoli
+                               S.FGrid1.CurrentCell = S.FGrid1(2, 1)
+                               DirectCast(S.GetType.GetField("FSposta", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(S), CompWord24.formSpostaRighi).btnMove1.PerformClick()
+                               S.cmdChiude.PerformClick()
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnMove_Click", FL.btnMove, EventArgs.Empty)
+        Assert.Equal({"A.002", "A.001"}, FL.FGrid1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).ToArray)
+        Assert.Equal("6.00", CompWord24.Module1.lstQ(1)(7, Testata(1) + 1).Value)
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("783,00", FL.ssTotLordo.Text)
+        FL.SalvaComputo(1, "")
+        Dim Art() As String = File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Art"))
+        Assert.StartsWith("1" & vbTab & "Prova¶A.002¶", Art(0)) : Assert.EndsWith(vbTab & "33.00", Art(0))
+        Assert.StartsWith("2" & vbTab & "Prova¶A.001¶", Art(1)) : Assert.EndsWith(vbTab & "750.00", Art(1))
+        FL.Dispose()
+    End Sub
+
+    ' Job 19, Medie: lengths 2+3 and widths 1+2 typed in frmMedie and "Salva e Chiudi" give the
+    ' rows "SviL.di" and "Bsvl.di" with 5 x 3 = 15 under article 1 (150,00); the computo keeps them
+    ' and reads them back.
+    <Fact>
+    Public Sub Medie_SviluppiSalvatiERiletti()
+        Dim FL = ConDueArticoli()
+        SalvaEMostra(FL)
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Testata(1) + 1 - FL.PrimoRigo) * 16), -1S, Nothing)
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim M = CompWord24.My.MyProject.Forms.frmMedie
+                               For Each G In {M.FGrid1, M.FGrid2}
+                                   G(0, 0).Value = If(G Is M.FGrid1, "2+3", "1+2")
+                                   G.CurrentCell = G(0, 0)
+                                   Chiama(M, "FGrid1_CellMouseUp", G, New DataGridViewCellMouseEventArgs(0, 0, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
+                                   Chiama(M, "UnisceRighiGriglia")
+                               Next
+                               M.ClicMenu(New Label With {.Text = "Salva e Chiudi"}, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnMedie_Click", FL.btnMedie, EventArgs.Empty)
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("150,00", FL.ssTotLordo.Text)
+        FL.SalvaComputo(1, "")
+        FL.Dispose()
+        FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
+        Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+        Dim G1 As DataGridView = CompWord24.Module1.lstQ(1)
+        Assert.Equal("SviL.diœ2+3", G1(0, Testata(1) + 1).Value)
+        Assert.Equal({"Bsvl.diœ1+2", "15.00"}, {G1(0, Testata(1) + 2).Value, G1(7, Testata(1) + 2).Value})
+        FL.Dispose()
+    End Sub
+
+    ' Job 22, groups: in frmCapitoli "Gruppo" (titled "Edifici"), "SottoGruppo" and a click in the
+    ' yellow column of the group with reference "CdO1" (Corpo d'Opera) give two new chapters whose
+    ' titles carry the group, © and the reference; the computo reopens with three chapters.
+    <Fact>
+    Public Sub Capitoli_GruppoSottoGruppoECorpoDOpera()
+        Dim FL = ApreNuovoLavoro()
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                               FC.ClicMenu(New Label With {.Text = "Gruppo"}, EventArgs.Empty)
+                               FC.FGrid1(10, 0).Value = "Edifici"
+                               FC.ClicMenu(New Label With {.Text = "SottoGruppo"}, EventArgs.Empty)
+                               FC.FGrid1.CurrentCell = FC.FGrid1(3, 0)
+                               Chiama(FC, "FGrid1_CellMouseUp", FC.FGrid1, New DataGridViewCellMouseEventArgs(3, 0, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
+                               FC.FGrid1(7, 0).Value = "CdO1"
+                               FC.ClicMenu(New Label With {.Text = "Salva e Chiudi"}, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        FL.SalvaComputo(1, "")
+        Dim Corpo As String = "Edifici" & ChrW(160) & "/" & ChrW(160) & "/þ©¶01  CdO1"
+        Assert.Equal({Corpo, Corpo, ChrW(160) & "/" & ChrW(160) & "/þ"}, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Where(Function(r) r.Contains("þ")).Select(Function(r) r.Split(vbTab)(0)).ToArray)
+        FL.Dispose()
+        FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
+        Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+        Assert.Equal(3, FL.GrCapitoli.RowCount)
+        FL.Dispose()
+    End Sub
+
+    ' Job 22, "Esistenti": FrmCaricaCapitoli on another work folder (…_cwd24) lists its Progetto01
+    ' and, with its chapter selected and loaded, the chapter (75 x 10,00 + 6 x 5,50) joins the
+    ' new computo: 783,00 in the sheet, _Art and the total of _Prg.
+    <Fact>
+    Public Sub Capitoli_EsistentiDaAltroComputo()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        FL.SalvaComputo(1, "")
+        Dim Origine As String = CompWord24.CartellaCorrente
+        FL.Dispose()
+        FL = ApreNuovoLavoro()
+        Dim Computi As Integer
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                               FC.ClicMenu(New Label With {.Text = "Esistenti"}, EventArgs.Empty)
+                               Dim CC = CompWord24.My.MyProject.Forms.FrmCaricaCapitoli
+                               CC.lbIndirizzo.Text = Origine
+                               Computi = CC.FGrid1.RowCount
+                               For i = 0 To CC.FGrid2.RowCount - 1
+                                   If Val(CC.FGrid2(1, i).Value) > 0 Then CC.FGrid2(0, i).Tag = "1"
+                               Next
+                               ' "CARICA i Capitoli selezionati", as ClsSelezioni calls it.
+                               CompWord24.MieVariabili.ClsDelegato.DynamicInvoke(CC.FGrid2, "varie")
+                               FC.ClicMenu(New Label With {.Text = "Salva e Chiudi"}, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        Assert.Equal(1, Computi)
+        Assert.Equal(2, FL.GrCapitoli.RowCount)
+        Chiama(FL, "ReportImportiComputo")
+        Assert.Equal("783,00", FL.ssTotLordo.Text)
+        FL.SalvaComputo(1, "")
+        Dim Art() As String = File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Art"))
+        Assert.EndsWith(vbTab & "75.00" & vbTab & "750.00", Art(0)) : Assert.EndsWith(vbTab & "6.00" & vbTab & "33.00", Art(1))
+        Assert.Equal("783.00", File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Prg"))(4).Split("¶"c)(0))
+        FL.Dispose()
+    End Sub
+
+    ' Job 14, demo: with no activation code (VerificaCodiceUtente) the save dialog says the computo
+    ' is saved only up to row 52 of chapter 1 (the 50th row with a quantity); "Salva" writes 50
+    ' of the 51 rows and nothing after them.
+    <Fact>
+    Public Sub Demo_SalvaSoloFinoAlCinquantesimoRigoEIlDialogoLoDice()
+        Dim Demo As Boolean = CompWord24.FunzioniCodice.VersioneDemo
+        Dim FL = ConDueArticoli()
+        Try
+            CompWord24.FunzioniCodice.VerificaCodiceUtente(True)
+            Assert.True(CompWord24.FunzioniCodice.VersioneDemo)
+            Dim G As DataGridView = CompWord24.Module1.lstQ(1)
+            For R As Integer = 1 To 51
+                G.Rows.Insert(Testata(1) + 1, {"misura " & R, "", "", "1", "", "", "", "1.00"})
+            Next
+            Misura(FL, Testata(2) + 1, 3, "6")
+            Dim Testi As String = ""
+            Dim T As New Timer With {.Interval = 300}
+            AddHandler T.Tick, Sub(o, e)
+                                   T.Stop()
+                                   Dim M = CompWord24.My.MyProject.Forms.formMessaggi
+                                   Testi = String.Join("¶", M.Controls.OfType(Of Label).Select(Function(l) l.Text))
+                                   M.Button1.PerformClick()
+                               End Sub
+            T.Start()
+            FL.SalvaComputo(1, "")
+            Assert.Contains("fino al rigo n.52 del Capitolo n.1", Testi)
+            Dim Misure = File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Where(Function(r) r.StartsWith("misura")).ToArray
+            Assert.Equal(50, Misure.Length)
+            Assert.StartsWith("misura 2" & vbTab, Misure.Last)
+            Assert.DoesNotContain("2                             œ", File.ReadAllText(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")))
+        Finally
+            CompWord24.FunzioniCodice.VersioneDemo = Demo
+        End Try
+        FL.Dispose()
+    End Sub
+
 End Class

@@ -251,6 +251,89 @@ Public Class PrezzariTests
         End Try
     End Sub
 
+    ' Job 11, EDITA ARCHIVI: a price typed in the archive being edited takes, SALVA writes the
+    ' archive under the name given in the name dialog, and the archive menu reads it back.
+    <Fact>
+    Public Sub EditaArchivi_PrezzoDigitatoSalvatoERiletto()
+        Prepara()
+        Dim OldIndice As String = CompWord24.Indice, Nome As String = "Prova" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim Arc As String = SP & "#perAnalisi\Materiali\" & Nome
+        CompWord24.Indice = "§Analisi"
+        Dim EA As CompWord24.frmEditaArticoli = MF.frmEditaArticoli, AN As CompWord24.frmAnalisi = MF.frmAnalisi
+        Try
+            EA.FGrid1.ColumnCount = 3
+            For Each V As String In {"UT01 002", "Intonaco civile", "", "Mq", "0,00", "0.00", "2.00"}
+                EA.FGrid1.Rows.Add("", V, "")
+            Next
+            EA.FGrid1.CurrentCell = EA.FGrid1(1, 0)
+            AN.Grd = EA.FGrid1
+            AN.Show()
+            AN.ClicMenu(New Label With {.Text = "EDITA ARCHIVI"}, EventArgs.Empty)
+            Dim AR As CompWord24.frmEditaArchivi = MF.frmEditaArchivi
+            Assert.Equal({"Sabbia lavata di fiume", "Mc", "32,00"}, {1, 2, 3}.Select(Function(c) CStr(AR.FGrid1(c, 1).Value)))
+            ' The price of row 1 retyped through the cell editor.
+            Dim FE As CompWord24.FormEdit = AR.GetType.GetField("FEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(AR)
+            FE.CellaGrigliaAttiva(3, 1)
+            FE.txtEdit.SelectAll()
+            For Each K As Char In "35,5"
+                Chiama(FE, "txtEdit_KeyPress", FE.txtEdit, New KeyPressEventArgs(K))
+            Next
+            Assert.Equal("35,5", AR.FGrid1(3, 1).Value)
+            ' SALVA asks for the new archive's name (answered here as typed and confirmed).
+            Dim T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   Dim IG = Application.OpenForms.OfType(Of CompWord24.frmInputGenerico).FirstOrDefault
+                                   If IG Is Nothing OrElse Not IG.Visible Then Exit Sub
+                                   T.Stop()
+                                   IG.FGrid1(2, 0).Value = Nome
+                                   CType(IG.GetType.GetField("lbSalva", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(IG), Button).Enabled = True
+                                   Chiama(IG, "btnOK_Click", IG.btnOK, EventArgs.Empty)
+                               End Sub
+            T.Start()
+            AR.ClicMenu(New Label With {.Text = "S A L V A"}, EventArgs.Empty)
+            Assert.Equal(File.ReadAllLines(SP & "#perAnalisi\Materiali\Materiali").Select(Function(l) If(l.StartsWith("Sabbia"), "Sabbia lavata di fiume" & vbTab & "Mc" & vbTab & "35,5", l)), File.ReadAllLines(Arc))
+            ' Read back through the archive menu (group submenu, then the file).
+            Dim Gruppo As New MenuItem("Materiali"), Voce As New MenuItem(Nome)
+            Gruppo.MenuItems.Add(Voce)
+            Dim CM As New ContextMenu({Gruppo})
+            Chiama(AN, "SelezionaMateriali", Voce, EventArgs.Empty)
+            Assert.Equal("Materiali --> " & Nome, AR.lbMateriali1.Text)
+            Assert.Equal("35,5", AR.FGrid2(3, 1).Value)
+        Finally
+            CompWord24.Indice = OldIndice
+            AN.Dispose() : EA.Dispose()
+            File.Delete(Arc)
+        End Try
+    End Sub
+
+    ' Job 9: "Prezzi Interni" with no computo lists the internal prices of the work folder picked
+    ' (its name as written), and the search of frmGestioneArticoli finds the text in the chapter.
+    <Fact>
+    Public Sub PrezziInterniECerca_CartellaDiLavoroETestoTrovato()
+        Prepara()
+        Dim OldIndice As String = CompWord24.Indice, OldPzE As String = CompWord24.PzE
+        Dim Lavoro As String = CompWord24.IngObneNix & "Lavoro_cwd24"
+        Dim GA As CompWord24.frmGestioneArticoli = MF.frmGestioneArticoli
+        Try
+            Directory.CreateDirectory(Lavoro)
+            File.WriteAllLines(Lavoro & "\PrezziInterni", {"Pft001" & vbTab & "Scavo a mano", "Testo Ridotto" & vbTab & "Scavo", "12,50" & vbTab & "/ Mc --> Mano d'Opera= 30.00% • Sicurezza= 2.00%", "Analisi Prezzo"})
+            CompWord24.Indice = "Prezzi Interni"
+            GA.ImpostaGriglia()
+            GA.lbIndirizzo.Text = Lavoro
+            Assert.Equal({"Pft001", "Testo Ridotto", "12,50", "Analisi Prezzo"}, {0, 1, 2, 3}.Select(Function(r) CStr(GA.FGrid1(0, r).Value)))
+            ' The search, downwards from the first row of chapter E01.
+            CompWord24.Indice = "Prova Edile 2024"
+            CompWord24.ApreCapitolo(SP & "Prova Edile 2024\E01", GA.FGrid1)
+            GA.FGrid1.CurrentCell = GA.FGrid1(1, 0)
+            GA.txtCerca.Text = "muratura"
+            Chiama(GA, "btnCercaGiu_Click", GA.btnCercaGiu, EventArgs.Empty)
+            Assert.Equal("E01.003", GA.FGrid1(0, GA.FGrid1.CurrentCell.RowIndex).Value)
+        Finally
+            CompWord24.Indice = OldIndice : CompWord24.PzE = OldPzE
+            GA.AnnullaRicerca() : GA.FGrid1.Rows.Clear()
+        End Try
+    End Sub
+
     ' Download failure path: a file the server doesn't hold leaves the server's error in place of
     ' the local path, and no file behind.
     <Fact>
