@@ -153,7 +153,7 @@ Partial Class frmAnalisi
         Me.FGrid1.RowHeadersDefaultCellStyle = DataGridViewCellStyle30
         Me.FGrid1.RowHeadersVisible = False
         Me.FGrid1.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.FGrid1.RowTemplate.Height = 18
+        Me.FGrid1.RowTemplate.Height = 19
         Me.FGrid1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.FGrid1.ShowCellToolTips = False
         Me.FGrid1.Size = New System.Drawing.Size(547, 216)
@@ -238,7 +238,7 @@ Partial Class frmAnalisi
         Me.FGrid2.RowHeadersDefaultCellStyle = DataGridViewCellStyle33
         Me.FGrid2.RowHeadersVisible = False
         Me.FGrid2.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.FGrid2.RowTemplate.Height = 18
+        Me.FGrid2.RowTemplate.Height = 19
         Me.FGrid2.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.FGrid2.ShowCellToolTips = False
         Me.FGrid2.Size = New System.Drawing.Size(547, 170)
@@ -323,7 +323,7 @@ Partial Class frmAnalisi
         Me.FGrid3.RowHeadersDefaultCellStyle = DataGridViewCellStyle36
         Me.FGrid3.RowHeadersVisible = False
         Me.FGrid3.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.FGrid3.RowTemplate.Height = 18
+        Me.FGrid3.RowTemplate.Height = 19
         Me.FGrid3.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.FGrid3.ShowCellToolTips = False
         Me.FGrid3.Size = New System.Drawing.Size(547, 170)

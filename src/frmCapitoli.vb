@@ -705,7 +705,7 @@ Public Class frmCapitoli
 
         Select Case Index
             Case 0 'Gruppo
-                If FGrid1(6, R).Value <> "" And FGrid1(5, R - 1).Value <> "" Then R -= 1
+                If FGrid1(6, R).Value <> "" AndAlso FGrid1(5, R - 1).Value <> "" Then R -= 1
                 If FGrid1(5, R).Value <> "" Then R -= 1
                 ' On a group header or the closing row, the new group needs its own chapter.
                 ' Otherwise the chapters from R down move under the new group.

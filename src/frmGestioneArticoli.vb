@@ -59,7 +59,7 @@ Public Class frmGestioneArticoli
         Percorso0 = PercorsoCorrente
         ImpostaGriglia()
         FGrid1.AllowDrop = False
-        grComputo.RowTemplate.Height = 18
+        grComputo.RowTemplate.Height = 19
         If ElencoPrezzi Then
             grComputo.Columns(0).Visible = False
             grComputo.Columns(2).Visible = False
@@ -146,7 +146,7 @@ dopo:
             Exit Sub
         End If
         If pnlComputo.Visible = False And CopiaPrezzi(0) = "" Then
-            If FMenu.lbSalva.Enabled Then
+            If FMenu.lbSalva IsNot Nothing AndAlso FMenu.lbSalva.Enabled Then
                 If Indice = "Prezzi Interni" Then
                     Msg = "L'archivio dei Prezzi Interni è stato modificato."
                 Else

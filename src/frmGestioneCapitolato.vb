@@ -338,8 +338,10 @@ Public Class frmGestioneCapitolato
 
         'Carica la riga degli elaborati di progetto
         NomeFile = Cliente & "_Cap"
-        Stringa = LeggeScriveFile(NomeFile, "", "R", True, Nothing)
+        Stringa = LeggeScriveFile(NomeFile, It, "R", True, Nothing)
         If Stringa.Length = 0 Then Exit Sub
+        ' Blank lines keep their place: an empty Elaborati list or Oggetto is a line of its own.
+        Stringa = It.Replace(vbCr, "").Split(vbLf)
 
         If Stringa(0).Contains("¥") Then lstElaborati = Stringa(0)
 

@@ -473,4 +473,119 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
+    ' Job 28: a Capitolato saved with no Oggetto (no works' title typed yet) and opened again
+    ' ticks the same options with their values and prints the same; the blank Oggetto line of
+    ' <computo>_Cap is not taken as the first option.
+    <Fact>
+    Public Sub Capitolato_RiapertoStesseScelte()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        ScaricaCapitolato()
+        FL.chRibasso_Click(FL.chIncrementi, Nothing)
+        Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
+        K.Show()
+        Dim G As DataGridView = K.FGrid1
+        For R As Integer = 0 To G.RowCount - 2
+            If Val(CStr(G(1, R).Value)) < 10 Then Continue For
+            Chiama(K, "FGrid1_CellMouseUp", G, New DataGridViewCellMouseEventArgs(1, R + 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+            G(6, R + 2).Value = If(Val(CStr(G(1, R).Value)) = 10, "137", "3")
+        Next
+        K.SalvaAnnulla("salva")
+        K.Dispose()
+        K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
+        K.Show()
+        G = K.FGrid1
+        Assert.Equal("", K.txtOggetto.Text)
+        Dim Scelte = G.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible AndAlso (CStr(r.Cells(1).Value) = "X" OrElse CStr(r.Cells(6).Value) <> "") AndAlso r.Index > 4)
+        Assert.Equal({"contratto stipulato a misura", "con ribasso unico percentuale e contratto sotto soglia", "per offerta solo economica (solo ribasso)", "137", "per penale espressa in ‘per mille’", "3"},
+                     Scelte.Select(Function(r) If(CStr(r.Cells(6).Value) <> "", CStr(r.Cells(6).Value), CStr(r.Cells(4).Value))).ToArray)
+        K.ClicMenu(Etichetta("STAMPA Capitolato"), EventArgs.Empty)
+        Dim Testo As String = Documento(C, "Capitolato.Rtf")
+        Assert.Contains("in giorni 137", Testo)
+        Assert.Contains("pari al 3", Testo)
+        Assert.DoesNotContain("contratto stipulato a misura" & vbTab, Testo)
+        K.Dispose()
+        FL.Dispose()
+    End Sub
+
+    ' Job 30: a suspension and its resumption on the SAL are saved to DatiGenerali, shown again
+    ' after the program is started again, and each verbale prints its own date; the resumption
+    ' adds the 15 suspended and 9 extension days to the term (24/07/2025).
+    <Fact>
+    Public Sub VerbaliSospensioneRipresa_DateRiletteEStampate()
+        Dim C As String = Lavoro("Sal_01")
+        Apre(C, "Sal_01")
+        Dim MF = CompWord24.My.MyProject.Forms
+        MF.frmStampaDocumenti.Show()
+        Dim V = MF.frmVerbali
+        V.GrConsegna(2, 0).Value = "01/03/2025"
+        V.GrConsegna(2, 1).Value = "03/03/2025"
+        V.GrGiorni(1, 1).Value = "120"
+        Chiama(V, "UltimazioneLavori")
+        Chiama(V, "btnAggiungi_Click", V.btnAggiungi, EventArgs.Empty)
+        V.GrSospensioni(2, 0).Value = "07/04/2025"
+        V.GrSospensioni(2, 1).Value = "22/04/2025"
+        V.GrSospensioni(2, 2).Value = "9"
+        V.SalvaAnnulla("salva")
+        Assert.Contains("¶07/04/2025¥22/04/2025¥9¶", File.ReadAllText(C & "/DatiGenerali"))
+        MF.frmStampaDocumenti.Dispose()
+        MF.frmFoglioLavoro.Dispose()
+        CompWord24.dVerbali = ""
+        CompWord24.DatiGeneraliLegge()
+        Apre(C, "Sal_01")
+        MF.frmStampaDocumenti.Show()
+        V = MF.frmVerbali
+        Assert.Equal({"07/04/2025", "22/04/2025", "9"}, {V.GrSospensioni(2, 0).Value, V.GrSospensioni(2, 1).Value, V.GrSospensioni(2, 2).Value})
+        For Each D In {({"0", "Sal_01_sospensione01.Rtf", "SOSPENSIONE dei LAVORI n° 1", "SETTE", "07/04/2025"}),
+                       ({"1", "Sal_01_ripresa01.Rtf", "RIPRESA dei LAVORI n° 1", "VENTIDUE", "22/04/2025", "giorni \b\fs24 15", "24/07/2025"})}
+            Chiama(V, "FGrid4_CellMouseUp", V.FGrid4, New DataGridViewCellMouseEventArgs(CInt(D(0)), 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+            Dim Testo As String = Documento(C, D(1))
+            For Each Dato In D.Skip(2)
+                Assert.Contains(Dato, Testo)
+            Next
+        Next
+        MF.frmStampaDocumenti.Dispose()
+        MF.frmFoglioLavoro.Dispose()
+    End Sub
+
+    ' Job 24: the project's data typed on page 0 of "Dati GENERALI" and saved head the computo
+    ' (with "Stampa Testata") and the verbale di consegna.
+    <Fact>
+    Public Sub DatiDelProgetto_NeiDocumenti()
+        Dim C As String = Lavoro()
+        Apre(C, "Progetto01")
+        Dim MF = CompWord24.My.MyProject.Forms
+        MF.frmDatiGenerali.Index = 0
+        MF.frmDatiGenerali.Show()
+        Dim P = MF.frmDatiProgetto
+        P.txtEnte.Text = "Comune di Roccaverde"
+        P.txtLavori.Text = "Ampliamento scuola Girasole"
+        P.txtImpresa.Text = "Edilcostruzioni Brambilla"
+        P.txtContratto.Text = "Rep. n. 321"
+        MF.frmDatiGenerali.ClicMenu(P.lbSalva, EventArgs.Empty)
+        MF.frmDatiGenerali.Close()
+        MF.frmFoglioLavoro.Dispose()
+        CompWord24.dProgetto = ""
+        CompWord24.DatiGeneraliLegge()
+        Apre(C, "Progetto01")
+        MF.frmStampaDocumenti.chTestata.Checked = True
+        MF.frmStampaDocumenti.StampaDocumenti("computo")
+        Dim V = MF.frmVerbali
+        V.Show()
+        V.GrConsegna(2, 0).Value = "01/03/2025"
+        V.GrConsegna(2, 1).Value = "03/03/2025"
+        V.GrGiorni(1, 1).Value = "120"
+        Chiama(V, "UltimazioneLavori")
+        Chiama(V, "btnStampa_Click", V.btnStampaCo, EventArgs.Empty)
+        For Each N In {"Progetto01.Rtf", "Progetto01_Consegna.Rtf"}
+            Dim Testo As String = Documento(C, N)
+            For Each Dato In {"Comune di Roccaverde", "Ampliamento scuola Girasole", "Edilcostruzioni Brambilla", "Rep. n. 321"}
+                Assert.Contains(Dato, Testo)
+            Next
+        Next
+        V.Dispose()
+        MF.frmStampaDocumenti.Dispose()
+        MF.frmFoglioLavoro.Dispose()
+    End Sub
+
 End Class

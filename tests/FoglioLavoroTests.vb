@@ -536,6 +536,28 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 22: "Gruppo" with the first row (a group) current used to read the row above it; it puts
+    ' a new group, with a subgroup and a chapter of its own, before the first one.
+    <Fact>
+    Public Sub Capitoli_GruppoSulPrimoRigo()
+        Dim FL = ApreNuovoLavoro()
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                               FC.FGrid1.CurrentCell = FC.FGrid1(10, 0)
+                               FC.ClicMenu(New Label With {.Text = "Gruppo"}, EventArgs.Empty)
+                               FC.FGrid1(10, 0).Value = "Strade"
+                               FC.ClicMenu(New Label With {.Text = "Salva e Chiudi"}, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        FL.SalvaComputo(1, "")
+        Dim Vuoto As String = ChrW(160) & "/" & ChrW(160) & "/þ"
+        Assert.Equal({"Strade" & Vuoto, Vuoto}, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Where(Function(r) r.Contains("þ")).Select(Function(r) r.Split(vbTab)(0)).ToArray)
+        FL.Dispose()
+    End Sub
+
     ' Job 22, "Esistenti": FrmCaricaCapitoli on another work folder (…_cwd24) lists its Progetto01
     ' and, with its chapter selected and loaded, the chapter (75 x 10,00 + 6 x 5,50) joins the
     ' new computo: 783,00 in the sheet, _Art and the total of _Prg.

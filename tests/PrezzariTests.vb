@@ -154,6 +154,68 @@ Public Class PrezzariTests
         End Try
     End Sub
 
+    ' Job 10 from the worksheet: an article of the computo whose list is missing. "· INSERISCI
+    ' Articoli · Prezzari" downloads it before frmGestioneArticoli opens; there, with the list
+    ' removed again, a double-click on the article downloads it and shows its chapter.
+    <Fact>
+    Public Sub FoglioLavoro_PrezzarioMancanteDellArticolo_Scaricato()
+        Prepara()
+        Dim Nome As String = "Prova Stradale 2024", Esiti As New List(Of Object)
+        Dim Salvati() As String = {CompWord24.Cliente, CompWord24.CartellaCorrente, CompWord24.Indice, CompWord24.PzE}
+        Dim FL As CompWord24.frmFoglioLavoro = MF.frmFoglioLavoro
+        Try
+            Dim GA As New CompWord24.frmGestioneApertura
+            GA.lbCartella.Text = CompWord24.IngObneNix.TrimEnd("\"c) : GA.txtLavoro.Text = "Strada"
+            Try
+                Chiama(GA, "btnCrea_Click", Nothing, EventArgs.Empty)
+            Catch ex As Reflection.TargetInvocationException
+                ' The folder list shown after the creation needs the opening dialog on screen.
+            End Try
+            CompWord24.CartellaCorrente = CompWord24.IngObneNix & "Strada_cwd24"
+            CompWord24.Cliente = CompWord24.CartellaCorrente & "\Progetto01"
+            MF.FormAvvio.CartellaNuovoCompWord()
+            Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+            Dim Voce As New Label With {.Text = "· INSERISCI Articoli" & vbCrLf & "· Prezzari"}
+            ' First visit: S01.002 dropped into the computo and kept (job 15).
+            Dialogo(Sub(G)
+                        G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "S01.002", Nome & "¥?¥18,75¥/ Mc --> Mano d'Opera= 15.00% • Sicurezza= 2.00%¥Rilevato stradale¥Rilevato stradale")
+                        G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
+                    End Sub)
+            Chiama(FL, "ClicMenu", Voce, EventArgs.Empty, "")
+            ' The list removed; the article is the current one, as a click on its row leaves it.
+            If Directory.Exists(SP & Nome) Then Directory.Delete(SP & Nome, True)
+            CompWord24.Indice = Nome : CompWord24.Articolo = "S01.002"
+            Dialogo(Sub(G)
+                        Try
+                            Esiti.Add(File.Exists(SP & Nome & "\0_Indice")) : Esiti.Add(G.grComputo(1, 0).Value)
+                            Directory.Delete(SP & Nome, True)
+                            G.grComputo.CurrentCell = G.grComputo(1, 0)
+                            Chiama(G, "grComputo_CellDoubleClick", G.grComputo, New DataGridViewCellEventArgs(1, 0))
+                            Esiti.Add(File.Exists(SP & Nome & "\0_Indice")) : Esiti.Add(G.FGrid1(0, G.FGrid1.CurrentCell.RowIndex).Value)
+                        Finally
+                            G.Close()
+                        End Try
+                    End Sub)
+            Chiama(FL, "ClicMenu", Voce, EventArgs.Empty, "")
+            Assert.Equal({True, "S01.002", True, "S01.002"}, Esiti)
+            Assert.StartsWith(Nome & "/1,", File.ReadAllLines(CompWord24.FileDef)(1))
+        Finally
+            CompWord24.Cliente = Salvati(0) : CompWord24.CartellaCorrente = Salvati(1) : CompWord24.Indice = Salvati(2) : CompWord24.PzE = Salvati(3)
+            CompWord24.Articolo = ""
+            FL.Dispose() : MF.frmGestioneArticoli.Dispose()
+        End Try
+    End Sub
+
+    ' Runs A on frmGestioneArticoli once the worksheet has it on screen.
+    Private Shared Sub Dialogo(A As Action(Of CompWord24.frmGestioneArticoli))
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               If Not MF.frmGestioneArticoli.Visible Then Exit Sub
+                               T.Stop() : A(MF.frmGestioneArticoli)
+                           End Sub
+        T.Start()
+    End Sub
+
     ' Job 11 and its rule: the analysis read from its saved form, the totals (materials, transport,
     ' labour, then safety, overhead and profit) and SALVA back into the article editor.
     <Fact>
