@@ -141,6 +141,8 @@ Partial Public Class frmFoglioLavoro
         Select Case i
 
             Case Keys.Tab
+                ' Mono inserts the Tab after KeyDown, into the emptied box, over the row's text.
+                e.Handled = True
                 i = CurrentRow + PrimoRigo
                 CL = PosPrimoPrezzo()
 

@@ -58,6 +58,8 @@ Public Class frmGestioneApertura
         FGrid1.Columns(2).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
         FGrid1.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         FGrid1.Columns(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        ' The controls are scaled to a font wider than the designer's 6 x 13 (Mono): the form grows with them.
+        FrmSize(0) *= CurrentAutoScaleDimensions.Width / 6 : FrmSize(1) *= CurrentAutoScaleDimensions.Height / 13
         BloccaForm()
 
         ' lbAutorizzazione fills Panel3, which CambiaMenu shows only in the demo version.

@@ -201,6 +201,24 @@ Public Class ApertureTests
         Assert.Equal(Directory.GetFiles(C).Select(AddressOf Path.GetFileName).OrderBy(Function(f) f), Directory.GetFiles(K).Select(AddressOf Path.GetFileName).OrderBy(Function(f) f))
     End Sub
 
+    ' Job 4 by mouse: with the controls scaled to the font, the middle of "CREA il Nuovo Lavoro"
+    ' lies inside every box that holds it, so a click there reaches it.
+    <Fact>
+    Public Sub CreaLavoro_IlPulsanteCreaRaggiungibileDalMouse()
+        Dim GA As New CompWord24.frmGestioneApertura
+        GA.Show()
+        CompWord24.CartellaCorrente = Base
+        GA.ClicMenu(Voce("Aggiungi Cartella di Lavoro"), EventArgs.Empty)
+        Application.DoEvents()
+        Dim C As Control = GA.btnCrea
+        Dim P As New Drawing.Point(C.Width \ 2, C.Height \ 2)
+        Do Until C Is GA
+            P.Offset(C.Location) : C = C.Parent
+            Assert.True(C.ClientRectangle.Contains(P), C.Name & " " & P.ToString)
+        Loop
+        GA.Dispose()
+    End Sub
+
     ' Job 5: an empty Variante and SAL, a Progetto copied from Progetto01; a second SAL is refused
     ' while the first is open, and allowed (Sal_02) once it is closed.
     <Fact>

@@ -137,6 +137,25 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 14: Tab pressed in the edit box after a measure row's text moves to its "parti simili"
+    ' and keeps the text (under Mono the Tab went into the emptied box, over the row's text).
+    <Fact>
+    Public Sub Tab_DopoIlTestoPassaAllePartiSimiliETieneIlTesto()
+        Dim FL = ConDueArticoli()
+        ' Saved first: showing the sheet loads it from the files.
+        FL.SalvaComputo(1, "")
+        FL.Show()
+        Dim R As Integer = Testata(1) + 1
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((R - FL.PrimoRigo) * 16), -1S, Nothing)
+        FL.TxtWord.Text = "Scavo A"
+        FL.TxtWord.Focus()
+        SendKeys.SendWait("{TAB}")
+        Application.DoEvents()
+        Assert.Equal(1S, CompWord24.Module1.ColonnaCorrente)
+        Assert.Equal("Scavo A", CompWord24.Module1.lstQ(1)(0, R).Value)
+        FL.Dispose()
+    End Sub
+
     ' A value typed in a measure cell, as lbDelegato_TextChanged stores it: the cell, the row's
     ' quantity (QuantitàRigo) and the amount of the row's article (ModificaQuantità).
     Private Shared Sub Misura(FL As CompWord24.frmFoglioLavoro, Rigo As Integer, Col As Integer, Valore As String)
