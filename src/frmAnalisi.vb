@@ -243,7 +243,7 @@ Public Class frmAnalisi
         If S = "Altre" Then
 
             Dim t As Int16 = Me.Top - (frmUnitàMisure.Height - Me.Height) / 2
-            frmUnitàMisure(FEdit.txtEdit, FGrid1) = New Point(Me.Left + Panel0.Left + FEdit.Left + FEdit.Width, t)
+            frmUnitàMisure(FEdit.txtEdit, gAttiva) = New Point(Me.Left + Panel0.Left + FEdit.Left + FEdit.Width, t)
 
         Else
 
@@ -1120,7 +1120,7 @@ Public Class frmAnalisi
 
     Private Sub GestioneCelle(C As Int16, R As Int16)
 
-        Dim s() As String = {"1;10;¨100¨1¨1¨¨;1", "1;11;¨10¨1¨1¨¨ %;0;1", "1;0;-8¨0.0¨2¨.;1", "1;0;14¨11.2¨2¨.;0"}
+        Dim s() As String = {"1;10;¨100¨1¨1¨¨;1", "1;11;¨10¨1¨1¨¨ %;0;1", "1;0;-8¨0.0¨2¨.;1", "1;0;14¨11.2¨2¨,;0"}
 
         If AnlSoloLettura Then s = {"1;10;¨¨¨¨¨;0;1", "1;0;¨¨¨¨¨;0;1", "1;0;¨¨¨¨¨;0;1", "1;0;¨¨¨¨¨;0;1"}
 

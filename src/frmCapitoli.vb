@@ -1018,7 +1018,7 @@ Public Class frmCapitoli
         ' there. Each line of appoggio is one row, split on tabs further down.
         GrRiepiloghi.SelectAll()
         Clipboard.SetDataObject(GrRiepiloghi.GetClipboardContent())
-        appoggio = Clipboard.GetText.Split(vbCr)
+        appoggio = Clipboard.GetText.Split(vbLf)
         ' Only row 0 is kept. Items are re-added in the new order, so row Nv is always item Nv.
         GrRiepiloghi.RowCount = 1
 

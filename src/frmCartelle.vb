@@ -160,7 +160,8 @@ Public Class frmCartelle
                 For I = 0 To A.Length - 1
                     Spz = Space(I * 4)
                     If A(I) = "" Then Exit For
-                    Arc &= A(I) & "\"
+                    ' A root that already ends in the separator ("/" where paths have no drive) gets no "\".
+                    Arc &= A(I) & If(A(I).EndsWith(Path.DirectorySeparatorChar), "", "\")
                     GrigliaDir.Rows.Add(Arc, Space(I * 4) & A(I))
                 Next
             End If
@@ -282,6 +283,8 @@ Public Class frmCartelle
             Else
                 Exit Sub
             End If
+            ' A system folder the host does not have (Favorites, CommonDocuments off Windows) opens the user's own folder.
+            If G = "" Then G = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             GrigliaDir.RowCount = 0 : PopolaGrigliaDir(G)
         End With
     End Sub

@@ -46,7 +46,7 @@ Partial Class frmElencoPrezzi
         Me.FGrid1.Name = "FGrid1"
         Me.FGrid1.ReadOnly = True
         Me.FGrid1.RowHeadersVisible = False
-        Me.FGrid1.RowTemplate.Height = 18
+        Me.FGrid1.RowTemplate.Height = 19
         Me.FGrid1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.FGrid1.Size = New System.Drawing.Size(683, 345)
         Me.FGrid1.TabIndex = 86
@@ -66,7 +66,7 @@ Partial Class frmElencoPrezzi
         Me.FGrid2.Name = "FGrid2"
         Me.FGrid2.ReadOnly = True
         Me.FGrid2.RowHeadersVisible = False
-        Me.FGrid2.RowTemplate.Height = 18
+        Me.FGrid2.RowTemplate.Height = 19
         Me.FGrid2.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.FGrid2.Size = New System.Drawing.Size(460, 180)
         Me.FGrid2.TabIndex = 88
@@ -98,7 +98,7 @@ Partial Class frmElencoPrezzi
         Me.FGrid3.Name = "FGrid3"
         Me.FGrid3.ReadOnly = True
         Me.FGrid3.RowHeadersVisible = False
-        Me.FGrid3.RowTemplate.Height = 18
+        Me.FGrid3.RowTemplate.Height = 19
         Me.FGrid3.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.FGrid3.Size = New System.Drawing.Size(460, 180)
         Me.FGrid3.TabIndex = 90

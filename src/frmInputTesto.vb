@@ -21,7 +21,7 @@ Public Class frmInputTesto
     If W = 0 Then W = 500
     ' Stored text uses Chr(160) in place of line breaks; they are turned back into CRLF for
     ' display.
-    TextBox1.Text = GrV.CurrentCell.Value.Replace(Chr(160), vbCrLf)
+    TextBox1.Text = ("" & GrV.CurrentCell.Value).Replace(Chr(160), vbCrLf)
     Dim L As New Label
     Dim T As String = ""
     Dim H As Short
@@ -98,7 +98,7 @@ Public Class frmInputTesto
         If Not Annulla Is Nothing Then Annulla.Enabled = True
       End If
     End If
-    Dispose()
+    Close() : Dispose()
   End Sub
   Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox1.KeyPress
     ' When CarInvio is 0, Enter is swallowed so no line break can be typed.

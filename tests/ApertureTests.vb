@@ -423,4 +423,37 @@ Public Class ApertureTests
         GA.Dispose()
     End Sub
 
+    ' Job 3 off Windows: "/" in the drive list lists the root's folders, and a click on each folder
+    ' of the path in turn goes down to a work folder, whose computi the dialog shows.
+    <Fact>
+    Public Sub Cartelle_DallaRadiceFinoAlLavoro()
+        Dim C As String = CreaLavoro("Radice")
+        Dim GA = Apertura(Base)
+        Dim FC = MF.frmCartelle
+        FC.lstComputer.SelectedIndex = FC.lstComputer.FindStringExact("/")
+        Chiama(FC, "lstComputer_Click", FC.lstComputer, EventArgs.Empty)
+        Assert.Equal("/", GA.lbIndirizzo.Text)
+        Dim P As String = ""
+        For Each N In C.Split("/"c).Skip(1)
+            P &= "/" & N
+            Dim R = FC.GrigliaDir.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(0).Value) = P)
+            FC.GrigliaDir.CurrentCell = R.Cells(1)
+            Chiama(FC, "GrigliaDir_CellMouseUp", FC.GrigliaDir, New DataGridViewCellMouseEventArgs(1, R.Index, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Next
+        Assert.Equal(C, GA.lbIndirizzo.Text)
+        Assert.Equal({"Progetto01"}, Nomi(GA.FGrid1))
+        GA.Dispose()
+    End Sub
+
+    ' "Documenti" off Windows, where the host has no Favorites folder, opens the user's own folder.
+    <Fact>
+    Public Sub Cartelle_DocumentiSenzaPreferiti_CartellaPersonale()
+        Dim GA = Apertura(Base)
+        Dim FC = MF.frmCartelle
+        Assert.Equal("", Environment.GetFolderPath(Environment.SpecialFolder.Favorites))
+        Chiama(FC, "btnUtente_Click", FC.btnDocumenti, EventArgs.Empty)
+        Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.Personal), GA.lbIndirizzo.Text)
+        GA.Dispose()
+    End Sub
+
 End Class

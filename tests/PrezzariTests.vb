@@ -251,6 +251,82 @@ Public Class PrezzariTests
         End Try
     End Sub
 
+    ' Job 11 by keyboard: a unit cost typed with the decimal comma is read as such (1 x 30,60 =
+    ' 30,60, not 3.060,00), and the unit picked with "Altre" goes into the group being edited
+    ' (labour here), not into the materials grid.
+    <Fact>
+    Public Sub Analisi_CostoDigitatoEUnitaNelGruppoAttivo()
+        Prepara()
+        Dim OldIndice As String = CompWord24.Indice
+        CompWord24.Indice = "§Analisi"
+        Dim EA As CompWord24.frmEditaArticoli = MF.frmEditaArticoli, AN As CompWord24.frmAnalisi = MF.frmAnalisi
+        Try
+            EA.FGrid1.ColumnCount = 3
+            For Each V As String In {"UT01 002", "Intonaco civile", "", "Mq", "0,00", "0.00", "0.00"}
+                EA.FGrid1.Rows.Add("", V, "")
+            Next
+            EA.FGrid1.CurrentCell = EA.FGrid1(1, 0)
+            AN.Grd = EA.FGrid1
+            AN.LeggeAnalisi("¶¶Operaio comune¥¥1¥0,00¥0,00¶0¥0¥0¥")
+            AN.Show()
+            ' The labour row's cost retyped through the cell editor.
+            AN.FGrid3.CurrentCell = AN.FGrid3(3, 0)
+            AN.FGrid1_CellMouseUp(AN.FGrid3, Nothing)
+            Dim FE As CompWord24.FormEdit = AN.GetType.GetField("FEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(AN)
+            FE.CellaGrigliaAttiva(3, 0)
+            FE.txtEdit.SelectAll()
+            For Each K As Char In "30,60"
+                Chiama(FE, "txtEdit_KeyPress", FE.txtEdit, New KeyPressEventArgs(K))
+            Next
+            Assert.Equal("30,60", AN.FGrid3(4, 0).Value)
+            Assert.Equal("30,60", AN.lbTot0.Text)
+            ' "Altre" opens the unit list; "Ore" chosen and confirmed.
+            AN.FGrid3.CurrentCell = AN.FGrid3(1, 0)
+            Dim T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   Dim UM = Application.OpenForms.OfType(Of CompWord24.frmUnitàMisure).FirstOrDefault
+                                   If UM Is Nothing OrElse Not UM.Visible Then Exit Sub
+                                   T.Stop()
+                                   UM.GetType.GetField("UM", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(UM, "Ore")
+                                   Chiama(UM, "btnChiudi_Click", UM.btnChiudi, EventArgs.Empty)
+                               End Sub
+            T.Start()
+            AN.menuUnita_Click(Nothing, EventArgs.Empty)
+            Assert.Equal("Ore", AN.FGrid3(1, 0).Value)
+            Assert.DoesNotContain("Ore", AN.FGrid1.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).Select(Function(c) CStr(c.Value)))
+        Finally
+            CompWord24.Indice = OldIndice
+            AN.Dispose() : EA.Dispose()
+        End Try
+    End Sub
+
+    ' The long-text dialog opened on a new, empty row (the analysis' description cell): it loads
+    ' and takes its place beside the cell, and O.K. writes the typed text into the cell.
+    <Fact>
+    Public Sub InputTesto_RigoVuoto_ApreEScriveIlTesto()
+        Dim G As New DataGridView With {.ColumnCount = 1}
+        Dim F As New Form With {.ShowInTaskbar = False}
+        F.Controls.Add(G)
+        F.Show()
+        G.Rows.Add()
+        G.CurrentCell = G(0, 0)
+        Dim IT As CompWord24.frmInputTesto = MF.frmInputTesto, Dove As Drawing.Point
+        IT.ImpostaForm(G, "1;10;¨100¨1¨1¨¨;1", New Drawing.Rectangle(40, 300, 0, 250)) = New TextBox
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               If Not IT.Visible Then Exit Sub
+                               T.Stop()
+                               Dove = IT.Location
+                               IT.TextBox1.Text = "Operaio comune"
+                               Chiama(IT, "btnOK_Click", IT.btnOK, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        IT.ShowDialog()
+        Assert.Equal("Operaio comune", G(0, 0).Value)
+        Assert.Equal(40, Dove.X)
+        F.Dispose()
+    End Sub
+
     ' Job 9, "COPIA da PREZZARI": with a user list's chapter open, the chapter picked in the index
     ' of another list fills the copy grid (even when PzE already names it), and "COPIA gli Articoli
     ' selezionati" writes the ticked articles, 4 rows each, into the user chapter in place of its
