@@ -36,10 +36,6 @@ Public Class ApertureTests
         Try : Directory.Delete(Base, True) : Catch : End Try
     End Sub
 
-    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
-        Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, O, A)
-    End Function
-
     ' What the opener got (it runs apart from the program: waited for up to 5 s).
     Private Function Aperti() As String
         Dim F As String = Path.Combine(Base, "aperti")
@@ -73,21 +69,6 @@ Public Class ApertureTests
                  Return False
              End Function)
     End Sub
-
-    ' A work folder made by "CREA il Nuovo Lavoro" (job 4); A copies another work folder.
-    Private Function CreaLavoro(Nome As String, Optional A As String = "") As String
-        Dim GA As New CompWord24.frmGestioneApertura
-        GA.lbCartella.Text = Base
-        GA.txtLavoro.Text = Nome
-        GA.chCopia.Checked = A <> ""
-        GA.lbCopiaCartella.Text = A
-        Try
-            Chiama(GA, "btnCrea_Click", GA.btnCrea, EventArgs.Empty)
-        Catch ex As TargetInvocationException
-            ' The folder list shown after the creation needs an opening dialog on screen.
-        End Try
-        Return Path.Combine(Base, Nome & "_cwd24")
-    End Function
 
     ' The opening dialog on the existing works of folder C ("Lavori Esistenti").
     Private Function Apertura(C As String) As CompWord24.frmGestioneApertura
@@ -156,7 +137,7 @@ Public Class ApertureTests
     ' Job 2: the program started with a computo's path reads it in a worksheet with no saving.
     <Fact>
     Public Sub SolaLettura_IlComputoDellArgomentoNelFoglioDiLavoro()
-        Dim C As String = CreaLavoro("Lettura")
+        Dim C As String = CreaLavoro(Base, "Lettura")
         CompWord24.Cliente = C & "\Progetto01"
         CompWord24.SoloLettura = True
         MF.FormAvvio.ComputoSoloLettura()
@@ -171,7 +152,7 @@ Public Class ApertureTests
     ' Job 3: "Apri" (the double-click handler) opens the worksheet on the selected computo.
     <Fact>
     Public Sub Apri_IlComputoSelezionatoNelFoglioDiLavoro()
-        Dim C As String = CreaLavoro("Apri")
+        Dim C As String = CreaLavoro(Base, "Apri")
         Dim GA = Apertura(C)
         Dim Aperto As String = ""
         Ogni(Function()
@@ -191,13 +172,13 @@ Public Class ApertureTests
     ' Job 4: a new work folder, and one made as a copy of it.
     <Fact>
     Public Sub CreaLavoro_NuovoEComeCopia()
-        Dim C As String = CreaLavoro("Scuola")
+        Dim C As String = CreaLavoro(Base, "Scuola")
         For Each F In {"DatiGenerali", "Progetto01", "Progetto01_Prg", "Progetto01_Art", "ArticoliLavoro"}
             Assert.True(File.Exists(Path.Combine(C, F)), F)
         Next
         Assert.Equal("Progetto01", File.ReadAllLines(Path.Combine(C, "DatiGenerali"))(0))
         File.WriteAllText(Path.Combine(C, "Variante01"), "x")
-        Dim K As String = CreaLavoro("Palestra", C)
+        Dim K As String = CreaLavoro(Base, "Palestra", C)
         Assert.Equal(Directory.GetFiles(C).Select(AddressOf Path.GetFileName).OrderBy(Function(f) f), Directory.GetFiles(K).Select(AddressOf Path.GetFileName).OrderBy(Function(f) f))
     End Sub
 
@@ -224,7 +205,7 @@ Public Class ApertureTests
     <Fact>
     Public Sub AggiungeComputi_EUnSalSoloDopoLaChiusuraDelPrecedente()
         Dim Spc As Char = Chr(160)
-        Dim C As String = CreaLavoro("Computi")
+        Dim C As String = CreaLavoro(Base, "Computi")
         Dim GA = Apertura(C)
         Risponde(DialogResult.OK)
         GA.ClicMenu(Voce(Spc & Spc & " Vuota"), EventArgs.Empty)
@@ -250,7 +231,7 @@ Public Class ApertureTests
     ' with its files once confirmed.
     <Fact>
     Public Sub Elimina_UfficialeESalNonUltimoRifiutati_AltroProgettoEliminato()
-        Dim C As String = CreaLavoro("Elimina")
+        Dim C As String = CreaLavoro(Base, "Elimina")
         File.Copy(Path.Combine(C, "Progetto01"), Path.Combine(C, "Progetto02"))
         File.Copy(Path.Combine(C, "Progetto01_Prg"), Path.Combine(C, "Progetto02_Prg"))
         File.Copy(Path.Combine(C, "Progetto01_Art"), Path.Combine(C, "Progetto02_Art"))
@@ -272,7 +253,7 @@ Public Class ApertureTests
     ' SAL after a gap in the numbering "*".
     <Fact>
     Public Sub ListaComputi_UfficialeSalChiusoESalFuoriNumerazione()
-        Dim C As String = CreaLavoro("Lista")
+        Dim C As String = CreaLavoro(Base, "Lista")
         ScrivePrg(C, "Sal_01", True, "Progetto01") : ScrivePrg(C, "Sal_03", False, "Progetto01")
         CompWord24.CartellaCorrente = C
         CompWord24.Module1.DatiGeneraliLegge()
@@ -349,7 +330,7 @@ Public Class ApertureTests
     ' AD\Raffronto-<A>-<B>.
     <Fact>
     Public Sub Raffronto_ConfrontaEStampaInAttiDefinitivi()
-        Dim C As String = CreaLavoro("Raffronto")
+        Dim C As String = CreaLavoro(Base, "Raffronto")
         Dim Art As String = "Prova Edile 2024¶E01.001¶"
         File.WriteAllText(Path.Combine(C, "ArticoliLavoro"), Art & vbCrLf & vbTab & vbTab & "6.85" & vbTab & vbTab & vbTab & "Mc" & New String(vbTab(0), 8) & "Scavo di sbancamento." & vbTab & "Scavo" & New String(vbTab(0), 4) & "28.00" & vbTab & vbTab & "2.50" & vbCrLf)
         For Each P In {New With {.N = "Progetto01", .Q = "60.00"}, New With {.N = "Variante01", .Q = "70.00"}}
@@ -427,7 +408,7 @@ Public Class ApertureTests
     ' of the path in turn goes down to a work folder, whose computi the dialog shows.
     <Fact>
     Public Sub Cartelle_DallaRadiceFinoAlLavoro()
-        Dim C As String = CreaLavoro("Radice")
+        Dim C As String = CreaLavoro(Base, "Radice")
         Dim GA = Apertura(Base)
         Dim FC = MF.frmCartelle
         FC.lstComputer.SelectedIndex = FC.lstComputer.FindStringExact("/")

@@ -22,10 +22,6 @@ Public Class CronoTests
         Try : Directory.Delete(Base, True) : Catch : End Try
     End Sub
 
-    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
-        Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, O, A)
-    End Function
-
     Private Shared Function Voce(Testo As String) As Label
         Return New Label With {.Text = Testo}
     End Function
@@ -42,15 +38,7 @@ Public Class CronoTests
         Directory.CreateDirectory(Base)
         CompWord24.IngObneNix = Base & "/IOB/"
         Directory.CreateDirectory(CompWord24.IngObneNix & "Temp")
-        Dim GA As New CompWord24.frmGestioneApertura
-        GA.lbCartella.Text = Base
-        GA.txtLavoro.Text = "Prova"
-        Try
-            Chiama(GA, "btnCrea_Click", Nothing, EventArgs.Empty)
-        Catch ex As TargetInvocationException
-            ' The folder list shown after the creation is not this test's concern.
-        End Try
-        CompWord24.CartellaCorrente = Path.Combine(Base, "Prova_cwd24")
+        CompWord24.CartellaCorrente = Banco.CreaLavoro(Base, "Prova")
         CompWord24.Cliente = CompWord24.CartellaCorrente & "\Progetto01"
         MF.FormAvvio.CartellaNuovoCompWord()
     End Sub

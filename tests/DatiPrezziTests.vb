@@ -21,21 +21,9 @@ Public Class DatiPrezziTests
         Directory.Delete(C, True)
     End Sub
 
-    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
-        Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, O, A)
-    End Function
-
     ' A new work made by "CREA il Nuovo Lavoro" (btnCrea_Click), its Progetto01 in the worksheet.
     Private Function ApreNuovoLavoro() As CompWord24.frmFoglioLavoro
-        Dim GA As New CompWord24.frmGestioneApertura
-        GA.lbCartella.Text = C
-        GA.txtLavoro.Text = "Prova"
-        Try
-            Chiama(GA, "btnCrea_Click", Nothing, EventArgs.Empty)
-        Catch ex As TargetInvocationException
-            ' The folder list shown after the creation is job 4's concern.
-        End Try
-        CompWord24.CartellaCorrente = Path.Combine(C, "Prova_cwd24")
+        CompWord24.CartellaCorrente = CreaLavoro(C, "Prova")
         Return Apre("Progetto01")
     End Function
 

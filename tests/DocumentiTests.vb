@@ -2,10 +2,6 @@ Imports System.Reflection
 
 Public Class DocumentiTests
 
-    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
-        Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.OptionalParamBinding, Nothing, O, A)
-    End Function
-
     ' Articles of the test list: code, unit price, unit, text.
     Private Shared ReadOnly Articoli()() As String = {
         ({"E01.001", "6.85", "Mc", "Scavo di sbancamento"}),
@@ -39,15 +35,7 @@ Public Class DocumentiTests
         CompWord24.IngObneNix = T & "/IOB/"
         CompWord24.FileTemp = CompWord24.IngObneNix & "Temp\FileTemp"
         Directory.CreateDirectory(CompWord24.IngObneNix & "Temp")
-        Dim GA As New CompWord24.frmGestioneApertura
-        GA.lbCartella.Text = T
-        GA.txtLavoro.Text = "Scuola"
-        Try
-            Chiama(GA, "btnCrea_Click", Nothing, EventArgs.Empty)
-        Catch ex As TargetInvocationException
-            ' What follows the creation (the folder list of the dialog) is not this test's concern.
-        End Try
-        Dim C As String = Path.Combine(T, "Scuola_cwd24")
+        Dim C As String = CreaLavoro(T, "Scuola")
         Dim Lista As New List(Of String)
         For Each A In Articoli
             Lista.Add("Prova Edile 2024¶" & A(0) & "¶")
@@ -65,7 +53,7 @@ Public Class DocumentiTests
         CompWord24.DatiGeneraliLegge()
         For Each N In Altri
             CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
-            GA = New CompWord24.frmGestioneApertura
+            Dim GA As New CompWord24.frmGestioneApertura
             GA.GetType.GetField("NuovoComputo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(GA, C & "\" & N)
             Try
                 Chiama(GA, "CreaNuovoComputo", "")

@@ -10,10 +10,6 @@ Public Class FoglioLavoroTests
         CompWord24.IngObneNix = Salvati(0) : CompWord24.CartellaCorrente = Salvati(1) : CompWord24.Cliente = Salvati(2)
     End Sub
 
-    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
-        Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, O, A)
-    End Function
-
     ' A new work folder made by the opening dialog's "CREA il Nuovo Lavoro" (btnCrea_Click), with
     ' its Progetto01 opened in the worksheet as the opening dialog does (the computo list first).
     Private Shared Function ApreNuovoLavoro() As CompWord24.frmFoglioLavoro
@@ -21,15 +17,7 @@ Public Class FoglioLavoroTests
         Directory.CreateDirectory(C)
         CompWord24.IngObneNix = C & "/IOB/"
         Directory.CreateDirectory(CompWord24.IngObneNix & "Temp")
-        Dim GA As New CompWord24.frmGestioneApertura
-        GA.lbCartella.Text = C
-        GA.txtLavoro.Text = "Prova"
-        Try
-            Chiama(GA, "btnCrea_Click", Nothing, EventArgs.Empty)
-        Catch ex As TargetInvocationException
-            ' What follows the creation (the folder list of the dialog) is not this test's concern.
-        End Try
-        CompWord24.CartellaCorrente = Path.Combine(C, "Prova_cwd24")
+        CompWord24.CartellaCorrente = CreaLavoro(C, "Prova")
         CompWord24.Cliente = CompWord24.CartellaCorrente & "\Progetto01"
         CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
         Dim FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro

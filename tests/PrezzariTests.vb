@@ -24,10 +24,6 @@ Public Class PrezzariTests
     ' The program's default form instances (frmPrezzari, frmGestioneIndici, ...).
     Private Shared ReadOnly MF As CompWord24.My.MyProject.MyForms = CompWord24.My.MyProject.Forms
 
-    Private Shared Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
-        Return O.GetType.GetMethod(Nome, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(O, A)
-    End Function
-
     ' Answers the next message box (the program's MsgBox calls) with R, and keeps its text.
     Private Shared Testi As New List(Of String)
     Private Shared Sub Risponde(R As DialogResult)
@@ -164,13 +160,7 @@ Public Class PrezzariTests
         Dim Salvati() As String = {CompWord24.Cliente, CompWord24.CartellaCorrente, CompWord24.Indice, CompWord24.PzE}
         Dim FL As CompWord24.frmFoglioLavoro = MF.frmFoglioLavoro
         Try
-            Dim GA As New CompWord24.frmGestioneApertura
-            GA.lbCartella.Text = CompWord24.IngObneNix.TrimEnd("\"c) : GA.txtLavoro.Text = "Strada"
-            Try
-                Chiama(GA, "btnCrea_Click", Nothing, EventArgs.Empty)
-            Catch ex As Reflection.TargetInvocationException
-                ' The folder list shown after the creation needs the opening dialog on screen.
-            End Try
+            CreaLavoro(CompWord24.IngObneNix.TrimEnd("\"c), "Strada")
             CompWord24.CartellaCorrente = CompWord24.IngObneNix & "Strada_cwd24"
             CompWord24.Cliente = CompWord24.CartellaCorrente & "\Progetto01"
             MF.FormAvvio.CartellaNuovoCompWord()
