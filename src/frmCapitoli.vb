@@ -437,11 +437,15 @@ Public Class frmCapitoli
             G = ""
 
             ' When the last subchapter is the lump-sum one, it gets C in the group column, no
-            ' chapter number, and its title cut at þ.
+            ' chapter number, and its title cut at þ. The safety one ("¥") gets S likewise.
             If A = SubNum And LavoriACorpo(lstQ(A)(0, 0).Value) Then
                 G = "C"
                 S = ""
                 I = I.Split("þ")(0).Trim
+            ElseIf A = SubNum And T.Contains("¥") Then
+                G = "S"
+                S = ""
+                I = I.Trim
             End If
             FGrid1.Rows.Add(Nothing, A.ToString, Imp, P, G, "", S, N, "", "", I)
             R = FGrid1.RowCount - 1
@@ -950,6 +954,8 @@ Public Class frmCapitoli
         Dim S As String = ""
         Dim Tg As String = ""
         Dim Ts As String = ""
+        Dim Gn As String = ""
+        Dim Cn As String = ""
         For R = 0 To FGrid1.RowCount - 1
             If FGrid1(4, R).Value = "C" Then
                 FGrid1(10, R).Value = "LAVORI A CORPOþ"
@@ -962,9 +968,16 @@ Public Class frmCapitoli
             If P Is Nothing Then P = ""
 
             FGrid1.Rows(R).Visible = True
+            ' The safety chapter closes the list under the last subgroup; the "¥" after its
+            ' numbers is what the totals read into CapitoliSicurezza.
+            If FGrid1(4, R).Value = "S" Then
+                FGrid1(10, R).Value = Tg & Chr(160) & "/" & Ts & Chr(160) & "/" & P.Trim & "þ" & Gn & Ns & (Val(Cn) + 1).ToString("00") & "¥"
+                Exit For
+            End If
             If FGrid1(4, R).Value <> "" Then
                 S = ""
                 N = FGrid1(4, R).Value
+                Gn = N
                 Tg = P.Trim
                 ' The § marker is ¶, the 2-digit group number, two spaces and the group reference,
                 ' so GestioneSub finds exactly 4 characters after ¶.
@@ -974,15 +987,17 @@ Public Class frmCapitoli
                 If A <> "§" Then S = ""
                 Ns = FGrid1(5, R).Value
                 Ts = P.Trim
-                If A = "#" Then S = "¶" & N & Ns & Rf.Trim
+                If A = "#" Then S = "¶" & Gn & Ns & Rf.Trim
             End If
             If FGrid1(6, R).Value <> "" Then
                 N = FGrid1(10, R).Value
                 If N Is Nothing Then N = ""
                 ' This is the title format GestioneSub decodes: group, Chr(160), /, subgroup,
-                ' Chr(160), /, chapter, þ. Then come © and the chapter reference unless measured,
-                ' then the group marker.
-                Dim Pr As String = Tg & Chr(160) & "/" & Ts & Chr(160) & "/" & N.Trim & "þ"
+                ' Chr(160), /, chapter, þ, the group, subgroup and chapter numbers the print reads
+                ' (two digits each). Then come © and the chapter reference unless measured, then
+                ' the group marker.
+                Cn = FGrid1(6, R).Value
+                Dim Pr As String = Tg & Chr(160) & "/" & Ts & Chr(160) & "/" & N.Trim & "þ" & Gn & Ns & Val(Cn).ToString("00")
                 N = FGrid1(7, R).Value
                 If N Is Nothing Then N = ""
 
@@ -991,10 +1006,10 @@ Public Class frmCapitoli
                 FGrid1(10, R).Value = Pr
             End If
         Next
-        ' Backward, so RemoveAt does not skip the row that moves up. The trailing blank or S row
-        ' is removed too, and the lump-sum C row stays.
+        ' Backward, so RemoveAt does not skip the row that moves up. The trailing blank row is
+        ' removed too, and the lump-sum C row and the safety S row stay.
         For R = FGrid1.RowCount - 1 To 0 Step -1 'RIMUOVE TUTTI I SERVITORI DEI GRUPPI
-            If FGrid1(4, R).Value = "C" Then Continue For
+            If FGrid1(4, R).Value = "C" Or FGrid1(4, R).Value = "S" Then Continue For
             If FGrid1(6, R).Value = "" Then FGrid1.Rows.RemoveAt(R)
         Next
     End Sub

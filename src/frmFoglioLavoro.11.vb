@@ -416,6 +416,7 @@ Partial Public Class frmFoglioLavoro
         'This sub serves to recalculate all row totals
         TotalGen = New Double(3) {}
         TotRibInc = New Double(3, SubNum) {}
+        CapitoliSicurezza = 0
         ReDim NumPrezSub(SubNum)
         Dim LastRow As Short
         ' SM is built from the last two "¶" pieces of PrimiRighi(4) before "/". This needs at
@@ -500,6 +501,7 @@ ProcediNormale:
         'Questa funzione sostituisce la Sub Ricalcolo
         TotalGen = New Double(3) {}
         TotRibInc = New Double(3, SubNum) {}
+        CapitoliSicurezza = 0
         Dim C As Short
         With GrRiepiloghi
             C = .RowCount - 1

@@ -4,10 +4,10 @@ Public Class FoglioLavoroTests
     Implements IDisposable
 
     ' The globals the tests set are put back after each test.
-    Private ReadOnly Salvati() As String = {CompWord24.IngObneNix, CompWord24.CartellaCorrente, CompWord24.Cliente}
+    Private ReadOnly Salvati() As String = {CompWord24.IngObneNix, CompWord24.CartellaCorrente, CompWord24.Cliente, CompWord24.FileTemp}
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        CompWord24.IngObneNix = Salvati(0) : CompWord24.CartellaCorrente = Salvati(1) : CompWord24.Cliente = Salvati(2)
+        CompWord24.IngObneNix = Salvati(0) : CompWord24.CartellaCorrente = Salvati(1) : CompWord24.Cliente = Salvati(2) : CompWord24.FileTemp = Salvati(3)
     End Sub
 
     ' A new work folder made by the opening dialog's "CREA il Nuovo Lavoro" (btnCrea_Click), with
@@ -149,7 +149,7 @@ Public Class FoglioLavoroTests
     Private Shared Sub Misura(FL As CompWord24.frmFoglioLavoro, Rigo As Integer, Col As Integer, Valore As String)
         ' The click on the row makes its article the current one (Prz).
         Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Rigo - FL.PrimoRigo) * 16), -1S, Nothing)
-        CompWord24.Module1.lstQ(1)(Col, Rigo).Value = Valore
+        CompWord24.Module1.lstQ(CompWord24.SubCor)(Col, Rigo).Value = Valore
         FL.QuantitàRigo(CShort(Rigo), "/")
         Chiama(FL, "ModificaQuantità", CShort(Rigo), CShort(Col), 0.0F)
         FL.AggiornaPrimirighi()
@@ -214,7 +214,7 @@ Public Class FoglioLavoroTests
 
     ' The row of the n-th article heading in the sheet.
     Private Shared Function Testata(n As Integer) As Integer
-        Return CompWord24.Module1.lstQ(1).Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(0).Value).Contains("œ")).ElementAt(n - 1).Index
+        Return CompWord24.Module1.lstQ(CompWord24.SubCor).Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(0).Value).Contains("œ")).ElementAt(n - 1).Index
     End Function
 
     ' Job 17: F2 in a new (empty) computo adds article 1 "SenzaCodice" (mc, 12,50); 2 x 3 x 4 = 24
@@ -534,12 +534,95 @@ Public Class FoglioLavoroTests
         T.Start()
         Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
         FL.SalvaComputo(1, "")
-        Dim Corpo As String = "Edifici" & ChrW(160) & "/" & ChrW(160) & "/þ©¶01  CdO1"
-        Assert.Equal({Corpo, Corpo, ChrW(160) & "/" & ChrW(160) & "/þ"}, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Where(Function(r) r.Contains("þ")).Select(Function(r) r.Split(vbTab)(0)).ToArray)
+        Dim Corpo As String = "Edifici" & ChrW(160) & "/" & ChrW(160) & "/þ01{0}01©¶01  CdO1"
+        Assert.Equal({String.Format(Corpo, "01"), String.Format(Corpo, "02"), ChrW(160) & "/" & ChrW(160) & "/þ020101"}, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Where(Function(r) r.Contains("þ")).Select(Function(r) r.Split(vbTab)(0)).ToArray)
         FL.Dispose()
         FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
         Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
         Assert.Equal(3, FL.GrCapitoli.RowCount)
+        FL.Dispose()
+    End Sub
+
+    ' Job 22, safety chapter: ".-Per Voci Sicurezza" gives a VOCI SICUREZZA chapter (it used to be
+    ' dropped on saving); 7 x 10,00 in it are the safety chapters' amount on frmSicurezza's row 2,
+    ' once only after recalculations, and it comes back as the safety row. The printed computo reads
+    ' each chapter's numbers after "þ", which frmCapitoli did not write (the print threw).
+    <Fact>
+    Public Sub Capitoli_PerVociSicurezza_ImportoSicurezzaEStampa()
+        Dim FL = ApreNuovoLavoro()
+        Dim T As New Timer With {.Interval = 300}
+        Dim Righe As New List(Of String)
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                               Dim U As Integer = FC.FGrid1.RowCount - 1
+                               Righe.Add(CStr(FC.FGrid1(4, U).Value) & CStr(FC.FGrid1(10, U).Value))
+                               FC.ClicMenu(New Label With {.Text = "Per Voci Sicurezza"}, EventArgs.Empty)
+                               FC.ClicMenu(New Label With {.Text = "Salva e Chiudi"}, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        Assert.Equal(2, FL.GrCapitoli.RowCount)
+        FL.GrCapitoli.CurrentCell = FL.GrCapitoli(0, 1)
+        FL.GrCapitoli_CellMouseUp(FL.GrCapitoli, New DataGridViewCellMouseEventArgs(0, 1, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
+        Dim Chiudi As New Timer With {.Interval = 300}
+        AddHandler Chiudi.Tick, Sub(o, e)
+                                    Chiudi.Stop()
+                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
+                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "S.001", "Prova¥?¥10,00¥/ Cad --> Mano d'Opera= 0.00% • Sicurezza= 0.00%¥Recinzione¥Recinzione")
+                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
+                                End Sub
+        Chiudi.Start()
+        Chiama(FL, "InserisciArticoli")
+        Misura(FL, Testata(1) + 1, 3, "7")
+        FL.AggiornaComputo(False, True)
+        FL.AggiornaComputo(False, True)
+        Assert.Equal(70.0, CompWord24.CapitoliSicurezza)
+        CompWord24.FileTemp = CompWord24.IngObneNix & "Temp\FileTemp"
+        CompWord24.CreaRTF.AvviaStampaComputo("sComputo")
+        Assert.Contains("VOCI SICUREZZA", File.ReadAllText(CompWord24.IngObneNix & "Temp/FileTemp.Doc", System.Text.Encoding.GetEncoding(1252)))
+        FL.SalvaComputo(1, "")
+        FL.Dispose()
+        FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
+        Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+        Dim D = CompWord24.My.MyProject.Forms.frmDatiGenerali
+        D.Index = 2
+        D.Show()
+        Assert.Equal("70,00", CompWord24.My.MyProject.Forms.frmSicurezza.FGrid1(3, 2).Value)
+        D.Dispose()
+        T.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        Assert.Equal({"", "SVOCI SICUREZZA"}, Righe)
+        FL.Dispose()
+    End Sub
+
+    ' Job 22, Corpo d'Opera on a second subgroup: its reference "CdO2" is kept whole in the
+    ' chapter's title and shown again (the group number was taken from the chapter above: "O2").
+    <Fact>
+    Public Sub Capitoli_SecondoSottoGruppoCorpoDOpera_RiferimentoIntero()
+        Dim FL = ApreNuovoLavoro()
+        Dim T As New Timer With {.Interval = 300}
+        Dim Rif As New List(Of String)
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                               If Rif.Count = 0 Then
+                                   FC.FGrid1.CurrentCell = FC.FGrid1(10, 2)
+                                   FC.ClicMenu(New Label With {.Text = "SottoGruppo"}, EventArgs.Empty)
+                                   Dim R As Integer = Enumerable.Range(0, FC.FGrid1.RowCount).First(Function(x) CStr(FC.FGrid1(5, x).Value) = "02")
+                                   FC.FGrid1.CurrentCell = FC.FGrid1(3, R)
+                                   Chiama(FC, "FGrid1_CellMouseUp", FC.FGrid1, New DataGridViewCellMouseEventArgs(3, R, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
+                                   FC.FGrid1(7, R).Value = "CdO2"
+                               End If
+                               Rif.Add(CStr(FC.FGrid1(7, 1).Value))
+                               FC.ClicMenu(New Label With {.Text = "Salva e Chiudi"}, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        Assert.EndsWith("©¶0102CdO2", CStr(CompWord24.Module1.lstQ(2)(0, 0).Value))
+        T.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        Assert.Equal("CdO2", Rif(1))
         FL.Dispose()
     End Sub
 
@@ -560,8 +643,8 @@ Public Class FoglioLavoroTests
         T.Start()
         Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
         FL.SalvaComputo(1, "")
-        Dim Vuoto As String = ChrW(160) & "/" & ChrW(160) & "/þ"
-        Assert.Equal({"Strade" & Vuoto, Vuoto}, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Where(Function(r) r.Contains("þ")).Select(Function(r) r.Split(vbTab)(0)).ToArray)
+        Dim Vuoto As String = ChrW(160) & "/" & ChrW(160) & "/þ0"
+        Assert.Equal({"Strade" & Vuoto & "10101", Vuoto & "20101"}, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Where(Function(r) r.Contains("þ")).Select(Function(r) r.Split(vbTab)(0)).ToArray)
         FL.Dispose()
     End Sub
 
