@@ -268,14 +268,16 @@ Public Class frmCapitoli
             If A.StartsWith("chiudi") Then
                 Me.Close() 'ESEGUIRE OGNI PROCEDURA PRIMA DI CHIUDERE
             Else
-                ' Save and Cancel are disabled before Close so FormClosing does not ask again.
+                ' Save and Cancel are disabled before closing so FormClosing does not ask again.
+                ' The form is hidden by now: Mono ignores Close() on a hidden modal form, and the
+                ' worksheet it disabled stayed so; DialogResult closes it on both.
                 If A.StartsWith("salva") Then
                     Dim R As Short = 0
                     ChiudeCapitoli(R)
                     If R = -1 Then Exit Sub
                     FMenu.lbSalva.Enabled = False
                     FMenu.lbAnnulla.Enabled = False
-                    Me.Close()
+                    Me.DialogResult = DialogResult.OK
                 End If
 
                 If A.StartsWith("annulla") Then

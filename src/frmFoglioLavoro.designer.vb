@@ -423,7 +423,7 @@ Partial Class frmFoglioLavoro
         Me.GrCapitoli.ReadOnly = True
         Me.GrCapitoli.RowHeadersVisible = False
         Me.GrCapitoli.RowTemplate.DefaultCellStyle.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.GrCapitoli.RowTemplate.Height = 16
+        Me.GrCapitoli.RowTemplate.Height = 19
         Me.GrCapitoli.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.GrCapitoli.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.GrCapitoli.ShowCellToolTips = False

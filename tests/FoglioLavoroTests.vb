@@ -11,8 +11,9 @@ Public Class FoglioLavoroTests
     End Sub
 
     ' A new work folder made by the opening dialog's "CREA il Nuovo Lavoro" (btnCrea_Click), with
-    ' its Progetto01 opened in the worksheet as the opening dialog does (the computo list first).
-    Private Shared Function ApreNuovoLavoro() As CompWord24.frmFoglioLavoro
+    ' its Progetto01 opened in the worksheet as the opening dialog does (the computo list first);
+    ' without Carica the worksheet is left for ShowDialog to load.
+    Private Shared Function ApreNuovoLavoro(Optional Carica As Boolean = True) As CompWord24.frmFoglioLavoro
         Dim C As String = Path.Combine(Path.GetTempPath(), "cw24fl_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(C)
         CompWord24.IngObneNix = C & "/IOB/"
@@ -21,7 +22,7 @@ Public Class FoglioLavoroTests
         CompWord24.Cliente = CompWord24.CartellaCorrente & "\Progetto01"
         CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
         Dim FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
-        Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+        If Carica Then Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
         Return FL
     End Function
 
@@ -594,6 +595,40 @@ Public Class FoglioLavoroTests
         Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
         Assert.Equal({"", "SVOCI SICUREZZA"}, Righe)
         FL.Dispose()
+    End Sub
+
+    ' Job 22 as a user meets it: the worksheet shown modally, as the opening dialog shows it, is
+    ' enabled again after frmCapitoli's "Salva e Chiudi" (Mono ignored Close() on the hidden
+    ' frmCapitoli, and the worksheet it had disabled stayed greyed).
+    <Fact>
+    Public Sub Capitoli_SalvaEChiudi_FoglioModaleDiNuovoAttivo()
+        Dim FL = ApreNuovoLavoro(False)
+        Dim Attivo As Boolean = False
+        Dim Capitoli As New Timer With {.Interval = 500}
+        Dim Foglio As New Timer With {.Interval = 500}
+        AddHandler Capitoli.Tick, Sub(o, e)
+                                      Capitoli.Stop()
+                                      Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                                      FC.ClicMenu(New Label With {.Text = "Nuovo"}, EventArgs.Empty)
+                                      FC.ClicMenu(New Label With {.Text = "Salva e Chiudi"}, EventArgs.Empty)
+                                  End Sub
+        AddHandler Foglio.Tick, Sub(o, e)
+                                    Foglio.Stop()
+                                    Capitoli.Start()
+                                    Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+                                    Attivo = FL.Enabled
+                                    ' Closed as a conversion closes it: no save question, no opening dialog.
+                                    FL.Enabled = True
+                                    CompWord24.ConversioneInCorso = True
+                                    FL.Close()
+                                End Sub
+        Foglio.Start()
+        Try
+            FL.ShowDialog()
+        Finally
+            CompWord24.ConversioneInCorso = False
+        End Try
+        Assert.True(Attivo)
     End Sub
 
     ' Job 22, Corpo d'Opera on a second subgroup: its reference "CdO2" is kept whole in the
