@@ -142,21 +142,22 @@ Public Class frmCalendario
 
         Else
 
-            ' Hiding keeps the form and Label2 readable. Label2 is "" after Annulla and "-" after
-            ' Data Nulla.
-            Me.Visible = False
+            ' Closing a dialog only hides it, so the form and Label2 stay readable. Label2 is ""
+            ' after Annulla and "-" after Data Nulla. (A bare hide left the calling form disabled
+            ' under Mono, which enables it again only when the dialog closes.)
+            Me.Close()
         End If
     End Sub
     Private Sub Button2_Click_1(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         Label2.Text = ""
 
-        Me.Visible = False
+        Me.Close()
     End Sub
 
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
         Label2.Text = "-"
 
-        Me.Visible = False
+        Me.Close()
 
     End Sub
 

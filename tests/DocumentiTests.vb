@@ -161,6 +161,31 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
+    ' Job 28, a date from the calendar: its OK writes the date into the verbale's cell and the
+    ' verbale is enabled again (the calendar only hid itself, and under Mono the verbale stayed
+    ' disabled).
+    <Fact>
+    Public Sub Calendario_DataNellaCellaEVerbaleDiNuovoAttivo()
+        Dim C As String = Lavoro()
+        Apre(C, "Progetto01")
+        Dim V = CompWord24.My.MyProject.Forms.frmVerbali
+        V.Show()
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim K = CompWord24.My.MyProject.Forms.frmCalendario
+                               Chiama(K, "Button1_Click_1", K.Button1, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        CompWord24.MieVariabili.VisualizzaCalendario(V.GrConsegna(2, 0), New Drawing.Point(10, 10), "01/03/2025", "")
+        Dim Attivo As Boolean = V.Enabled
+        V.Enabled = True
+        Assert.Equal("01/03/2025", V.GrConsegna(2, 0).Value)
+        Assert.True(Attivo)
+        V.Dispose()
+        CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
+    End Sub
+
     ' Job 27: the default quadro starts with its "Lavori in economia" row (the first line of a _Qdr
     ' is the available amount); B sums its sub-items into their sub-chapter and A + B is the total.
     ' SALVA writes <computo>_Qdr, STAMPA the quadro with the amounts.
@@ -213,6 +238,23 @@ Public Class DocumentiTests
         Assert.DoesNotContain("152,30", Testo)
         E.Dispose()
         CompWord24.My.MyProject.Forms.frmRiepilogo.Dispose()
+        FL.Dispose()
+    End Sub
+
+    ' Job 23: the Riepilogo's "S T A M P A" prints each article's quantity, price and amount and
+    ' the chapter's sum in <computo>_Rpg.Rtf.
+    <Fact>
+    Public Sub Riepilogo_StampaArticoliEImporti()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        Dim R = CompWord24.My.MyProject.Forms.frmRiepilogo
+        R.Show()
+        Chiama(R, "ClicMenu", Etichetta("S T A M P A"), EventArgs.Empty)
+        Dim Testo As String = Documento(C, "Progetto01_Rpg.Rtf")
+        For Each Dato In {"E01.001", "60.00", "6,85", "411,00", "E02.003", "850.00", "1.402,50", "S O M M A N O", "2.910,06"}
+            Assert.Contains(Dato, Testo)
+        Next
+        R.Dispose()
         FL.Dispose()
     End Sub
 
