@@ -151,7 +151,8 @@ Public Class frmListe
             If FGrid1.CurrentCell Is Nothing Then
                 Exit Sub
             End If
-            Me.Dispose()
+            ' Closed before disposed: Mono enables the forms under a dialog again only when it closes.
+            Me.Close() : Me.Dispose()
             Exit Sub
         End If
 

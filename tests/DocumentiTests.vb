@@ -218,6 +218,35 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
+    ' Job 27, a percentage row's base from the reference list (a space in column 6): the row
+    ' chosen in frmListe ("A", the works) becomes the base, and the quadro is enabled again (the
+    ' list was only disposed, and under Mono the quadro stayed disabled).
+    <Fact>
+    Public Sub QuadroEconomico_RiferimentoDallaLista()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        Dim Q = CompWord24.My.MyProject.Forms.frmQuadroEconomico
+        Q.Show()
+        Dim G As DataGridView = Q.FGrid1
+        Dim I As Integer = G.Rows.Cast(Of DataGridViewRow).First(Function(r) (CStr(r.Cells(4).Value) & "").Trim = "Per Imprevisti").Index
+        G.CurrentCell = G(6, I)
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim L = Application.OpenForms.OfType(Of CompWord24.frmListe).First
+                               L.FGrid1.CurrentCell = L.FGrid1(1, 0)
+                               Chiama(L, "cmdChiude_Click", L.cmdChiude, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Chiama(Q, "GestioneCelle", -2S, CShort(I))
+        Dim Attivo As Boolean = Q.Enabled
+        Q.Enabled = True
+        Assert.Equal("A", G(6, I).Value)
+        Assert.True(Attivo)
+        Q.Dispose()
+        FL.Dispose()
+    End Sub
+
     ' Job 26: the Elenco Prezzi "Con Importi" gives each price in figures and words, "Senza
     ' Importi" the same list with the prices left blank.
     <Fact>
