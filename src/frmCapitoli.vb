@@ -269,8 +269,8 @@ Public Class frmCapitoli
                 Me.Close() 'ESEGUIRE OGNI PROCEDURA PRIMA DI CHIUDERE
             Else
                 ' Save and Cancel are disabled before closing so FormClosing does not ask again.
-                ' The form is hidden by now: Mono ignores Close() on a hidden modal form, and the
-                ' worksheet it disabled stayed so; DialogResult closes it on both.
+                ' The form is hidden by now, and Mono ignores Close() on a hidden modal form (the
+                ' worksheet stayed disabled); DialogResult closes it on Windows and Mono alike.
                 If A.StartsWith("salva") Then
                     Dim R As Short = 0
                     ChiudeCapitoli(R)
