@@ -1285,7 +1285,7 @@ Trovato:
     ''' <summary>
     ''' Callback for frmInputGenerico. G holds labels in column 1 and values in column 2, and Ctr is
     ''' the control being edited. Every path except "Testo Articolo" and the missing-grid case ends
-    ''' at ses, which clears Modifiche and disposes the form.
+    ''' at ses, which clears Modifiche and closes the form.
     ''' </summary>
     Public Sub GestioneInputGenerico(ByVal G As DataGridView, ByVal Ctr As Object)
         Dim g2 As DataGridView = Nothing
@@ -1352,7 +1352,9 @@ Trovato:
         End If
 ses:
         Modifiche = False
-        frmInputGenerico.Dispose()
+        ' Closed, not disposed here: Mono enables the forms under a dialog again only when it
+        ' closes, and btnOK_Click disposes it.
+        frmInputGenerico.Close()
     End Sub
 
     Public Sub InputGenerico(ByVal Ctr As Control, ByVal D As [Delegate], ByVal T() As String, ByVal P As String, ByVal A As String, ByVal S() As String, ByVal F() As String)

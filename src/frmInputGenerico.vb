@@ -433,8 +433,9 @@ Public Class frmInputGenerico
     ''' <summary>
     ''' OK and Annulla share this handler. GestioneInputGenerico must be set through
     ''' GrigliaChiamante whenever lbSalva can be enabled. Modifiche is true during the callback. If
-    ''' the callback leaves it true, the form is closed, otherwise it is disposed. Either way
-    ''' Modifiche ends false.
+    ''' the callback leaves it true, the form is closed, otherwise it is closed and disposed (Mono
+    ''' enables the forms under a dialog again only when it closes). Either way Modifiche ends
+    ''' false.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click, btnAnnulla.Click
         If sender Is btnAnnulla Then
@@ -446,7 +447,7 @@ Public Class frmInputGenerico
                 If Modifiche Then Modifiche = False : Close() : Exit Sub
             End If
         End If
-        Dispose()
+        Close() : Dispose()
 
     End Sub
 

@@ -300,11 +300,13 @@ Public Class FoglioLavoroTests
     End Sub
 
     ' Job 20: "Importo Extra" 12,34 typed in frmInputGenerico reaches ImportoExtra, the button and
-    ' the gross total (783,00 + 12,34), and the totals worked again keep it.
+    ' the gross total (783,00 + 12,34), and the totals worked again keep it. The shown worksheet
+    ' is enabled again (the dialog was disposed without closing: disabled under Mono).
     <Fact>
     Public Sub ImportoExtra_SiAggiungeAlTotaleLordo()
         Dim FL = ConDueArticoli()
         Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        SalvaEMostra(FL)
         Chiama(FL, "ReportImportiComputo")
         Dim T As New Timer With {.Interval = 500}, N As Integer
         AddHandler T.Tick, Sub(o, e)
@@ -314,6 +316,7 @@ Public Class FoglioLavoroTests
         T.Start()
         Try
             Chiama(FL, "btnImportoExtra_Click", FL.btnImportoExtra, EventArgs.Empty)
+            Assert.True(FL.Enabled)
             Assert.Equal("12,34", CompWord24.Module1.ImportoExtra)
             Assert.Equal("Importo Extra = 12,34", FL.btnImportoExtra.Text)
             Assert.Equal("795,34", FL.ssTotLordo.Text)
