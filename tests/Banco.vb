@@ -21,4 +21,35 @@ Friend Module Banco
         End Try
         Return Path.Combine(Cartella, Nome & "_cwd24")
     End Function
+
+    ' The computo Nome added to the work folder Cartella by the opening dialog (CreaNuovoComputo),
+    ' as the worksheet opens it (CartellaNuovoCompWord first). Only the files matter, not the
+    ' dialog's list.
+    Friend Sub CreaComputo(Cartella As String, Nome As String)
+        CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
+        Dim GA As New CompWord24.frmGestioneApertura
+        GA.GetType.GetField("NuovoComputo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(GA, Cartella & "\" & Nome)
+        Try
+            Chiama(GA, "CreaNuovoComputo", "")
+        Catch ex As TargetInvocationException
+            ' The list shown afterwards needs the dialog on screen.
+        End Try
+    End Sub
+
+    ' Job 15 as the worksheet runs it: "INSERISCI Articoli" opens frmGestioneArticoli, where each
+    ' article (code, then record) is dropped as grComputo_DragDrop inserts it, before the trailing
+    ' empty row, and kept with "SALVA e CHIUDI".
+    Friend Sub InserisceArticoli(FL As CompWord24.frmFoglioLavoro, ParamArray Articoli() As String)
+        Dim Chiudi As New Timer With {.Interval = 300}
+        AddHandler Chiudi.Tick, Sub(o, e)
+                                    Chiudi.Stop()
+                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
+                                    For I As Integer = 0 To Articoli.Length - 1 Step 2
+                                        G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", Articoli(I), Articoli(I + 1))
+                                    Next
+                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
+                                End Sub
+        Chiudi.Start()
+        Chiama(FL, "InserisciArticoli")
+    End Sub
 End Module

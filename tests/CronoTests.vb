@@ -49,16 +49,7 @@ Public Class CronoTests
         CreaLavoro()
         Dim FL = MF.frmFoglioLavoro
         Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
-        Dim Chiudi As New Timer With {.Interval = 300}
-        AddHandler Chiudi.Tick, Sub(o, e)
-                                    Chiudi.Stop()
-                                    Dim G = MF.frmGestioneArticoli
-                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo")
-                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.002", "Prova¥?¥5,50¥/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 3.00%¥Secondo articolo¥Secondo")
-                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
-                                End Sub
-        Chiudi.Start()
-        Chiama(FL, "InserisciArticoli")
+        InserisceArticoli(FL, "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo", "A.002", "Prova¥?¥5,50¥/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 3.00%¥Secondo articolo¥Secondo")
         Dim G1 As DataGridView = CompWord24.Module1.lstQ(1)
         Dim Testate = G1.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(0).Value).Contains("œ")).Select(Function(r) r.Index).ToArray
         Misura(FL, Testate(0) + 1, 3, "3") : Misura(FL, Testate(0) + 1, 4, "10") : Misura(FL, Testate(0) + 1, 5, "2.5")

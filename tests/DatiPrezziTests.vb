@@ -93,15 +93,7 @@ Public Class DatiPrezziTests
     <Fact>
     Public Sub GestionePrezzi_PrezzoDiProgettoNelRecordEnelComputo()
         Dim FL = ApreNuovoLavoro()
-        Dim Chiudi As New Timer With {.Interval = 300}
-        AddHandler Chiudi.Tick, Sub(o, e)
-                                    Chiudi.Stop()
-                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
-                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo")
-                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
-                                End Sub
-        Chiudi.Start()
-        Chiama(FL, "InserisciArticoli")
+        InserisceArticoli(FL, "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo")
         Dim P As New CompWord24.frmGestionePrezzi
         P.Show()
         Assert.Equal("10,00", P.FGrid1(7, 0).Value)
@@ -125,14 +117,7 @@ Public Class DatiPrezziTests
         FL.Dispose()
         Dim C As String = CompWord24.CartellaCorrente
         For Each N In {"Variante01", "Sal_01"}
-            CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
-            Dim GA As New CompWord24.frmGestioneApertura
-            GA.GetType.GetField("NuovoComputo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(GA, C & "\" & N)
-            Try
-                Chiama(GA, "CreaNuovoComputo", "")
-            Catch ex As TargetInvocationException
-                ' Only the files matter here, not the dialog's list.
-            End Try
+            CreaComputo(C, N)
         Next
         Dim Scelte As String = "", Salvato As Boolean
         ' The reference menu stays open (a modal menu loop) until an entry is clicked: the second

@@ -52,14 +52,7 @@ Public Class DocumentiTests
         CompWord24.ProgUfficiale = "Progetto01"
         CompWord24.DatiGeneraliLegge()
         For Each N In Altri
-            CompWord24.My.MyProject.Forms.FormAvvio.CartellaNuovoCompWord()
-            Dim GA As New CompWord24.frmGestioneApertura
-            GA.GetType.GetField("NuovoComputo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(GA, C & "\" & N)
-            Try
-                Chiama(GA, "CreaNuovoComputo", "")
-            Catch ex As TargetInvocationException
-                ' Only the files matter here, not the dialog's list.
-            End Try
+            CreaComputo(C, N)
             If N.StartsWith("V") Then
                 ScriveComputo(C, N, {({"0", "Scavo", "", "14.00", "5.00", "1.00", "70.00"}),
                                      ({"1", "Plinti", "4", "1.50", "1.50", "0.80", "7.20"}),
@@ -393,24 +386,31 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmPrezzari.CaricaPrezzario("#Capitolato", False)
     End Sub
 
+    ' The Capitolato opened from the worksheet, Art. 10 and 12 given their first option as a click
+    ' on its box does, with the values Giorni and Penale, and saved with SALVA.
+    Private Function CapitolatoSalvato(Giorni As String, Penale As String) As CompWord24.frmGestioneCapitolato
+        ScaricaCapitolato()
+        Dim FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
+        FL.chRibasso_Click(FL.chIncrementi, Nothing)
+        Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
+        K.Show()
+        Dim G As DataGridView = K.FGrid1
+        For R As Integer = 0 To G.RowCount - 2
+            If Val(CStr(G(1, R).Value)) < 10 Then Continue For
+            Chiama(K, "FGrid1_CellMouseUp", G, New DataGridViewCellMouseEventArgs(1, R + 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+            G(6, R + 2).Value = If(Val(CStr(G(1, R).Value)) = 10, Giorni, Penale)
+        Next
+        K.SalvaAnnulla("salva")
+        Return K
+    End Function
+
     ' Job 28: with one option ticked under each numbered article, SALVA writes <computo>_Cap and
     ' "STAMPA Capitolato" writes the Capitolato with the chosen clauses and their values.
     <Fact>
     Public Sub Capitolato_SalvaEStampa()
         Dim C As String = Lavoro()
         Dim FL = Apre(C, "Progetto01")
-        ScaricaCapitolato()
-        FL.chRibasso_Click(FL.chIncrementi, Nothing)
-        Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
-        K.Show()
-        Dim G As DataGridView = K.FGrid1
-        ' Art. 10 and 12 get their first option as a click on its box does, and its value.
-        For R As Integer = 0 To G.RowCount - 2
-            If Val(CStr(G(1, R).Value)) < 10 Then Continue For
-            Chiama(K, "FGrid1_CellMouseUp", G, New DataGridViewCellMouseEventArgs(1, R + 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
-            G(6, R + 2).Value = If(Val(CStr(G(1, R).Value)) = 10, "120", "1")
-        Next
-        K.SalvaAnnulla("salva")
+        Dim K = CapitolatoSalvato("120", "1")
         Assert.Contains("X" & vbTab & "contratto stipulato a misura", File.ReadAllText(C & "/Progetto01_Cap"))
         K.ClicMenu(Etichetta("STAMPA Capitolato"), EventArgs.Empty)
         Dim Testo As String = Documento(C, "Capitolato.Rtf")
@@ -539,21 +539,11 @@ Public Class DocumentiTests
     Public Sub Capitolato_RiapertoStesseScelte()
         Dim C As String = Lavoro()
         Dim FL = Apre(C, "Progetto01")
-        ScaricaCapitolato()
-        FL.chRibasso_Click(FL.chIncrementi, Nothing)
-        Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
-        K.Show()
-        Dim G As DataGridView = K.FGrid1
-        For R As Integer = 0 To G.RowCount - 2
-            If Val(CStr(G(1, R).Value)) < 10 Then Continue For
-            Chiama(K, "FGrid1_CellMouseUp", G, New DataGridViewCellMouseEventArgs(1, R + 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
-            G(6, R + 2).Value = If(Val(CStr(G(1, R).Value)) = 10, "137", "3")
-        Next
-        K.SalvaAnnulla("salva")
+        Dim K = CapitolatoSalvato("137", "3")
         K.Dispose()
         K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
         K.Show()
-        G = K.FGrid1
+        Dim G As DataGridView = K.FGrid1
         Assert.Equal("", K.txtOggetto.Text)
         Dim Scelte = G.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible AndAlso (CStr(r.Cells(1).Value) = "X" OrElse CStr(r.Cells(6).Value) <> "") AndAlso r.Index > 4)
         Assert.Equal({"contratto stipulato a misura", "con ribasso unico percentuale e contratto sotto soglia", "per offerta solo economica (solo ribasso)", "137", "per penale espressa in ‘per mille’", "3"},

@@ -43,17 +43,7 @@ Public Class FoglioLavoroTests
     <Fact>
     Public Sub InserisciArticoli_DueArticoliNumerati1e2_ESalva()
         Dim FL = ApreNuovoLavoro()
-        Dim Chiudi As New Timer With {.Interval = 300}
-        AddHandler Chiudi.Tick, Sub(o, e)
-                                    Chiudi.Stop()
-                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
-                                    ' As grComputo_DragDrop inserts them, before the trailing empty row.
-                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo")
-                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.002", "Prova¥?¥5,50¥/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 3.00%¥Secondo articolo¥Secondo")
-                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
-                                End Sub
-        Chiudi.Start()
-        Chiama(FL, "InserisciArticoli")
+        InserisceArticoli(FL, "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo", "A.002", "Prova¥?¥5,50¥/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 3.00%¥Secondo articolo¥Secondo")
         Assert.True(FL.Enabled)
         FL.SalvaComputo(1, "")
         Dim Cartella As String = CompWord24.CartellaCorrente
@@ -90,16 +80,7 @@ Public Class FoglioLavoroTests
     ' job 15 does, and returns the sheet.
     Private Shared Function ConDueArticoli() As CompWord24.frmFoglioLavoro
         Dim FL = ApreNuovoLavoro()
-        Dim Chiudi As New Timer With {.Interval = 300}
-        AddHandler Chiudi.Tick, Sub(o, e)
-                                    Chiudi.Stop()
-                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
-                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo")
-                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.002", "Prova¥?¥5,50¥/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 3.00%¥Secondo articolo¥Secondo")
-                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
-                                End Sub
-        Chiudi.Start()
-        Chiama(FL, "InserisciArticoli")
+        InserisceArticoli(FL, "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo", "A.002", "Prova¥?¥5,50¥/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 3.00%¥Secondo articolo¥Secondo")
         Return FL
     End Function
 
@@ -108,17 +89,9 @@ Public Class FoglioLavoroTests
     <Fact>
     Public Sub InserisciArticoli_SecondaVoltaInCapitoloConArticoli_Numero3()
         Dim FL = ConDueArticoli()
-        Dim Chiudi As New Timer With {.Interval = 300}
-        AddHandler Chiudi.Tick, Sub(o, e)
-                                    Chiudi.Stop()
-                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
-                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "A.003", "Prova¥?¥2,00¥/ Kg --> Mano d'Opera= 10.00% • Sicurezza= 1.00%¥Terzo articolo¥Terzo")
-                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
-                                End Sub
-        Chiudi.Start()
         ' The list "Prova" is not in the archive: with no Indice the dialog opens without asking for it.
         CompWord24.Indice = ""
-        Chiama(FL, "InserisciArticoli")
+        InserisceArticoli(FL, "A.003", "Prova¥?¥2,00¥/ Kg --> Mano d'Opera= 10.00% • Sicurezza= 1.00%¥Terzo articolo¥Terzo")
         FL.SalvaComputo(1, "")
         Dim Righi() As String = File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01"))
         Assert.Equal({"1", "2", "3"}, Righi.Where(Function(r) r.Contains("œ")).Select(Function(r) r.Split(" "c)(0)).ToArray)
@@ -569,15 +542,7 @@ Public Class FoglioLavoroTests
         Assert.Equal(2, FL.GrCapitoli.RowCount)
         FL.GrCapitoli.CurrentCell = FL.GrCapitoli(0, 1)
         FL.GrCapitoli_CellMouseUp(FL.GrCapitoli, New DataGridViewCellMouseEventArgs(0, 1, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
-        Dim Chiudi As New Timer With {.Interval = 300}
-        AddHandler Chiudi.Tick, Sub(o, e)
-                                    Chiudi.Stop()
-                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
-                                    G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "S.001", "Prova¥?¥10,00¥/ Cad --> Mano d'Opera= 0.00% • Sicurezza= 0.00%¥Recinzione¥Recinzione")
-                                    G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
-                                End Sub
-        Chiudi.Start()
-        Chiama(FL, "InserisciArticoli")
+        InserisceArticoli(FL, "S.001", "Prova¥?¥10,00¥/ Cad --> Mano d'Opera= 0.00% • Sicurezza= 0.00%¥Recinzione¥Recinzione")
         Misura(FL, Testata(1) + 1, 3, "7")
         FL.AggiornaComputo(False, True)
         FL.AggiornaComputo(False, True)

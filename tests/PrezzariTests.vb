@@ -216,14 +216,8 @@ Public Class PrezzariTests
         Dim EA As CompWord24.frmEditaArticoli = MF.frmEditaArticoli
         Dim AN As CompWord24.frmAnalisi = MF.frmAnalisi
         Try
-            ' The article editor's grid as its Load leaves it: label, value, format per row.
-            EA.FGrid1.ColumnCount = 3
-            For Each V As String In {"UT01 002", "Intonaco civile", "", "Mq", "0,00", "0.00", "2.00"}
-                EA.FGrid1.Rows.Add("", V, "")
-            Next
-            EA.FGrid1.CurrentCell = EA.FGrid1(1, 0)
+            AnalisiDiArticolo(EA, AN, "2.00")
             Dim A As String = "Cemento¥Q.li¥2¥14,50¥29,00¶Autocarro¥Ore¥0.5¥58,00¥29,00¶Operaio comune¥Ore¥1¥30,60¥30,60¶2.00¥10¥15¥"
-            AN.Grd = EA.FGrid1
             AN.LeggeAnalisi(A)
             AN.Show()
             ' 88,60 net; +2% safety = 90,372; +15% overhead = 13,56; +10% profit on 103,932 = 10,3932.
@@ -241,6 +235,17 @@ Public Class PrezzariTests
         End Try
     End Sub
 
+    ' frmAnalisi on the article of the article editor, its grid as its Load leaves it (label, value,
+    ' format per row): UT01 002 "Intonaco civile", Mq, no labour share, the given safety share.
+    Private Shared Sub AnalisiDiArticolo(EA As CompWord24.frmEditaArticoli, AN As CompWord24.frmAnalisi, Sicurezza As String)
+        EA.FGrid1.ColumnCount = 3
+        For Each V As String In {"UT01 002", "Intonaco civile", "", "Mq", "0,00", "0.00", Sicurezza}
+            EA.FGrid1.Rows.Add("", V, "")
+        Next
+        EA.FGrid1.CurrentCell = EA.FGrid1(1, 0)
+        AN.Grd = EA.FGrid1
+    End Sub
+
     ' Job 11 by keyboard: a unit cost typed with the decimal comma is read as such (1 x 30,60 =
     ' 30,60, not 3.060,00), and the unit picked with "Altre" goes into the group being edited
     ' (labour here), not into the materials grid.
@@ -251,12 +256,7 @@ Public Class PrezzariTests
         CompWord24.Indice = "§Analisi"
         Dim EA As CompWord24.frmEditaArticoli = MF.frmEditaArticoli, AN As CompWord24.frmAnalisi = MF.frmAnalisi
         Try
-            EA.FGrid1.ColumnCount = 3
-            For Each V As String In {"UT01 002", "Intonaco civile", "", "Mq", "0,00", "0.00", "0.00"}
-                EA.FGrid1.Rows.Add("", V, "")
-            Next
-            EA.FGrid1.CurrentCell = EA.FGrid1(1, 0)
-            AN.Grd = EA.FGrid1
+            AnalisiDiArticolo(EA, AN, "0.00")
             AN.LeggeAnalisi("¶¶Operaio comune¥¥1¥0,00¥0,00¶0¥0¥0¥")
             AN.Show()
             ' The labour row's cost retyped through the cell editor.
@@ -389,12 +389,7 @@ Public Class PrezzariTests
         CompWord24.Indice = "§Analisi"
         Dim EA As CompWord24.frmEditaArticoli = MF.frmEditaArticoli, AN As CompWord24.frmAnalisi = MF.frmAnalisi
         Try
-            EA.FGrid1.ColumnCount = 3
-            For Each V As String In {"UT01 002", "Intonaco civile", "", "Mq", "0,00", "0.00", "2.00"}
-                EA.FGrid1.Rows.Add("", V, "")
-            Next
-            EA.FGrid1.CurrentCell = EA.FGrid1(1, 0)
-            AN.Grd = EA.FGrid1
+            AnalisiDiArticolo(EA, AN, "2.00")
             AN.Show()
             AN.ClicMenu(New Label With {.Text = "EDITA ARCHIVI"}, EventArgs.Empty)
             Dim AR As CompWord24.frmEditaArchivi = MF.frmEditaArchivi
