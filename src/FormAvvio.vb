@@ -111,9 +111,8 @@ Public Class FormAvvio
         End If
         If LF <> "" Then LF = Path.GetDirectoryName(LF) Else LF = Application.StartupPath
         If Not Directory.Exists(LF) Then LF = Application.StartupPath
-        ' In read-only mode the grid was already built from the argument's folder before
-        ' CartellaCorrente is replaced here.
-        CartellaCorrente = LF
+        ' In read-only mode the folder is the argument's, set by ComputoSoloLettura.
+        If Not MieVariabili.SoloLettura Then CartellaCorrente = LF
 
         ' ShowDialog blocks, so the rest of the session runs inside this Load handler.
         If MieVariabili.SoloLettura Then

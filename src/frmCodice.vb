@@ -93,9 +93,12 @@ Friend Class frmCodice
     Private Sub BxUtente_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BxUtente.TextChanged
         Dim Chiave As String
         Chiave = BxUtente.Text
+        Dim Cursore As Integer = BxUtente.SelectionStart
         ' Assigning Text raises TextChanged again; the second pass finds no dash and leaves the
-        ' text unchanged, which ends the recursion.
+        ' text unchanged, which ends the recursion. The caret stays where the typing was, less the
+        ' dashes taken out.
         BxUtente.Text = Chiave.Replace("-", "")
+        BxUtente.SelectionStart = Cursore - (Chiave.Length - BxUtente.Text.Length)
     End Sub
 
     Private Sub frmCodice_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

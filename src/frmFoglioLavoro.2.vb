@@ -175,10 +175,12 @@ Partial Public Class frmFoglioLavoro
         FormAvvio.CaricaListe("", "")
 
         ' During a conversion the estimate is only opened and the window closes at once, before
-        ' any layout. FormClosing then skips saving and does not show the opening dialog again.
+        ' any layout: by DialogResult once shown, since Mono ignores Close() here while the
+        ' opening dialog is the active modal form. FormClosing then skips saving and does not
+        ' show the opening dialog again.
         If ConversioneInCorso = True Then
             ApreComputo()
-            Me.Close()
+            BeginInvoke(New MethodInvoker(Sub() DialogResult = DialogResult.Cancel))
             Exit Sub
         End If
 
@@ -328,11 +330,13 @@ Partial Public Class frmFoglioLavoro
         End If
 
         ListaForm.Clear()
+        ' The opening dialog is made while this form still lives (Mono gives its new menus the
+        ' active form as owner), and shown modally from inside this handler once this form is
+        ' disposed.
+        Dim GA As Form = If(ConversioneInCorso, Nothing, frmGestioneApertura)
         Me.Dispose()
         Cliente = ""
-        ' The opening dialog is shown modally from inside this handler, after the form has been
-        ' disposed.
-        If ConversioneInCorso = False Then frmGestioneApertura.ShowDialog()
+        If ConversioneInCorso = False Then GA.ShowDialog()
     End Sub
     Private Sub CambiaMenu()
         Dim LarghezzaMenu As Short = FMenu.Width

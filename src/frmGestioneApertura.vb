@@ -375,10 +375,10 @@ Public Class frmGestioneApertura
         ElseIf A.StartsWith("computir") Then
             Dim RecentFilesMenu As New ContextMenu
             Dim tmp As Short = 1
-            ' The first call only tells whether any recent file exists (tmp comes back 0 when
+            ' The first call only tells whether any recent file exists (tmp comes back -1 when
             ' none); the menu is then cleared and filled for display.
             MieVariabili.GetRecentFiles(RecentFilesMenu, tmp, "")
-            If tmp = 0 Then
+            If tmp = -1 Then
                 MsgBox("non vi sono documenti aperti di recente")
             Else
                 RecentFilesMenu.MenuItems.Clear()

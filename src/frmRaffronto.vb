@@ -659,7 +659,7 @@ PrimoPerCapitoli:
         Dim RbaP As String    '--> Ribasso Positivo 
 
         If FGrid1.Visible Then
-            For i As Short = 1 To p.RowCount - 1
+            For i As Short = 0 To p.RowCount - 1
                 Call ImpostaTabella(intFGrid)
                 x = p.Item(2, i).Value
                 ru = "\b" : Volte += 1 : ru = ""
@@ -691,29 +691,27 @@ PrimoPerCapitoli:
                 Ra(5) = p.Item(9, i).Value
                 Ra(6) = p.Item(10, i).Value
 
-                rg = "" : RbaP = p.Item(11, i).Value : If RbaP = "" Then RbaP = ""
-                co = p.Item(12, i).Value
+                ' The differences as on screen: quantity (a decrease with its sign), amount
+                ' in più and in meno, then the percentage.
+                If p.Item(11, i).Value <> "" Then Ra(6) = "-" & p.Item(11, i).Value
+                rg = p.Item(12, i).Value : RbaP = p.Item(13, i).Value
+                co = p.Item(14, i).Value
 
                 If InStr(x, Chr(160) & "/") > 0 Then
                     rg = Ra(6) : Ra(6) = ""
-                Else
-                    rg = ""
-                    ' In a single-line If everything after Then runs only when the condition
-                    ' holds, so RbaP is cleared only when its value has moved to rg.
-                    If Not RbaP.StartsWith("-") Then rg = RbaP : RbaP = ""
                 End If
                 '
                 PrintLine(intFGrid, "{" & ru & "\f1\fs16\ " & Ra(0) & "\cell " & Ra(1) & "\cell " & Ra(2) & "\cell " & Ra(4) & "\cell " & Ra(3) & "\cell " & Ra(5) & "\cell " & Ra(6) & "\cell " & rg & "\cell " & RbaP & "\cell " & co & "\cell\row }")
             Next
         Else
-            For i As Short = 1 To p.RowCount - 1
+            For i As Short = 0 To p.RowCount - 1
                 Call ImpostaTabella(intFGrid)
                 ru = ""
                 Volte += 1
                 vi = Format(Volte, "")
-                x = p.Item(1, i).Value
-                Dim t As String = p.Item(2, i).Value & p.Item(2, i).Value
-                ' t is empty only when column 2 is empty, which marks a title line. It is printed
+                x = p.Item(2, i).Value
+                Dim t As String = p.Item(3, i).Value & p.Item(3, i).Value
+                ' t is empty only when column 3 is empty, which marks a title line. It is printed
                 ' bold and unnumbered, and the counter does not advance.
                 If t = "" Then 'titolo articoli
                     Volte -= 1
@@ -725,28 +723,25 @@ PrimoPerCapitoli:
                 '
                 PrintLine(intFGrid, "\pard\plain\qj\li0\ri0\sl-260\slmult0\widctlpar\intbl\faauto\adjustright\rin0\lin0\fs20\lang1040\langfe1040\cgrid\langnp1040\langfenp1040")
 
-                t = p.Item(0, i).Value
+                t = p.Item(1, i).Value
                 PrintLine(intFGrid, "{\f1\fs16 " & vi & "\cell " & t & "\cell }")
 
-                PrintLine(intFGrid, "{" + ru + "\f1\fs16 " + x + "\cell " + p.Item(2, i).Value + "\cell }")
+                PrintLine(intFGrid, "{" + ru + "\f1\fs16 " + x + "\cell " + p.Item(3, i).Value + "\cell }")
                 PrintLine(intFGrid, "\pard\qr\li0\ri0\sl-260\slmult0\widctlpar\intbl\faauto\adjustright\rin0\lin0 ")
 
-                Ra(1) = p.Item(3, i).Value
-                Ra(0) = p.Item(4, i).Value
-                Ra(2) = p.Item(5, i).Value
-                Ra(3) = p.Item(6, i).Value
-                Ra(4) = p.Item(7, i).Value
-                Ra(5) = p.Item(8, i).Value
-                Ra(6) = p.Item(9, i).Value
+                Ra(1) = p.Item(4, i).Value
+                Ra(0) = p.Item(5, i).Value
+                Ra(2) = p.Item(6, i).Value
+                Ra(3) = p.Item(7, i).Value
+                Ra(4) = p.Item(8, i).Value
+                Ra(5) = p.Item(9, i).Value
+                Ra(6) = p.Item(10, i).Value
 
-                RbaP = p.Item(10, i).Value
-                If RbaP = vbNullString Then RbaP = ""
-                co = p.Item(11, i).Value
+                If p.Item(11, i).Value <> "" Then Ra(6) = "-" & p.Item(11, i).Value
+                rg = p.Item(12, i).Value : RbaP = p.Item(13, i).Value
+                co = p.Item(14, i).Value
                 If InStr(x, Chr(160) & "/") > 0 Then
                     rg = Ra(6) : Ra(6) = ""
-                Else
-                    rg = ""
-                    If Not RbaP.StartsWith("-") Then rg = RbaP : RbaP = ""
                 End If
                 '
                 PrintLine(intFGrid, "{" & ru & "\f1\fs16\ " & Ra(0) & "\cell " & Ra(1) & "\cell " & Ra(2) & "\cell " & Ra(4) & "\cell " & Ra(3) & "\cell " & Ra(5) & "\cell " & Ra(6) & "\cell " & rg & "\cell " & RbaP & "\cell " & co & "\cell\row }")

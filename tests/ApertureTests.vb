@@ -134,19 +134,40 @@ Public Class ApertureTests
         End Try
     End Sub
 
-    ' Job 2: the program started with a computo's path reads it in a worksheet with no saving.
+    ' Job 2: the program started with a computo's path as its first argument reads it in a
+    ' worksheet with no saving, in its own work folder.
     <Fact>
     Public Sub SolaLettura_IlComputoDellArgomentoNelFoglioDiLavoro()
         Dim C As String = CreaLavoro(Base, "Lettura")
-        CompWord24.Cliente = C & "\Progetto01"
-        CompWord24.SoloLettura = True
-        MF.FormAvvio.ComputoSoloLettura()
-        Assert.Equal(C, CompWord24.CartellaCorrente)
-        Dim FL = MF.frmFoglioLavoro
-        Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
-        Assert.Equal("SOLO LETTURA", FL.Text)
-        Assert.Equal("Progetto01", FL.lbComputo.Text)
-        FL.Dispose()
+        Dim App = CompWord24.My.MyProject.Application, Argomenti = App.CommandLineArgs
+        Dim Argomento = GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Argomento.SetValue(App, New ObjectModel.ReadOnlyCollection(Of String)({Path.Combine(C, "Progetto01")}))
+        ' After a first start the program folder holds price lists (here one, with its units) and
+        ' DatiDef.
+        Dim Prezzari As String = Path.Combine(Application.StartupPath, "Prezzari"), Primo As Boolean = Not Directory.Exists(Prezzari)
+        Dim Lista As String = Path.Combine(Prezzari, "Prova Lettura"), Def As String = If(File.Exists(CompWord24.FileDef), File.ReadAllText(CompWord24.FileDef), Nothing)
+        Directory.CreateDirectory(Lista)
+        File.WriteAllText(Path.Combine(Lista, "0_Unità.txt"), "Mc" & vbTab & "Per ogni metro cubo")
+        Dim Visto As String = ""
+        Ogni(Function()
+                 Dim FL = Application.OpenForms.OfType(Of CompWord24.frmFoglioLavoro).FirstOrDefault
+                 If FL Is Nothing OrElse Not FL.Visible Then Return False
+                 Visto = FL.Text & "|" & FL.lbComputo.Text & "|" & FL.lbCartella.Text & "|" & CompWord24.CartellaCorrente
+                 ' CHIUDI ends a read-only session: closed as the conversion closes it instead.
+                 CompWord24.SoloLettura = False : CompWord24.ConversioneInCorso = True
+                 FL.Close()
+                 Return True
+             End Function)
+        Dim Demo As Boolean = CompWord24.FunzioniCodice.VersioneDemo, Locale As Boolean = CompWord24.NoConnesso
+        Try
+            Chiama(MF.FormAvvio, "FormAvvio_Load", MF.FormAvvio, EventArgs.Empty)
+        Finally
+            CompWord24.FunzioniCodice.VersioneDemo = Demo : CompWord24.NoConnesso = Locale
+            Argomento.SetValue(App, Argomenti)
+            Directory.Delete(If(Primo, Prezzari, Lista), True)
+            If Def Is Nothing Then File.Delete(CompWord24.FileDef) Else File.WriteAllText(CompWord24.FileDef, Def)
+        End Try
+        Assert.Equal("SOLO LETTURA|Progetto01|Lettura_cwd24|" & C, Visto)
     End Sub
 
     ' Job 3: "Apri" (the double-click handler) opens the worksheet on the selected computo.
@@ -167,6 +188,24 @@ Public Class ApertureTests
         GA.ClicMenu(Voce("Apri"), EventArgs.Empty)
         Assert.Equal("Progetto01|Apri_cwd24|False", Aperto)
         Assert.True(GA.IsDisposed)
+    End Sub
+
+    ' Job 3, "Computi Recenti" with none recorded says so.
+    <Fact>
+    Public Sub ComputiRecenti_NessunoRegistrato()
+        Dim Registrati(,) As String = GetAllSettings("CompWord24", "RecentFiles")
+        Try
+            If Registrati IsNot Nothing Then DeleteSetting("CompWord24", "RecentFiles")
+            Risponde(DialogResult.OK)
+            Dim GA = Apertura(Base)
+            GA.ClicMenu(Voce("Computi Recenti"), EventArgs.Empty)
+            Assert.Equal({"non vi sono documenti aperti di recente"}, Messaggi)
+            GA.Dispose()
+        Finally
+            For I As Integer = 0 To If(Registrati Is Nothing, -1, Registrati.GetUpperBound(0))
+                SaveSetting("CompWord24", "RecentFiles", Registrati(I, 0), Registrati(I, 1))
+            Next
+        End Try
     End Sub
 
     ' Job 4: a new work folder, and one made as a copy of it.
@@ -293,10 +332,12 @@ Public Class ApertureTests
         Dim GA = Apertura(V)
         GA.Hide()
         Risponde(DialogResult.OK)
-        ' Each worksheet the conversion opens is closed with CHIUDI: under Mono its own Close in
-        ' Load is refused while the opening dialog is modal.
+        ' Each worksheet the conversion opens closes by itself; one left on screen is counted and
+        ' closed with CHIUDI.
+        Dim Rimasti As Integer = 0
         Ogni(Function()
                  For Each FL In Application.OpenForms.OfType(Of CompWord24.frmFoglioLavoro).Where(Function(f) f.Visible).ToArray
+                     Rimasti += 1
                      FL.Close()
                  Next
                  Return False
@@ -323,6 +364,7 @@ Public Class ApertureTests
         Assert.StartsWith("651.00¶", File.ReadAllLines(Path.Combine(N24, "Progetto01_Prg"))(4))
         Assert.Equal({"X", "Progetto01"}, {CStr(MF.FormAvvio.FGrid1(0, 0).Value), CStr(MF.FormAvvio.FGrid1(1, 0).Value)})
         Assert.Contains("correttamente convertita", Messaggi.Last)
+        Assert.Equal(0, Rimasti)
         GA.Dispose()
     End Sub
 
@@ -344,11 +386,18 @@ Public Class ApertureTests
         GA.lbProgetto.Text = C & "\Progetto01"
         GA.lbVariante.Text = C & "\Variante01"
         Dim Righe As Integer = -1
+        Dim Atto As String = Path.Combine(C, "AttiDefinitivi", "Raffronto-Progetto01-Variante01")
+        Dim Stampe As New List(Of String)
+        ' "Per Articoli" printed, then "Completo".
         Ogni(Function()
                  Dim R = Application.OpenForms.OfType(Of CompWord24.frmRaffronto).FirstOrDefault
                  If R Is Nothing OrElse Not R.Visible Then Return False
                  Righe = R.FGrid1.Rows.Cast(Of DataGridViewRow).Count(Function(x) CStr(x.Cells(1).Value) = "E01.001")
                  R.ClicMenu(Voce("STAMPA"), EventArgs.Empty)
+                 Stampe.Add(File.ReadAllText(Atto))
+                 R.ClicMenu(Voce("Completo"), EventArgs.Empty)
+                 R.ClicMenu(Voce("STAMPA"), EventArgs.Empty)
+                 Stampe.Add(File.ReadAllText(Atto))
                  R.ClicMenu(Voce("C H I U D I"), EventArgs.Empty)
                  Return True
              End Function)
@@ -356,14 +405,19 @@ Public Class ApertureTests
                  Dim O = Application.OpenForms.OfType(Of CompWord24.frmOpzioniStampe).FirstOrDefault
                  If O Is Nothing OrElse Not O.Visible Then Return False
                  Chiama(O, "ClicMenu", Voce("come file DEFINITIVO"), EventArgs.Empty, "")
-                 Return True
+                 Return False
              End Function)
+        Risponde(DialogResult.Yes)
         Chiama(GA, "btnRaffronto_Click", GA.btnRaffronto, EventArgs.Empty)
         Assert.Equal(1, Righe)
-        Dim Atto As String = Path.Combine(C, "AttiDefinitivi", "Raffronto-Progetto01-Variante01")
-        Assert.True(File.Exists(Atto))
-        Assert.StartsWith("{\rtf1", File.ReadAllText(Atto))
-        Assert.Equal(Atto, Aperti())
+        Assert.StartsWith("{\rtf1", Stampe(0))
+        Assert.Equal(Atto, Aperti().Split(vbLf)(0))
+        ' 60 -> 70 Mc at 6,85: 411,00 -> 479,50, the differences in their cells (quantity, in più,
+        ' in meno, %), in both views, with the article's code.
+        For Each St In Stampe
+            Assert.Contains("{\f1\fs16 1\cell E01.001\cell }", St)
+            Assert.Contains("\cell 479,50\cell 10.00\cell 68,50\cell \cell 16.67\cell\row }", St)
+        Next
         GA.Dispose()
     End Sub
 
@@ -374,12 +428,18 @@ Public Class ApertureTests
         CompWord24.FunzioniCodice.CreaCartellaRiservata()
         Dim Prima As String = File.ReadAllText(CompWord24.IngObneNix & "StartCod.txt")
         Dim Hw As String = ""
+        Dim Digitati As New List(Of String)
         Risponde(DialogResult.OK)
         Ogni(Function()
                  Dim F = CompWord24.frmCodice.DefInstance
                  If Not F.Visible Then Return False
                  Hw = F.lbHardWare.Text
-                 F.BxUtente.Text = "ABC-123456"
+                 ' Typed key by key, with the dash the dialog allows.
+                 F.BxUtente.Text = ""
+                 For Each Tasto As Char In "ABC-123456"
+                     F.BxUtente.SelectedText = Tasto
+                 Next
+                 Digitati.Add(F.BxUtente.Text)
                  Chiama(F, "BtnOK1_Click", F.BtnOK1, EventArgs.Empty)
                  Chiama(F, "BtnOK0_Click", F.BtnOK0, EventArgs.Empty)
                  Return False
@@ -391,6 +451,7 @@ Public Class ApertureTests
         Next
         Assert.Equal("CompWord24", MF.FormAvvio.NomeProgetto)
         Assert.Equal(2, Messaggi.Where(Function(m) m.Contains("NON E' CORRETTO")).Count)
+        Assert.Equal({"ABC123456", "ABC123456"}, Digitati)
         Assert.Equal(Prima, File.ReadAllText(CompWord24.IngObneNix & "StartCod.txt"))
     End Sub
 
