@@ -72,6 +72,7 @@ Public Class CronoTests
                                 Dim Cr = Application.OpenForms.OfType(Of CompWord24.frmCrono).FirstOrDefault
                                 If Cr Is Nothing OrElse Not Cr.Visible Then Return
                                 T0.Stop()
+                                AddHandler MF.frmAssociazioni.Shown, Sub() T1.Start()
                                 Cr.FGrid1.CurrentCell = Cr.FGrid1(0, 1)
                                 Cr.ClicMenu(Voce("Attività del Crono Programma"), EventArgs.Empty)
                                 Visto = Cr.FGrid1(0, 1).Value & "=" & Cr.FGrid1(2, 1).Value
@@ -88,7 +89,9 @@ Public Class CronoTests
                                 A.ClicMenu(Voce("S A L V A"), EventArgs.Empty)
                                 A.ClicMenu(Voce("MENU' PRECEDENTE"), EventArgs.Empty)
                             End Sub
-        T0.Start() : T1.Start()
+        ' Each timer starts once its dialog is shown: their Load and Paint let timers tick
+        ' (DoEvents) while they set themselves up, which a user cannot click into.
+        AddHandler MF.frmCrono.Shown, Sub() T0.Start()
         Chiama(FL, "ClicMenu", Voce("Crono Programma"), EventArgs.Empty, "")
         T0.Stop() : T1.Stop()
         Assert.Equal("Scavo di sbancamento=750,00", Visto)
