@@ -1328,8 +1328,8 @@ dopo:
             Elem = New String() {CODICE, FGrid1.Item(1, RigoCodice).Value, FGrid1.Item(1, RigoCodice + 1).Value, s1(0), FGrid1.Item(0, RigoCodice + 2).Value, s1(2), s1(3), FGrid1.Item(2, RigoCodice + 3).Value}
         End If
         ' A chapter holding only the placeholder block (four rows, price "0,00") is edited in
-        ' place instead of getting a second block.
-        If FGrid1.Rows.Count = 4 And FGrid1.Item(0, 2).Value = "0,00" Then Edit = 0
+        ' place instead of getting a second block, under the placeholder's code.
+        If FGrid1.Rows.Count = 4 And FGrid1.Item(0, 2).Value = "0,00" Then Edit = 0 : Elem(0) = CODICE
         If Edit = 0 Then
         Else
             ' Up to three trailing digits are incremented with their width kept. "B.12.005" gives

@@ -357,6 +357,43 @@ Public Class PrezzariTests
         End Try
     End Sub
 
+    ' Job 9, "AGGIUNGI Articolo - Nuovo" in a user chapter holding only its placeholder: the new
+    ' article takes the placeholder's place under its code, and SALVA writes it so.
+    <Fact>
+    Public Sub NuovoArticolo_CapitoloColSoloSegnaposto_ConIlCodiceDelCapitolo()
+        Prepara()
+        Dim Dir As String = SP & "§Nuovo" & Guid.NewGuid.ToString("N").Substring(0, 6), Cap As String = Dir & "\ZN01"
+        Dim OldIndice As String = CompWord24.Indice, OldPzE As String = CompWord24.PzE, Codice As String = Nothing
+        Dim GA As CompWord24.frmGestioneArticoli = MF.frmGestioneArticoli
+        Try
+            Directory.CreateDirectory(Dir)
+            File.WriteAllLines(Cap, {"ZN01 001" & vbTab & "vuoto", "Testo Ridotto", "0,00" & vbTab & "/ Mc  --> Mano d'Opera= 0.00% • Sicurezza= 0.00%", "Analisi Prezzo"})
+            CompWord24.Indice = Path.GetFileName(Dir) : CompWord24.PzE = Cap
+            GA.ImpostaGriglia() : GA.CambiaMenu(0)
+            CompWord24.ApreCapitolo(Cap, GA.FGrid1)
+            GA.FGrid1.CurrentCell = GA.FGrid1(1, 0)
+            ' The editor as the user fills it: text, unit and price, then "Salva e Chiudi".
+            Dim T As New Timer With {.Interval = 300}
+            AddHandler T.Tick, Sub()
+                                   Dim EA = MF.frmEditaArticoli
+                                   If Not EA.Visible Then Exit Sub
+                                   T.Stop()
+                                   Codice = CStr(EA.FGrid1(1, 0).Value)
+                                   EA.FGrid1(1, 1).Value = "Rasatura" : EA.FGrid1(1, 3).Value = "Mq" : EA.FGrid1(1, 4).Value = "9,00"
+                                   EA.btnOK.PerformClick()
+                               End Sub
+            T.Start()
+            GA.ClicMenu(Nothing, EventArgs.Empty, "nuovo")
+            GA.ClicMenu(Nothing, EventArgs.Empty, "salva")
+            Assert.Equal("ZN01 001", Codice)
+            Assert.Equal({"ZN01 001" & vbTab & "Rasatura", "9,00"}, {File.ReadAllLines(Cap)(0), File.ReadAllLines(Cap)(2).Split(vbTab)(0)})
+        Finally
+            CompWord24.Indice = OldIndice : CompWord24.PzE = OldPzE
+            GA.FGrid1.Rows.Clear()
+            If Directory.Exists(Dir) Then Directory.Delete(Dir, True)
+        End Try
+    End Sub
+
     ' Job 16 and its rule: the chapter index leads a typed code to its chapter file, where the
     ' article must stand as "code<tab>"; a code that the chapter does not hold is refused.
     <Fact>
