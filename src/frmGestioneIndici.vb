@@ -423,7 +423,7 @@ Public Class frmGestioneIndici
 
             formMessaggi.ChiamaMessaggio(A, "", "Gestione Prezzario Utente")
             If msgResult = A(2) Then I = -1 : Exit Sub
-            If msgResult = A(1) Then
+            If msgResult = A(0) Then
                 PopolaGrigliaIndice()
             Else
                 SalvaIndice()

@@ -394,6 +394,35 @@ Public Class PrezzariTests
         End Try
     End Sub
 
+    ' Job 9, a chapter renamed in frmGestioneIndici, then "MENU' di AVVIO": "Salva Modifiche"
+    ' writes the new name into 0_Indice.
+    <Fact>
+    Public Sub GestioneIndici_CapitoloRinominato_SalvaModifiche()
+        Prepara()
+        Dim Dir As String = SP & "§Indice" & Guid.NewGuid.ToString("N").Substring(0, 6), OldIndice As String = CompWord24.Indice
+        Dim GI As CompWord24.frmGestioneIndici = MF.frmGestioneIndici, Esito As Short = 0
+        Try
+            Directory.CreateDirectory(Dir)
+            File.WriteAllLines(Dir & "\0_Indice", {"//ZI01", "ZI01" & vbTab & "Descrizione prezzi gruppo 01"})
+            CompWord24.Indice = Path.GetFileName(Dir)
+            GI.PopolaGrigliaIndice("", Nothing, False)
+            ' The name retyped; the cell editor enables SALVA on a change.
+            GI.FGrid1(2, 0).Value = "Intonaci" : GI.btnSalva.Enabled = True
+            Dim T As New Timer With {.Interval = 300}
+            AddHandler T.Tick, Sub()
+                                   If Not MF.formMessaggi.Visible Then Exit Sub
+                                   T.Stop()
+                                   MF.formMessaggi.Controls.OfType(Of Button).First(Function(b) b.Text = "Salva Modifiche").PerformClick()
+                               End Sub
+            T.Start()
+            GI.ControlloModifiche(Esito)
+            Assert.Contains("ZI01" & vbTab & "Intonaci", File.ReadAllLines(Dir & "\0_Indice"))
+        Finally
+            CompWord24.Indice = OldIndice
+            If Directory.Exists(Dir) Then Directory.Delete(Dir, True)
+        End Try
+    End Sub
+
     ' Job 16 and its rule: the chapter index leads a typed code to its chapter file, where the
     ' article must stand as "code<tab>"; a code that the chapter does not hold is refused.
     <Fact>
