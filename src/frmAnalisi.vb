@@ -971,10 +971,11 @@ Public Class frmAnalisi
 
             Dim sTesto As String = .FGrid1(1, 5).Value
 
-            ' The rounded price and the labour share go back into rows 4 and 5 of the article
-            ' editor grid.
+            ' The rounded price, the labour share and the safety share go back into rows 4, 5
+            ' and 6 of the article editor grid.
             .FGrid1(1, 4).Value = lbImporto.Text
             .FGrid1(1, 5).Value = Incidenze1.Text
+            .FGrid1(1, 6).Value = Incidenze2.Text
 
             If strA = "¶¥¥¥¥¶¶" Then strA = ""
             .txtAnalisi.Text = strA

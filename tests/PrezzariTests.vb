@@ -235,6 +235,34 @@ Public Class PrezzariTests
         End Try
     End Sub
 
+    ' Job 11, a saved analysis reopened: Sicurezza 2%, typed in the analysis of an article with no
+    ' safety share, goes back into the article with the price, so the reopened analysis shows it
+    ' and gives the same 199,22.
+    <Fact>
+    Public Sub Analisi_RiapertaConLaSicurezzaSalvata()
+        Prepara()
+        Dim OldIndice As String = CompWord24.Indice
+        CompWord24.Indice = "§Analisi"
+        Dim EA As CompWord24.frmEditaArticoli = MF.frmEditaArticoli, AN As CompWord24.frmAnalisi = MF.frmAnalisi
+        Try
+            AnalisiDiArticolo(EA, AN, "0.00")
+            AN.LeggeAnalisi("Sabbia¥Mc¥1.10¥32,00¥35,20¥Cemento¥Q.li¥4¥14,50¥58,00¶¶Operaio comune¥Ore¥2¥30,60¥61,20¶0.00¥10¥15¥")
+            AN.Show()
+            AN.Incidenze2.Text = "2.00"
+            Assert.Equal("199,22", AN.lbImporto.Text)
+            AN.ClicMenu(New Label With {.Text = "S A L V A"}, EventArgs.Empty)
+            AN.Dispose()
+            ' Reopened from the article editor, as its "Analisi Prezzo" row does.
+            AN = MF.frmAnalisi : AN.Grd = EA.FGrid1
+            AN.LeggeAnalisi(EA.txtAnalisi.Text)
+            AN.Show()
+            Assert.Equal({"2.00", "199,22"}, {AN.Incidenze2.Text, AN.lbImporto.Text})
+        Finally
+            CompWord24.Indice = OldIndice
+            AN.Dispose() : EA.Dispose()
+        End Try
+    End Sub
+
     ' frmAnalisi on the article of the article editor, its grid as its Load leaves it (label, value,
     ' format per row): UT01 002 "Intonaco civile", Mq, no labour share, the given safety share.
     Private Shared Sub AnalisiDiArticolo(EA As CompWord24.frmEditaArticoli, AN As CompWord24.frmAnalisi, Sicurezza As String)
