@@ -235,7 +235,7 @@ PassoSuccessivo:
                 ' without code, 7 otherwise. Under implicit conversion, an empty cell and a
                 ' Nothing entry compare equal.
                 For y As Short = 0 To FGrid1.Rows.Count - 1
-                    If FGrid1.Item(1, y).Value <> idArticolo(y) Then
+                    If FGrid1.Item(1, y).Value <> idGriglia(y) Then
                         Modificato = True : Exit For
                     End If
                 Next

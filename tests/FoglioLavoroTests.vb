@@ -216,6 +216,32 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 17: "Annulla" in the editor of a new article without a code, with nothing typed, closes
+    ' it without asking whether to discard, and the sheet gets no article.
+    <Fact>
+    Public Sub SenzaCodice_AnnullaSenzaModifiche_NonChiede()
+        Dim FL = ApreNuovoLavoro()
+        FL.Show()
+        Dim Domande As New List(Of String)
+        Dim Risposta As New Timer With {.Interval = 300}
+        AddHandler Risposta.Tick, Sub(o, e)
+                                      For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                          If Not F.GetType.Name.Contains("MessageBox") OrElse Not F.Visible Then Continue For
+                                          Domande.Add(CStr(F.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(F)))
+                                          F.DialogResult = DialogResult.Yes
+                                      Next
+                                  End Sub
+        Risposta.Start()
+        ' "Annulla" once the editor is on screen (its Load done).
+        Dim EA = CompWord24.My.MyProject.Forms.frmEditaArticoli
+        AddHandler EA.Shown, Sub(o, e) EA.btnAnnulla.PerformClick()
+        Chiama(FL, "SenzaCodice", True)
+        Risposta.Stop()
+        Assert.Empty(Domande)
+        Assert.DoesNotContain(CompWord24.Module1.lstQ(CompWord24.SubCor).Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value).Contains("œ"))
+        FL.Dispose()
+    End Sub
+
     ' Selects the whole of article n ("Tutto", bt_SelArticolo) as a click on its heading does.
     Private Shared Sub SelezionaArticolo(FL As CompWord24.frmFoglioLavoro, n As Integer)
         Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Testata(n) - FL.PrimoRigo) * 16), -1S, Nothing)
