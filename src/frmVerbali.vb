@@ -585,12 +585,12 @@ Public Class frmVerbali
         Dim M As String = lbDataUltimazione.Text
         Dim A As String = M
         If A = "" Then A = GrGiorni(2, 7).Value
-        N = GrSospensioni.Rows.Count - 1
+        N = GrSospensioni.Rows.Count
         Dim DaD As String = "" ' data Consegna lavori
         Dim DaP As String = "" ' data di Prova per attribuire ultimazione beffa
         If N > 0 Then
-            DaD = GrSospensioni(2, N - 3).Value ' data di FINE sospensione. Deve essere vuoto
-            DaP = GrSospensioni(2, N - 2).Value 'data di INIZIO sospensione. Non deve essere vuoto
+            DaD = GrSospensioni(2, N - 3).Value ' data dell'ultima SOSPENSIONE
+            DaP = GrSospensioni(2, N - 2).Value ' data della sua RIPRESA: non deve essere vuota
         End If
         If DaD <> "" And DaP = "" Then
             MsgBox("Operazione consentita solo dopo avere assegnato Data di Consegna e Giorni concessi per Contratto.")

@@ -597,6 +597,42 @@ Public Class DocumentiTests
         MF.frmFoglioLavoro.Dispose()
     End Sub
 
+    ' Job 30, a suspension added on the last SAL: its date cells and RIMUOVI lie inside the
+    ' Documenti Contabili window (fixed at 1230 px, narrower than the verbali scaled to Mono's
+    ' font), and with it present the Ultimazione date is picked (row N-3 was read: -1).
+    <Fact>
+    Public Sub VerbaliSospensione_NellaFinestraEUltimazione()
+        Dim C As String = Lavoro("Sal_01")
+        Apre(C, "Sal_01")
+        Dim MF = CompWord24.My.MyProject.Forms
+        MF.frmStampaDocumenti.Show()
+        Dim V = MF.frmVerbali
+        V.GrConsegna(2, 0).Value = "01/03/2025"
+        V.GrConsegna(2, 1).Value = "03/03/2025"
+        V.GrGiorni(1, 1).Value = "120"
+        Chiama(V, "UltimazioneLavori")
+        Chiama(V, "btnAggiungi_Click", V.btnAggiungi, EventArgs.Empty)
+        Assert.True(V.Left + Math.Max(V.GrSospensioni.Right, V.btnRimuovi.Right) <= MF.frmStampaDocumenti.ClientSize.Width)
+        V.GrSospensioni(2, 0).Value = "07/04/2025"
+        V.GrSospensioni(2, 1).Value = "22/04/2025"
+        MF.frmStampaDocumenti.chUltimo.Checked = True
+        Chiama(MF.frmStampaDocumenti, "chChiuso_Click", MF.frmStampaDocumenti.chUltimo, EventArgs.Empty)
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               Dim K = Application.OpenForms.OfType(Of CompWord24.frmCalendario).FirstOrDefault
+                               If K Is Nothing OrElse Not K.Visible Then Return
+                               T.Stop()
+                               K.Label2.Text = "20/06/2025"
+                               K.DialogResult = DialogResult.OK
+                           End Sub
+        T.Start()
+        Chiama(V, "lbDataUltimazione_Click", V.lbDataUltimazione, EventArgs.Empty)
+        T.Stop()
+        Assert.Equal("20/06/2025", V.lbDataUltimazione.Text)
+        MF.frmStampaDocumenti.Dispose()
+        MF.frmFoglioLavoro.Dispose()
+    End Sub
+
     ' Job 24: the project's data typed on page 0 of "Dati GENERALI" and saved head the computo
     ' (with "Stampa Testata") and the verbale di consegna.
     <Fact>
