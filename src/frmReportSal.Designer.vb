@@ -54,7 +54,7 @@ Partial Class frmReportSal
         Me.FGrid1.RowTemplate.DefaultCellStyle.BackColor = System.Drawing.Color.White
         Me.FGrid1.RowTemplate.DefaultCellStyle.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FGrid1.RowTemplate.DefaultCellStyle.ForeColor = System.Drawing.Color.Black
-        Me.FGrid1.RowTemplate.Height = 16
+        Me.FGrid1.RowTemplate.Height = 19
         Me.FGrid1.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.FGrid1.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.FGrid1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect

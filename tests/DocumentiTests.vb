@@ -374,6 +374,33 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
+    ' Job 32, "VISUALIZZA IMPORTI S.A.L.": the amounts of frmReportSal are drawn in its rows (rows
+    ' of 16 px drew no text under Mono).
+    <Fact>
+    Public Sub ImportiSal_TestoNeiRighi()
+        Dim C As String = Lavoro("Sal_01")
+        Apre(C, "Sal_01")
+        Dim R As New CompWord24.frmReportSal
+        R.CaricaDatiSal()
+        R.Show()
+        Dim G As DataGridView = R.FGrid1
+        G.ClearSelection()
+        Dim Rigo As Drawing.Rectangle = G.GetRowDisplayRectangle(0, True)
+        Dim Scuri As Integer = 0
+        Using B As New Drawing.Bitmap(G.Width, G.Height)
+            G.DrawToBitmap(B, New Drawing.Rectangle(0, 0, G.Width, G.Height))
+            For X As Integer = Rigo.Left To Rigo.Right - 1
+                For Y As Integer = Rigo.Top To Rigo.Bottom - 2
+                    If B.GetPixel(X, Y).GetBrightness < 0.4 Then Scuri += 1
+                Next
+            Next
+        End Using
+        Assert.Equal("1.619,28", R.FGrid1(1, 0).Value)
+        Assert.True(Scuri > 100, Scuri & " dark pixels")
+        R.Dispose()
+        CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
+    End Sub
+
     ' The parts of the Capitolato come from the download server when the program's folder is
     ' missing, as the worksheet does.
     Private Shared Sub ScaricaCapitolato()
