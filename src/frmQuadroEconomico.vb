@@ -95,7 +95,8 @@ Public Class frmQuadroEconomico
         If I = 0 Then
             FMenu.Controls.Add(Panel1)
             Panel1.BringToFront()
-            Panel1.Top = 250
+            ' Right under "Inserimento Voce:", in the room the menu leaves above STAMPA.
+            Panel1.Top = FMenu.Controls.Cast(Of Control).First(Function(c) c.Text = "Inserimento Voce:").Bottom
         End If
         If SoloLettura = True Or NoModifiche = True Then
             Panel1.Visible = False

@@ -240,6 +240,25 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
+    ' Job 27, STAMPA with a B row current: the "Inserimento Voce" panel shown for the row leaves the
+    ' menu's STAMPA free to click (placed at Top 250, it covered it).
+    <Fact>
+    Public Sub QuadroEconomico_StampaNonCopertaDaInserimentoVoce()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        Dim Q = CompWord24.My.MyProject.Forms.frmQuadroEconomico
+        Q.Show()
+        Dim G As DataGridView = Q.FGrid1
+        G.CurrentCell = G(4, G.Rows.Cast(Of DataGridViewRow).First(Function(r) (CStr(r.Cells(4).Value) & "").Trim = "Rilievi").Index)
+        Chiama(Q, "AttivaElementi")
+        Dim M As Control = Q.Controls.OfType(Of CompWord24.formMenu).First
+        Dim Stampa As Control = M.Controls.Cast(Of Control).First(Function(x) x.Text = "STAMPA")
+        Assert.True(Q.Panel1.Visible)
+        Assert.Same(Stampa, M.GetChildAtPoint(New Drawing.Point(Stampa.Left + Stampa.Width \ 2, Stampa.Top + Stampa.Height \ 2)))
+        Q.Dispose()
+        FL.Dispose()
+    End Sub
+
     ' Job 26: the Elenco Prezzi "Con Importi" gives each price in figures and words, "Senza
     ' Importi" the same list with the prices left blank.
     <Fact>
