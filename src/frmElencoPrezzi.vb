@@ -47,8 +47,11 @@ Public Class frmElencoPrezzi
 
         Dim I As Short = 0
         CreaElencoPrezzi(I)
+        ' Closed from the dialog's own loop (here and below): Mono drops a Close() in Load while the
+        ' worksheet is the active modal form, and a DialogResult set in Load runs FormClosing, which
+        ' disposes the form, before ShowDialog's loop starts.
         If I = -1 Then
-            Me.Close()
+            Me.BeginInvoke(Sub() Me.DialogResult = DialogResult.Cancel)
             Exit Sub
         End If
 
@@ -66,7 +69,7 @@ Public Class frmElencoPrezzi
             If VarianteUfficiale <> "" Then TotContratto = ImpContratto(1)
             If ImpVariante <= TotContratto And FGrid1.Rows.Count = 0 Then
                 MsgBox("Documento non richiesto perchè non vi sono Nuovi Prezzi e l'importo dei Lavori in Variante non supera quello dell'attuale Cotratto d'Appalto.")
-                Me.Close()
+                Me.BeginInvoke(Sub() Me.DialogResult = DialogResult.Cancel)
                 Exit Sub
             End If
         End If

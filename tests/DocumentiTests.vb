@@ -319,6 +319,37 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
+    ' Job 26, "ATTO di Sottomissione" of a variant with no articles: the Elenco, shown modally from
+    ' a modal form as from the worksheet, is refused in its Load and closes (under Mono, Me.Close()
+    ' there was dropped while that modal form was the active one: an empty dialog stayed open).
+    <Fact>
+    Public Sub AttoDiSottomissione_VarianteVuotaSiChiude()
+        Dim C As String = Lavoro()
+        CreaComputo(C, "Variante01")
+        Dim FL = Apre(C, "Variante01")
+        Dim E = CompWord24.My.MyProject.Forms.frmElencoPrezzi
+        E.AttoAggiuntivo = True
+        Dim Aperto As Boolean = False
+        Dim T As New Timer With {.Interval = 2000}
+        AddHandler T.Tick, Sub()
+                               T.Stop()
+                               Aperto = E.Visible
+                               E.DialogResult = DialogResult.Cancel
+                           End Sub
+        Dim Foglio As New Form
+        AddHandler Foglio.Shown, Sub()
+                                     T.Start()
+                                     E.ShowDialog()
+                                     T.Stop()
+                                     Foglio.DialogResult = DialogResult.Cancel
+                                 End Sub
+        Foglio.ShowDialog()
+        Assert.False(Aperto)
+        Assert.True(E.IsDisposed)
+        Foglio.Dispose()
+        FL.Dispose()
+    End Sub
+
     ' Job 31: the documents of SAL 1 (60 Mc of scavo, 3,60 Mc of calcestruzzo, 400 Kg of acciaio:
     ' 1.619,28 of a 2.910,06 contract), each under its AttiDefinitivi name.
     <Fact>
