@@ -102,7 +102,7 @@ Public Class frmOpzioniStampe
         A &= "\pard\nowidctlpar\li709\ri-590\cf0\b0 Quindi l\rquote Utente sar\'e0 sempre libero di Salvare il Documento con il \b Nome che vuole\b0  e \b Dove vuole\b0 . In tal caso verranno meno, naturalmente, tutte le notazioni di cui sopra e sar\'e0 lo stesso utente a doversi preoccupare della tracciabilit\'e0 del Documento Salvato.\par"
         A &= "\pard\nowidctlpar\ri41\cf1\par}"
         A = A.Replace("NomeDocumentoD", Path.GetFileName(Cl))
-        Dim B As String = Path.GetDirectoryName(Cl) & "\AttiDefinitivi"
+        Dim B As String = Path.GetDirectoryName(Cl)
         ' In RTF a backslash starts a control word, so path separators are doubled. For example,
         ' C:\Dati\AttiDefinitivi becomes C:\\Dati\\AttiDefinitivi.
         A = A.Replace("NomeCartellaD", B.Replace("\", "\\"))

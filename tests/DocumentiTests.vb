@@ -131,6 +131,17 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
+    ' PRINT: the dialog names the AttiDefinitivi folder the document is copied to, once (it read
+    ' "...\AttiDefinitivi\AttiDefinitivi").
+    <Fact>
+    Public Sub OpzioniStampe_CartellaAttiDefinitivi()
+        Dim C As String = Lavoro()
+        Dim O = CompWord24.My.MyProject.Forms.frmOpzioniStampe
+        O.SalvaComeDOC(C & "\AttiDefinitivi\Progetto01.Rtf", 0)
+        Assert.Contains(vbTab & C & "/AttiDefinitivi" & vbLf, O.RichTextBox1.Text.Replace("\", "/"))
+        O.Dispose()
+    End Sub
+
     ' Job 30: the dates of the verbali are saved to DatiGenerali, and "Consegna" prints the
     ' verbale with the start date, the contract days and the completion date they give.
     <Fact>
