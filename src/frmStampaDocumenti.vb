@@ -51,10 +51,11 @@ Public Class frmStampaDocumenti
         chOmettiCodice.Enabled = TipoFile("") = "progetto"
         chOmettiPrezzi.Enabled = chOmettiCodice.Enabled
 
-        ' The verbali below are scaled to a font wider than the designer's 6 x 13 (Mono): the
-        ' window widens with them.
-        Me.Size = New Point(1230 * CurrentAutoScaleDimensions.Width / 6, 900)
+        Me.Size = New Point(1230, 900)
         Me.CenterToScreen()
+        ' The verbali below are scaled to a font wider than the designer's 6 x 13 (Mono): the
+        ' window widens with them, to the right.
+        Me.Width = 1230 * CurrentAutoScaleDimensions.Width / 6
 
         CambiaMenu()
 
