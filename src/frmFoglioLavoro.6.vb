@@ -69,9 +69,10 @@ Partial Public Class frmFoglioLavoro
 
         GrSub = lstQ(SubCor)
         oldSubCor = SubCor
-        ' Drops trailing blank rows down to row 1. The last non-blank row is then followed by a
-        ' ChrW(15) terminator row if it is not one. A-corpo sections are left untouched.
-        For I = GrSub.Rows.Count - 1 To 1 Step -1
+        ' Drops trailing blank rows down to row 1. The last non-blank row, or the title row of a
+        ' section that has no other, is then followed by a ChrW(15) terminator row if it is not
+        ' one. A-corpo sections are left untouched.
+        For I = GrSub.Rows.Count - 1 To 0 Step -1
             If LavoriACorpo(lstQ(SubCor)(0, 0).Value) Then Exit For
             Dim Cm As String = ""
             LeggeRigoGriglia(Cm, GrSub, I, 0, 0)

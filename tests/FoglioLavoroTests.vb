@@ -373,6 +373,35 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 22: a chapter left empty ("Nuovo", "Salva e Chiudi") is saved as its title line alone;
+    ' reopened, a click on it in the chapter list threw (no row to scroll to) and its sheet took no
+    ' typing. It opens as a new one does: a comment typed on its first row is saved.
+    <Fact>
+    Public Sub Capitoli_CapitoloVuotoRiapertoSiScrive()
+        Dim FL = ApreNuovoLavoro()
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub(o, e)
+                               T.Stop()
+                               Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                               FC.ClicMenu(New Label With {.Text = "Nuovo"}, EventArgs.Empty)
+                               FC.ClicMenu(New Label With {.Text = "Salva e Chiudi"}, EventArgs.Empty)
+                           End Sub
+        T.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        SalvaEMostra(FL)
+        For Each C As Integer In {1, 0}
+            FL.GrCapitoli.CurrentCell = FL.GrCapitoli(0, C)
+            FL.GrCapitoli_CellMouseUp(FL.GrCapitoli, New DataGridViewCellMouseEventArgs(0, C, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
+        Next
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), 0S, -1S, Nothing)
+        FL.TxtWord.Focus()
+        SendKeys.SendWait("Nota")
+        Application.DoEvents()
+        FL.SalvaComputo(1, "")
+        Assert.Contains("Nota", File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Select(Function(r) r.Split(vbTab)(0)))
+        FL.Dispose()
+    End Sub
+
     ' Saves the sheet and shows it as the opening dialog does: Load reads the computo back from
     ' its file, and the sheet is visible (lbDelegato_TextChanged works only then).
     Private Shared Sub SalvaEMostra(FL As CompWord24.frmFoglioLavoro)
