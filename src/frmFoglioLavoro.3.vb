@@ -400,6 +400,7 @@ Partial Public Class frmFoglioLavoro
 
     Private Sub ApreComputo()
         GrRiepiloghi.AllowUserToAddRows = False
+        ImportoExtra = ""
         If NumSal > 0 Then
             With FormAvvio.FGrid1
                 Dim Voce As String

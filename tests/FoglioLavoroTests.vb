@@ -327,6 +327,26 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 20: an Importo Extra left by another computo (as its dialog sets it) is not carried into
+    ' the computo opened next: its TOTALE is its own 783,00.
+    <Fact>
+    Public Sub ImportoExtra_NonPassaAlComputoApertoDopo()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        FL.SalvaComputo(1, "")
+        FL.Dispose()
+        CompWord24.Module1.ImportoExtra = "12,34"
+        Try
+            FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
+            Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
+            Chiama(FL, "ReportImportiComputo")
+            Assert.Equal("783,00", FL.ssTotLordo.Text)
+        Finally
+            CompWord24.Module1.ImportoExtra = ""
+        End Try
+        FL.Dispose()
+    End Sub
+
     ' Job 19: "Elimina righi vuoti" (btnStringe) removes an empty measure row, keeps the one just
     ' above a heading, and moves the next heading's sheet row (GrRiepiloghi col. 5, FGrid1 col. 1) up.
     <Fact>
