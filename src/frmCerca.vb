@@ -12,7 +12,9 @@ Public Class frmCerca
 
     Private Sub frmCerca_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Cancelling the close and hiding keeps this instance and its search settings for the next
-        ' opening.
+        ' opening. When the worksheet that owns it closes, it closes too: a cancel here would keep
+        ' the worksheet open on Windows.
+        If e.CloseReason = CloseReason.FormOwnerClosing Then Exit Sub
         e.Cancel = True
         Me.Visible = False
     End Sub
@@ -36,6 +38,19 @@ Public Class frmCerca
             Dim mRicercaEstesa As Short = 0
             frmGestioneArticoli.CercaTesto(txtTesto.Text, mSu, mCapitolo, mSenzaAccento, mRicercaEstesa)
         End If
+    End Sub
+
+    Private Sub btnSostituisci_Click(sender As Object, e As EventArgs) Handles btnSostituisci.Click, btnTutto.Click
+        ' The text the worksheet's search found and selected gets the new one, then the next is
+        ' found; "Sostituisci tutto" goes on to the end of the search, or to a match found inside
+        ' the text just put in.
+        Dim T As RichTextBox = frmFoglioLavoro.TxtWord, Rigo As String, Fine As Integer
+        Do While T.SelectionLength > 0 And String.Compare(T.SelectedText, txtTesto.Text, Not CheckBox1.Checked) = 0
+            T.SelectedText = txtSostituisciCon.Text
+            Rigo = SubCor & "/" & RigoCorrente : Fine = T.SelectionStart
+            frmFoglioLavoro.bt_Cerca_Click(Nothing, Nothing)
+            If sender Is btnSostituisci Or (Rigo = SubCor & "/" & RigoCorrente And T.SelectionStart < Fine) Then Exit Do
+        Loop
     End Sub
 
 End Class

@@ -7,6 +7,9 @@ Partial Public Class frmFoglioLavoro
         ' A real click only opens the search dialog. The search step runs when this is called with
         ' e = Nothing.
         If e IsNot Nothing Then
+            ' Owned by the worksheet, it stays in front of it; Show(owner) would throw on Windows if
+            ' the dialog were still open.
+            frmCerca.Owner = Me
             frmCerca.Show()
             Exit Sub
         End If

@@ -565,6 +565,33 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 19, search and replace: frmCerca opened a second time stays in front of the worksheet
+    ' (its owner); "Sostituisci" puts "Parete" over the "muro" found and finds the next,
+    ' "Sostituisci tutto" replaces the rest (any case), and the computo keeps them.
+    <Fact>
+    Public Sub Cerca_SostituisciESostituisciTutto()
+        Dim FL = ConDueArticoli()
+        Dim G As DataGridView = CompWord24.Module1.lstQ(1)
+        G(0, Testata(1) + 1).Value = "Muro A" : G(0, Testata(2) + 1).Value = "muro B"
+        G.Rows.Insert(Testata(2) + 2, {"un MURO", ChrW(15)})
+        SalvaEMostra(FL)
+        G = CompWord24.Module1.lstQ(1)
+        Dim C = CompWord24.My.MyProject.Forms.frmCerca
+        Chiama(FL, "bt_Cerca_Click", FL.bt_Cerca, EventArgs.Empty) : C.Close()
+        Chiama(FL, "bt_Cerca_Click", FL.bt_Cerca, EventArgs.Empty)
+        Assert.Same(FL, C.Owner)
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), 0S, -1S, Nothing)
+        C.txtTesto.Text = "muro" : C.txtSostituisciCon.Text = "Parete"
+        C.btnTrovaGiu.PerformClick()
+        C.btnSostituisci.PerformClick()
+        Assert.Equal({"Parete A", "muro B", "muro"}, {G(0, Testata(1) + 1).Value, G(0, Testata(2) + 1).Value, FL.TxtWord.SelectedText})
+        C.btnTutto.PerformClick()
+        C.Close()
+        FL.SalvaComputo(1, "")
+        Assert.Equal({"Parete A", "Parete B", "un Parete"}, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Select(Function(r) r.Split(vbTab)(0)).Where(Function(r) r.ToLower.Contains("muro") Or r.Contains("Parete")).ToArray)
+        FL.Dispose()
+    End Sub
+
     ' Job 22, groups: in frmCapitoli "Gruppo" (titled "Edifici"), "SottoGruppo" and a click in the
     ' yellow column of the group with reference "CdO1" (Corpo d'Opera) give two new chapters whose
     ' titles carry the group, © and the reference; the computo reopens with three chapters.
