@@ -266,6 +266,8 @@ Partial Public Class frmFoglioLavoro
 
         AttivaSelezione(-1, 0)
         ScriveFoglio(0)
+        ' The block keys (Ctrl+C, Ctrl+X, Del) are read by TxtWord, not by the button clicked.
+        TxtWord.Focus()
 
     End Sub
 

@@ -245,6 +245,8 @@ Public Class FoglioLavoroTests
     ' Selects the whole of article n ("Tutto", bt_SelArticolo) as a click on its heading does.
     Private Shared Sub SelezionaArticolo(FL As CompWord24.frmFoglioLavoro, n As Integer)
         Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Testata(n) - FL.PrimoRigo) * 16), -1S, Nothing)
+        ' A click on the button leaves the focus on it.
+        FL.bt_SelArticolo.Focus()
         Chiama(FL, "bt_SelTutto_Click", FL.bt_SelArticolo, EventArgs.Empty)
     End Sub
 
@@ -459,6 +461,20 @@ Public Class FoglioLavoroTests
         Assert.Equal("750,00", FL.ssTotLordo.Text)
         FL.SalvaComputo(1, "")
         Assert.Equal("1" & vbTab & "Prova¶A.001¶" & vbTab & "1" & vbTab & "2" & vbTab & "75.00" & vbTab & "750.00", File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01_Art"))(0))
+        FL.Dispose()
+    End Sub
+
+    ' Job 18: after "Tutto" (bt_SelArticolo, which a click leaves focused) Ctrl+C copies the block:
+    ' article 1 in IOB\Temp\Blocco_Cwd (the key reached the button and did nothing).
+    <Fact>
+    Public Sub Blocco_DopoTuttoCtrlCCopia()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75")
+        SalvaEMostra(FL)
+        SelezionaArticolo(FL, 1)
+        SendKeys.SendWait("^c")
+        Application.DoEvents()
+        Assert.Contains(vbTab & "A.001" & vbTab, File.ReadAllText(CompWord24.IngObneNix & "Temp/Blocco_Cwd"))
         FL.Dispose()
     End Sub
 
