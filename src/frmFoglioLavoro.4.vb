@@ -260,6 +260,8 @@ Partial Public Class frmFoglioLavoro
         ' Data rows start at 1, and r - 1 is read further down. An early exit leaves the image
         ' empty and CurrentRow at -1.
         If PrimoRigo < 1 Then Exit Sub
+        ' The rows above the page's first heading belong to the article above the page.
+        LeggeArticolo(PrimoRigo)
         TestoCol = Color.Black : LineeCol = Color.Black
         For r As Short = PrimoRigo To PrimoRigo + VScrollBar1.LargeChange - 1
             If r = lstQ(SubCor).RowCount Then Exit For

@@ -478,6 +478,26 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 18: with the current row in article 2 (5,50), a page that starts inside article 1 draws
+    ' its row of 75 with article 1's 10,00, as the page starting on its heading does (it drew 75 x
+    ' 5,50): the amount cells of the two drawings are alike.
+    <Fact>
+    Public Sub Foglio_PaginaDentroUnArticolo_ImportoColSuoPrezzo()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        SalvaEMostra(FL)
+        Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Testata(2) + 1 - FL.PrimoRigo) * 16), -1S, Nothing)
+        Dim V() As Single = CompWord24.Module1.VLinea
+        Dim Importo = Function(Primo As Integer) As String
+                          FL.PrimoRigo = CShort(Primo)
+                          FL.ScriveFoglio(0)
+                          Dim B As Drawing.Bitmap = FL.picForm.Image, Y As Integer = (Testata(1) + 1 - Primo) * 16
+                          Return String.Join(",", From x In Enumerable.Range(CInt(V(5)) + 2, CInt(V(6) - V(5)) - 4) From h In Enumerable.Range(Y + 2, 12) Select B.GetPixel(x, h).ToArgb)
+                      End Function
+        Assert.Equal(Importo(Testata(1)), Importo(Testata(1) + 1))
+        FL.Dispose()
+    End Sub
+
     ' Job 19, quantity from another article: "Q" on the empty row under article 2 (6 x 5,50) and a
     ' double click on article 1 in frmRiepilogo add its 75: 81 x 5,50 = 445,50, total 1.195,50;
     ' frmListaRiferimenti lists the link, and 80 typed for article 1 carries over: 86 x 5,50 =
