@@ -647,7 +647,10 @@ Public Class DocumentiTests
 
     ' Job 30: a suspension and its resumption on the SAL are saved to DatiGenerali, shown again
     ' after the program is started again, and each verbale prints its own date; the resumption
-    ' adds the 15 suspended and 9 extension days to the term (24/07/2025).
+    ' adds the 15 suspended and 9 extension days to the term (24/07/2025). The suspension's date
+    ' cells and RIMUOVI lie inside the Documenti Contabili window (it was narrower than the verbali
+    ' scaled to Mono's font), and with it present the Ultimazione date of the last SAL is picked
+    ' (row N-3 was read: -1).
     <Fact>
     Public Sub VerbaliSospensioneRipresa_DateRiletteEStampate()
         Dim C As String = Lavoro("Sal_01")
@@ -660,6 +663,7 @@ Public Class DocumentiTests
         V.GrGiorni(1, 1).Value = "120"
         Chiama(V, "UltimazioneLavori")
         Chiama(V, "btnAggiungi_Click", V.btnAggiungi, EventArgs.Empty)
+        Assert.True(V.Left + Math.Max(V.GrSospensioni.Right, V.btnRimuovi.Right) <= MF.frmStampaDocumenti.ClientSize.Width)
         V.GrSospensioni(2, 0).Value = "07/04/2025"
         V.GrSospensioni(2, 1).Value = "22/04/2025"
         V.GrSospensioni(2, 2).Value = "9"
@@ -681,28 +685,6 @@ Public Class DocumentiTests
                 Assert.Contains(Dato, Testo)
             Next
         Next
-        MF.frmStampaDocumenti.Dispose()
-        MF.frmFoglioLavoro.Dispose()
-    End Sub
-
-    ' Job 30, a suspension added on the last SAL: its date cells and RIMUOVI lie inside the
-    ' Documenti Contabili window (fixed at 1230 px, narrower than the verbali scaled to Mono's
-    ' font), and with it present the Ultimazione date is picked (row N-3 was read: -1).
-    <Fact>
-    Public Sub VerbaliSospensione_NellaFinestraEUltimazione()
-        Dim C As String = Lavoro("Sal_01")
-        Apre(C, "Sal_01")
-        Dim MF = CompWord24.My.MyProject.Forms
-        MF.frmStampaDocumenti.Show()
-        Dim V = MF.frmVerbali
-        V.GrConsegna(2, 0).Value = "01/03/2025"
-        V.GrConsegna(2, 1).Value = "03/03/2025"
-        V.GrGiorni(1, 1).Value = "120"
-        Chiama(V, "UltimazioneLavori")
-        Chiama(V, "btnAggiungi_Click", V.btnAggiungi, EventArgs.Empty)
-        Assert.True(V.Left + Math.Max(V.GrSospensioni.Right, V.btnRimuovi.Right) <= MF.frmStampaDocumenti.ClientSize.Width)
-        V.GrSospensioni(2, 0).Value = "07/04/2025"
-        V.GrSospensioni(2, 1).Value = "22/04/2025"
         MF.frmStampaDocumenti.chUltimo.Checked = True
         Chiama(MF.frmStampaDocumenti, "chChiuso_Click", MF.frmStampaDocumenti.chUltimo, EventArgs.Empty)
         Dim T As New Timer With {.Interval = 200}
