@@ -331,8 +331,8 @@ Partial Public Class frmFoglioLavoro
 
         ListaForm.Clear()
         ' The opening dialog is made while this form still lives (Mono gives its new menus the
-        ' active form as owner), and shown modally from inside this handler once this form is
-        ' disposed.
+        ' running dialog, this form, as owner), and shown modally from inside this handler once
+        ' this form is disposed.
         Dim GA As Form = If(ConversioneInCorso, Nothing, frmGestioneApertura)
         Me.Dispose()
         Cliente = ""
