@@ -66,7 +66,7 @@ Partial Class frmGestioneCapitolato
         Me.FGrid1.RowHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.FGrid1.RowHeadersVisible = False
         Me.FGrid1.RowHeadersWidth = 20
-        Me.FGrid1.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.FGrid1.RowsDefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.FGrid1.RowTemplate.Height = 18
         Me.FGrid1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.FGrid1.Size = New System.Drawing.Size(317, 244)

@@ -28,7 +28,10 @@ Public Class frmGestioneCapitolato
         FGrid1.ColumnCount = 7
         FGrid1.RowCount = 0
 
-        FGrid1.Columns(0).Width = 21
+        ' Col 0 is never shown. Under Mono a current cell in col 4 or 6 scrolls the grid by the
+        ' unused scroll bar's 100 px, and the first column shown is found by adding up widths
+        ' from col 0, hidden or not: wider than that, col 0 keeps the tick column in sight.
+        FGrid1.Columns(0).Width = 101
         FGrid1.Columns(0).Visible = False
         FGrid1.Columns(1).Width = 21
         FGrid1.Columns(2).Width = 18
@@ -704,6 +707,8 @@ Public Class frmGestioneCapitolato
 
         Fonte(0, 10, 1, 0, 0)
         FGrid1.Rows(R).DefaultCellStyle.Font = Fnt
+        ' An 18-px row draws no text in that font under Mono; the Elaborati row is 22 px too.
+        FGrid1.Rows(R).Height = 22
 
         For Each foundFile As String In My.Computer.FileSystem.GetFiles(D)
             NomeF = foundFile

@@ -510,6 +510,28 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
+    ' Job 28: the options can be read and ticked. Only the numbered article headings are red
+    ' 10 pt, in rows tall enough for that font; the option rows keep the grid's look, and their
+    ' tick column stays in sight once the amount column is made current.
+    <Fact>
+    Public Sub Capitolato_OpzioniLeggibiliESpuntabili()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        ScaricaCapitolato()
+        FL.chRibasso_Click(FL.chIncrementi, Nothing)
+        Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
+        K.Show()
+        Dim G As DataGridView = K.FGrid1
+        Dim R As Integer = G.Rows.Cast(Of DataGridViewRow).First(Function(Riga) CStr(Riga.Cells(1).Value) = "10").Index
+        Assert.Equal(Drawing.Color.Red, G(4, R).InheritedStyle.ForeColor)
+        Assert.InRange(G(4, R).InheritedStyle.Font.Height, 1, G.Rows(R).Height - 4)
+        Assert.NotEqual(Drawing.Color.Red, G(4, R + 1).InheritedStyle.ForeColor)
+        Assert.NotEqual(G.GridColor, G(4, R + 1).InheritedStyle.BackColor)
+        Assert.Equal(G.Columns(1).Width, G.GetCellDisplayRectangle(1, R + 1, False).Width)
+        K.Dispose()
+        FL.Dispose()
+    End Sub
+
     ' Job 28 from the worksheet, which the program shows modally: the Lavorazioni Omogenee of
     ' <computo>_Gpp fill Art. 14 and are not taken as the Categorie Generali, nor saved to _Ctg.
     <Fact>
