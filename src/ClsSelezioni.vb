@@ -382,6 +382,9 @@ Public Class ClsSelezioni
     End Sub
 
     Private Sub lbVarie_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ' With a receiving grid, the command ("COPIA i Righi Selezionati") copies the ticked rows
+        ' as a drop on that grid does.
+        If GrigliaIn IsNot Nothing Then GrigliaIn_DragDrop(GrigliaIn, Nothing)
         If Delegato IsNot Nothing Then Delegato.DynamicInvoke(DgV, "varie")
         If OpzioniSelezione IsNot Nothing Then OpzioniSelezione.DynamicInvoke(DgV, "varie")
     End Sub

@@ -52,6 +52,7 @@ Module MieVariabili
                 If Form Is frmRiepilogo Then frmRiepilogo.SommaImportiArticoli() : G.Tag = ""
                 If Form Is FrmCaricaCapitoli Then FrmCaricaCapitoli.btnCaricaCapitoli()
                 If A = "varie" AndAlso TypeOf Form Is frmCopiaArticoli Then frmCopiaArticoli.CopiaArticoliSelezionati()
+                If A = "varie" AndAlso TypeOf Form Is frmGestioneGruppi Then frmGestioneGruppi.lbSalva.Enabled = True : frmGestioneGruppi.lbAnnulla.Enabled = True
             Case "down"
                 If Form Is frmFoglioLavoro Then frmFoglioLavoro.SelezionaArticolo(G.CurrentCell.RowIndex, False, False, True, False)
             Case "up"

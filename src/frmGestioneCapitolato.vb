@@ -517,6 +517,9 @@ Public Class frmGestioneCapitolato
                 End If
             End If
             If Mn.StartsWith("l") Then Comp = "_Gpp"
+            ' Load gives frmAssociazioni this form's bounds too, but under Mono a size set while
+            ' the dialog's window is being mapped is not kept.
+            My.Forms.frmAssociazioni.Bounds = Bounds
             My.Forms.frmAssociazioni.ShowDialog()
 
         ElseIf Mn.StartsWith("stampa") Then

@@ -532,6 +532,78 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
+    ' Job 28: "Lavorazioni Omogenee" opens as large as the Capitolato; in "Singole VOCI da
+    ' Raggruppamenti in Archivio" a press on the selection box of an archive group ticks it,
+    ' "COPIA i Righi Selezionati" makes it a Lavorazione Omogenea to be saved, SALVA writes it to
+    ' <computo>_Gpp, and MENU' PRECEDENTE closes the archive, then the dialog.
+    <Fact>
+    Public Sub Capitolato_LavorazioneOmogeneaDallArchivio()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        ScaricaCapitolato()
+        ' The archive of groups the program's first start makes.
+        CompWord24.CreaDefGruppi(Application.StartupPath & "/Gruppi/LavorazioniCapitolato")
+        FL.chRibasso_Click(FL.chIncrementi, Nothing)
+        Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
+        Dim Atteso, Disposto As Drawing.Size, Errore As Exception = Nothing, DaSalvare, Chiuso As Boolean
+        Dim Voce As New Timer With {.Interval = 500}, T As New Timer With {.Interval = 200}
+        AddHandler Voce.Tick, Sub()
+                                  Voce.Stop()
+                                  Atteso = K.Size
+                                  Dim D = CompWord24.My.MyProject.Forms.frmAssociazioni
+                                  AddHandler D.Paint, Sub() If Disposto.IsEmpty Then Disposto = D.Size
+                                  T.Start()
+                                  K.ClicMenu(Etichetta("Lavorazioni Omogenee"), EventArgs.Empty)
+                                  K.DialogResult = DialogResult.Cancel
+                              End Sub
+        AddHandler T.Tick, Sub()
+                               ' The dialog is used once it has laid itself out, on its first paint.
+                               Dim A = Application.OpenForms.OfType(Of CompWord24.frmAssociazioni).FirstOrDefault(Function(F) F.Modal)
+                               If A Is Nothing OrElse Disposto.IsEmpty Then Return
+                               T.Stop()
+                               A.ClicMenu(Etichetta("Singole VOCI da Raggruppamenti in Archivio"), EventArgs.Empty)
+                               Dim G2 As DataGridView = CompWord24.My.MyProject.Forms.frmGestioneGruppi.FGrid2
+                               Dim P As Drawing.Rectangle = G2.GetCellDisplayRectangle(0, 1, True)
+                               Dim M As New MouseEventArgs(MouseButtons.Left, 1, P.X + P.Width \ 2, P.Y + P.Height \ 2, 0)
+                               Try
+                                   Chiama(G2, "OnMouseDown", M)
+                                   Chiama(G2, "OnMouseUp", M)
+                               Catch ex As Exception
+                                   Errore = If(ex.InnerException, ex)
+                               End Try
+                               Cursor.Clip = Nothing
+                               Dim Copia = G2.Parent.Controls.OfType(Of Panel).SelectMany(Function(Pn) Pn.Controls.OfType(Of Label)).First(Function(L) L.Text = "COPIA i Righi Selezionati")
+                               Chiama(Copia, "OnClick", EventArgs.Empty)
+                               DaSalvare = A.lbSalva.Enabled
+                               A.ClicMenu(Etichetta("S A L V A"), EventArgs.Empty)
+                               ' One MENU' PRECEDENTE a tick, as by mouse: the archive, then the dialog.
+                               Dim Clic As Integer = 0, Menu As New Timer With {.Interval = 300}
+                               AddHandler Menu.Tick, Sub()
+                                                         Clic += 1
+                                                         If Clic = 2 Then Menu.Stop()
+                                                         A.ClicMenu(Etichetta("MENU' PRECEDENTE"), EventArgs.Empty)
+                                                         If Clic < 2 Then Return
+                                                         Chiuso = A.IsDisposed
+                                                         If Not Chiuso Then A.Dispose()
+                                                     End Sub
+                               Menu.Start()
+                           End Sub
+        AddHandler K.Shown, Sub() Voce.Start()
+        Dim Foglio As New Form
+        AddHandler Foglio.Shown, Sub()
+                                     K.ShowDialog()
+                                     Foglio.DialogResult = DialogResult.Cancel
+                                 End Sub
+        Foglio.ShowDialog()
+        Assert.Equal(Atteso, Disposto)
+        Assert.Null(Errore)
+        Assert.True(DaSalvare)
+        Assert.StartsWith("Opere e strutture in fondazione", File.ReadAllText(C & "/Progetto01_Gpp"))
+        Assert.True(Chiuso)
+        Foglio.Dispose()
+        FL.Dispose()
+    End Sub
+
     ' Job 28 from the worksheet, which the program shows modally: the Lavorazioni Omogenee of
     ' <computo>_Gpp fill Art. 14 and are not taken as the Categorie Generali, nor saved to _Ctg.
     <Fact>
