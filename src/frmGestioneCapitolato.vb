@@ -482,6 +482,8 @@ Public Class frmGestioneCapitolato
 
         CreaOggetto(FMenu, Me, 0, 0, 150, ClientSize.Height, 0, "LTB", 1, 0)
         FMenu.CreaListaMenu(Mn, 0)
+        ' A value typed in the grid enables SALVA and ANNULLA, as a ticked option does.
+        FEdit.btnSalva = FMenu.lbSalva : FEdit.btnAnnulla = FMenu.lbAnnulla
 
         For Each Ctrl As Control In FMenu.Controls
             AddHandler Ctrl.Click, AddressOf ClicMenu
@@ -912,6 +914,7 @@ Public Class frmGestioneCapitolato
 
                 FGrid1.Item(1, NRow).Value = "X"
                 FGrid1.Item(5, Q).Value = Str
+                If FMenu.lbSalva IsNot Nothing Then FMenu.lbSalva.Enabled = True : FMenu.lbAnnulla.Enabled = True
         End Select
 
 NonProcede:

@@ -532,6 +532,34 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
+    ' Job 28: a ticked option, and then a value typed in the grid's editor, enable SALVA, which
+    ' writes <computo>_Cap.
+    <Fact>
+    Public Sub Capitolato_SceltaEValoreDaSalvare()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        ScaricaCapitolato()
+        FL.chRibasso_Click(FL.chIncrementi, Nothing)
+        Dim K = CompWord24.My.MyProject.Forms.frmGestioneCapitolato
+        K.Show()
+        Dim G As DataGridView = K.FGrid1
+        Dim Salva As Button = CType(K.GetType.GetField("FMenu", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(K), CompWord24.formMenu).lbSalva
+        Dim R As Integer = G.Rows.Cast(Of DataGridViewRow).First(Function(Riga) CStr(Riga.Cells(1).Value) = "10").Index
+        Chiama(K, "FGrid1_CellMouseUp", G, New DataGridViewCellMouseEventArgs(1, R + 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Assert.True(Salva.Enabled)
+        K.ClicMenu(Salva, EventArgs.Empty)
+        Assert.False(Salva.Enabled)
+        Assert.Contains("X" & vbTab & "per offerta solo economica", File.ReadAllText(C & "/Progetto01_Cap"))
+        Dim FE As CompWord24.FormEdit = K.GetType.GetField("FEdit", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(K)
+        FE.CellaGrigliaAttiva(6, R + 2)
+        FE.txtEdit.SelectAll()
+        Chiama(FE, "txtEdit_KeyPress", FE.txtEdit, New KeyPressEventArgs("9"c))
+        Assert.Equal("9", G(6, R + 2).Value)
+        Assert.True(Salva.Enabled)
+        K.Dispose()
+        FL.Dispose()
+    End Sub
+
     ' Job 28: "Lavorazioni Omogenee" opens as large as the Capitolato; in "Singole VOCI da
     ' Raggruppamenti in Archivio" a press on the selection box of an archive group ticks it,
     ' "COPIA i Righi Selezionati" makes it a Lavorazione Omogenea to be saved, SALVA writes it to
