@@ -664,6 +664,25 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
+    ' The SAL made the last ("S.A.L. Ultimo") and its Ultimazione date picked in the calendar, as a
+    ' click on the date does.
+    Private Shared Sub Ultimazione(V As CompWord24.frmVerbali, Data As String)
+        Dim SD = CompWord24.My.MyProject.Forms.frmStampaDocumenti
+        SD.chUltimo.Checked = True
+        Chiama(SD, "chChiuso_Click", SD.chUltimo, EventArgs.Empty)
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               Dim K = Application.OpenForms.OfType(Of CompWord24.frmCalendario).FirstOrDefault
+                               If K Is Nothing OrElse Not K.Visible Then Return
+                               T.Stop()
+                               K.Label2.Text = Data
+                               K.DialogResult = DialogResult.OK
+                           End Sub
+        T.Start()
+        Chiama(V, "lbDataUltimazione_Click", V.lbDataUltimazione, EventArgs.Empty)
+        T.Stop()
+    End Sub
+
     ' Job 30: the Ultimazione date picked on the last SAL is saved to DatiGenerali and, after the
     ' program is started again, shown once more and printed in the Ultimazione verbale.
     <Fact>
@@ -673,24 +692,11 @@ Public Class DocumentiTests
         Dim MF = CompWord24.My.MyProject.Forms
         MF.frmStampaDocumenti.Show()
         Dim V = MF.frmVerbali
-        MF.frmStampaDocumenti.chUltimo.Checked = True
-        Chiama(MF.frmStampaDocumenti, "chChiuso_Click", MF.frmStampaDocumenti.chUltimo, EventArgs.Empty)
         V.GrConsegna(2, 0).Value = "01/03/2025"
         V.GrConsegna(2, 1).Value = "03/03/2025"
         V.GrGiorni(1, 1).Value = "120"
         Chiama(V, "UltimazioneLavori")
-        ' The date is picked in the calendar.
-        Dim T As New Timer With {.Interval = 200}
-        AddHandler T.Tick, Sub()
-                               Dim K = Application.OpenForms.OfType(Of CompWord24.frmCalendario).FirstOrDefault
-                               If K Is Nothing OrElse Not K.Visible Then Return
-                               T.Stop()
-                               K.Label2.Text = "20/06/2025"
-                               K.DialogResult = DialogResult.OK
-                           End Sub
-        T.Start()
-        Chiama(V, "lbDataUltimazione_Click", V.lbDataUltimazione, EventArgs.Empty)
-        T.Stop()
+        Ultimazione(V, "20/06/2025")
         V.SalvaAnnulla("salva")
         Assert.Contains("¥30/06/2025¥¥20/06/2025", File.ReadAllText(C & "/DatiGenerali"))
         MF.frmStampaDocumenti.Dispose()
@@ -807,19 +813,7 @@ Public Class DocumentiTests
                 Assert.Contains(Dato, Testo)
             Next
         Next
-        MF.frmStampaDocumenti.chUltimo.Checked = True
-        Chiama(MF.frmStampaDocumenti, "chChiuso_Click", MF.frmStampaDocumenti.chUltimo, EventArgs.Empty)
-        Dim T As New Timer With {.Interval = 200}
-        AddHandler T.Tick, Sub()
-                               Dim K = Application.OpenForms.OfType(Of CompWord24.frmCalendario).FirstOrDefault
-                               If K Is Nothing OrElse Not K.Visible Then Return
-                               T.Stop()
-                               K.Label2.Text = "20/06/2025"
-                               K.DialogResult = DialogResult.OK
-                           End Sub
-        T.Start()
-        Chiama(V, "lbDataUltimazione_Click", V.lbDataUltimazione, EventArgs.Empty)
-        T.Stop()
+        Ultimazione(V, "20/06/2025")
         Assert.Equal("20/06/2025", V.lbDataUltimazione.Text)
         MF.frmStampaDocumenti.Dispose()
         MF.frmFoglioLavoro.Dispose()
