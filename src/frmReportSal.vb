@@ -72,7 +72,7 @@ Public Class frmReportSal
 
             FGrid1(5, Rg).Value = Formatta(TotLC, "", "")
             FGrid1(6, Rg).Value = FGrid1(5, Rg).Value
-            If Rg > 0 Then FGrid1(6, Rg).Value = Formatta(TotLC + Val(CompattaMoneta(FGrid1(5, Rg - 1).Value)), "", "")
+            If Rg > 0 Then FGrid1(6, Rg).Value = Formatta(TotLC + Val(CompattaMoneta(FGrid1(6, Rg - 1).Value)), "", "")
             Dim Liquidato As String = Formatta(Val(A(1).Split("¶")(2)), "", "")
             If i < NumSal Then
                 FGrid1(7, Rg).Value = Liquidato

@@ -435,6 +435,25 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
+    ' Job 32 with three SALs: the Totale Netto Progressivo of each SAL adds its net to the
+    ' progressive total of the SAL before (SAL 1 1.000,00, SAL 2 500,00, SAL 3 open: 1.619,28).
+    <Fact>
+    Public Sub ImportiSal_ProgressivoDiTreSal()
+        Dim C As String = Lavoro("Sal_01", "Sal_02", "Sal_03")
+        For Each S In {"Sal_01 1000.00", "Sal_02 500.00"}
+            Dim F As String = Path.Combine(C, S.Split(" "c)(0) & "_Prg")
+            Dim Prg() As String = File.ReadAllLines(F)
+            Prg(4) = S.Split(" "c)(1) & Prg(4).Substring(Prg(4).IndexOf("¶"))
+            File.WriteAllLines(F, Prg)
+        Next
+        Apre(C, "Sal_03")
+        Dim R As New CompWord24.frmReportSal
+        R.CaricaDatiSal()
+        Assert.Equal({"1.000,00", "1.500,00", "3.119,28"}, {R.FGrid1(6, 0).Value, R.FGrid1(6, 1).Value, R.FGrid1(6, 2).Value})
+        R.Dispose()
+        CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
+    End Sub
+
     ' Job 32, "VISUALIZZA IMPORTI S.A.L.": the amounts of frmReportSal are drawn in its rows (rows
     ' of 16 px drew no text under Mono).
     <Fact>
