@@ -64,7 +64,7 @@ Partial Class frmAssociazioni
         Me.FGrid2.RowHeadersDefaultCellStyle = DataGridViewCellStyle1
         Me.FGrid2.RowHeadersVisible = False
         Me.FGrid2.RowHeadersWidth = 20
-        Me.FGrid2.RowTemplate.Height = 18
+        Me.FGrid2.RowTemplate.Height = 19
         Me.FGrid2.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.FGrid2.ShowCellToolTips = False
         Me.FGrid2.Size = New System.Drawing.Size(282, 140)

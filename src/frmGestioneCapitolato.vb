@@ -102,6 +102,41 @@ Public Class frmGestioneCapitolato
         End If
     End Sub
 
+    ''' <summary>
+    ''' The RTF lists of the Lavorazioni Omogenee (Cliente_Gpp) and of the Categorie Generali
+    ''' (Cliente_Ctg) that replace their markers in the Capitolato.
+    ''' </summary>
+    Private Sub LeggeGruppi(ByRef LavOmogenee As String, ByRef CategGenerali As String)
+        ' Deleting first means an absent FileTemp afterwards shows that nothing was written (no
+        ' Cliente_Gpp file), and LavOmogenee stays empty.
+        If IO.File.Exists(FileTemp) Then IO.File.Delete(FileTemp)
+
+        Comp = "_Gpp"
+        CreaOggetto(My.Forms.frmAssociazioni, Me, FMenu.Width, 0, Me.Width - FMenu.Width, Me.Height, 0, "R", 1, 0)
+        LeggeLavorazioniOmogenee()
+        ' Mono ignores Close on a hosted form while a modal form (the worksheet) is active: the
+        ' next CreaOggetto would take this same instance, its _Gpp groups, as the _Ctg ones.
+        My.Forms.frmAssociazioni.Dispose()
+
+        ' Both lists use the same FileTemp, so each is removed after reading.
+        If IO.File.Exists(FileTemp) Then
+            LeggeScriveFile(FileTemp, LavOmogenee, "R", True, Nothing)
+            IO.File.Delete(FileTemp)
+        End If
+
+        Comp = "_Ctg"
+        CreaOggetto(My.Forms.frmAssociazioni, Me, FMenu.Width, 0, Me.Width - FMenu.Width, Me.Height, 0, "R", 1, 0)
+        My.Forms.frmAssociazioni.SalvaRaggruppamenti(0)
+        LeggeCategorieGenerali()
+
+        My.Forms.frmAssociazioni.Dispose()
+        Comp = "computo"
+        If IO.File.Exists(FileTemp) Then
+            LeggeScriveFile(FileTemp, CategGenerali, "R", True, Nothing)
+            IO.File.Delete(FileTemp)
+        End If
+    End Sub
+
     Private Sub ScriveVariabili(ByVal D As String)
         Dim DescVariabili() As String = {"Importo complessivo dell'appalto",
                                          "Oneri della sicurezza non soggetti a ribasso",
@@ -136,38 +171,9 @@ Public Class frmGestioneCapitolato
         Fl = Formatta(TotG - TotC, "", "")
         totM = Val(CompattaMoneta(Fl))
 
-        Dim LavOmogenee As String
-        Dim CategGenerali As String
-        ' Deleting first means an absent FileTemp afterwards shows that nothing was written (no
-        ' Cliente_Gpp file), and LavOmogenee stays empty.
-        If IO.File.Exists(FileTemp) Then IO.File.Delete(FileTemp)
-
-        Comp = "_Gpp"
-        CreaOggetto(My.Forms.frmAssociazioni, Me, FMenu.Width, 0, Me.Width - FMenu.Width, Me.Height, 0, "R", 1, 0)
-        LeggeLavorazioniOmogenee()
-        ' Mono ignores Close on a hosted form while a modal form (the worksheet) is active: the
-        ' next CreaOggetto would take this same instance, its _Gpp groups, as the _Ctg ones.
-        My.Forms.frmAssociazioni.Dispose()
-
-        LavOmogenee = ""
-        ' Both lists use the same FileTemp, so each is removed after reading.
-        If IO.File.Exists(FileTemp) Then
-            LeggeScriveFile(FileTemp, LavOmogenee, "R", True, Nothing)
-            IO.File.Delete(FileTemp)
-        End If
-
-        Comp = "_Ctg"
-        CreaOggetto(My.Forms.frmAssociazioni, Me, FMenu.Width, 0, Me.Width - FMenu.Width, Me.Height, 0, "R", 1, 0)
-        My.Forms.frmAssociazioni.SalvaRaggruppamenti(0)
-        LeggeCategorieGenerali()
-
-        My.Forms.frmAssociazioni.Dispose()
-        Comp = "computo"
-        CategGenerali = ""
-        If IO.File.Exists(FileTemp) Then
-            LeggeScriveFile(FileTemp, CategGenerali, "R", True, Nothing)
-            IO.File.Delete(FileTemp)
-        End If
+        Dim LavOmogenee As String = ""
+        Dim CategGenerali As String = ""
+        LeggeGruppi(LavOmogenee, CategGenerali)
 
         Dim MonetaG = Formatta(TotG, "", "")
         Dim MonetaS = Formatta(TotS, "", "")
@@ -523,6 +529,11 @@ Public Class frmGestioneCapitolato
             ' the dialog's window is being mapped is not kept.
             My.Forms.frmAssociazioni.Bounds = Bounds
             My.Forms.frmAssociazioni.ShowDialog()
+            ' The groups saved there replace the lists read when the Capitolato opened: row 4 holds
+            ' the Categorie Generali, the last row the Lavorazioni Omogenee (ScriveVariabili).
+            Dim LavOmogenee As String = "", CategGenerali As String = ""
+            LeggeGruppi(LavOmogenee, CategGenerali)
+            FGrid1(5, 4).Value = CategGenerali : FGrid1(5, FGrid1.RowCount - 1).Value = LavOmogenee
 
         ElseIf Mn.StartsWith("stampa") Then
             Dim Fl As String = Application.StartupPath & "\Capitolato\CategorieSOA"

@@ -44,12 +44,13 @@ Public Class frmGestioneGruppi
             SplitContainer1.Panel1.Controls.Add(lbMateriali)
             SplitContainer1.Panel1.Controls.Add(FGrid2)
             SplitContainer1.Panel2.Controls.Add(FGrid1)
-            FGrid1.Left = 0 : FGrid1.Width = SplitContainer1.Panel2.Width
+            ' The panels' ClientSize, as Mono gives 0 for a SplitterPanel's Width and Height.
+            FGrid1.Left = 0 : FGrid1.Width = SplitContainer1.Panel2.ClientSize.Width
 
             lbMateriali.AutoSize = False : lbMateriali.Height = 28 : lbMateriali.Dock = DockStyle.Top
             ' FGrid2 starts under the docked 28-pixel label and leaves 5 pixels at the bottom of
             ' Panel1.
-            FGrid2.Top = lbMateriali.Height : FGrid2.Height = SplitContainer1.Panel1.Height - FGrid2.Top - 5
+            FGrid2.Top = lbMateriali.Height : FGrid2.Height = SplitContainer1.Panel1.ClientSize.Height - FGrid2.Top - 5
             pnlMateriali.Visible = False : lbMateriali.Visible = True
         End If
         Cls1.DgvSel(0, -1, -1, -1, Nothing, Nothing, False) = FGrid1   'gestione della selezione/deselezione di più righi contemporaneamente
@@ -62,7 +63,8 @@ Public Class frmGestioneGruppi
         ' For _Gpp and _Crn, FGrid2 is the copy source for FGrid1, and Panel2 is collapsed so
         ' FGrid2 stays hidden until it is expanded.
         If Comp = "_Gpp" Or Comp = "_Crn" Then    '-->la seconda griglia non è presente
-            Cls2.DgvSel(0, -1, -1, -1, FGrid1, Nothing, False) = FGrid2 'gestione della selezione/deselezione di più righi contemporaneamente
+            ' FEdit is hidden while archive groups are dragged over FGrid1, so the rows dropped show.
+            Cls2.DgvSel(0, -1, -1, -1, FGrid1, FEdit, False) = FGrid2 'gestione della selezione/deselezione di più righi contemporaneamente
             Cls2.Pannello(pnlMateriali.Top + pnlMateriali.Height + 1, 20) = pnlCls2 'si userà la cls per creare il panel
             Cls2.Varie(0, True) = "COPIA i Righi Selezionati"
             Cls2.AssegnaDelegato = ClsDelegato
@@ -176,10 +178,14 @@ Public Class frmGestioneGruppi
         Dim Idx As Short = -1
         If FGrid1.CurrentCell IsNot Nothing Then Idx = FGrid1.CurrentCell.RowIndex
         Dim Rec As Short = FGrid2.CurrentCell.RowIndex
-        ' The dragged data is an empty string. The text comes from FGrid2's current row as "code -
-        ' description" and is inserted above FGrid1's current row.
-        Dim s As String = FGrid2.Item(1, Rec).Value + " - " + FGrid2.Item(2, Rec).Value
-        FGrid1.Rows.Insert(Idx, Nothing, s)
+        ' The dragged data is an empty string. For _Ctg the text comes from FGrid2's current row as
+        ' "code - description", with the first line of the description only (a category is one
+        ' line of _Ctg), and is inserted above FGrid1's current row. The archive groups of _Gpp and
+        ' _Crn are copied by Cls2, as COPIA does.
+        If Comp = "_Ctg" Then
+            Dim s As String = FGrid2.Item(1, Rec).Value + " - " + FGrid2.Item(2, Rec).Value.ToString.Split(vbCr)(0)
+            FGrid1.Rows.Insert(Idx, Nothing, s)
+        End If
         ' This releases the cursor clip set by LimitiCursoreV in DragEnter; 10000 by 10000 covers
         ' any screen.
         Cursor.Clip = New Rectangle(0, 0, 10000, 10000)

@@ -454,6 +454,20 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
+    ' The dark pixels that the grid G draws in its first row (the text; the selection cleared).
+    Private Shared Function PixelScuri(G As DataGridView) As Integer
+        G.ClearSelection()
+        Dim Rigo As Drawing.Rectangle = G.GetRowDisplayRectangle(0, True)
+        Using B As New Drawing.Bitmap(G.Width, G.Height)
+            G.DrawToBitmap(B, New Drawing.Rectangle(0, 0, G.Width, G.Height))
+            For X As Integer = Rigo.Left To Rigo.Right - 1
+                For Y As Integer = Rigo.Top To Rigo.Bottom - 2
+                    If B.GetPixel(X, Y).GetBrightness < 0.4 Then PixelScuri += 1
+                Next
+            Next
+        End Using
+    End Function
+
     ' Job 32, "VISUALIZZA IMPORTI S.A.L.": the amounts of frmReportSal are drawn in its rows (rows
     ' of 16 px drew no text under Mono).
     <Fact>
@@ -464,17 +478,7 @@ Public Class DocumentiTests
         R.CaricaDatiSal()
         R.Show()
         Dim G As DataGridView = R.FGrid1
-        G.ClearSelection()
-        Dim Rigo As Drawing.Rectangle = G.GetRowDisplayRectangle(0, True)
-        Dim Scuri As Integer = 0
-        Using B As New Drawing.Bitmap(G.Width, G.Height)
-            G.DrawToBitmap(B, New Drawing.Rectangle(0, 0, G.Width, G.Height))
-            For X As Integer = Rigo.Left To Rigo.Right - 1
-                For Y As Integer = Rigo.Top To Rigo.Bottom - 2
-                    If B.GetPixel(X, Y).GetBrightness < 0.4 Then Scuri += 1
-                Next
-            Next
-        End Using
+        Dim Scuri As Integer = PixelScuri(G)
         Assert.Equal("1.619,28", R.FGrid1(1, 0).Value)
         Assert.True(Scuri > 100, Scuri & " dark pixels")
         R.Dispose()
@@ -680,6 +684,108 @@ Public Class DocumentiTests
         Assert.DoesNotContain("Strutture", File.ReadAllText(C & "/Progetto01_Ctg"))
         Assert.Equal("computo", CompWord24.Comp)
         Foglio.Dispose()
+        FL.Dispose()
+    End Sub
+
+    ' Job 28: the groups dialog that the Capitolato's entry Voce opens (modal), used by Uso once it
+    ' has laid itself out (its first paint), then left by MENU' PRECEDENTE, one a tick as by mouse
+    ' (the first closes the archive panel where it is open). What Uso throws fails the test.
+    Private Shared Sub Associazioni(K As CompWord24.frmGestioneCapitolato, Voce As String, Uso As Action(Of CompWord24.frmAssociazioni))
+        Dim D = CompWord24.My.MyProject.Forms.frmAssociazioni, Dipinto, Usato As Boolean, Errore As Exception = Nothing
+        AddHandler D.Paint, Sub() Dipinto = True
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub()
+                               If Not Dipinto OrElse D.IsDisposed Then Return
+                               If Usato Then D.ClicMenu(Etichetta("MENU' PRECEDENTE"), EventArgs.Empty) : Return
+                               Usato = True
+                               Try
+                                   Uso(D)
+                               Catch ex As Exception
+                                   ' Nothing left to save, so the dialog closes with no question.
+                                   Errore = ex : D.lbSalva.Enabled = False : D.Dispose()
+                               End Try
+                           End Sub
+        T.Start()
+        K.ClicMenu(Etichetta(Voce), EventArgs.Empty)
+        T.Dispose()
+        If Errore IsNot Nothing Then Throw New Exception(Voce, Errore)
+        Assert.True(Usato, Voce & " not shown")
+    End Sub
+
+    ' Job 28: the article Codice of the computo ticked and assigned to the current group
+    ' ("ASSEGNA al Gruppo gli Articoli selezionati"), then SALVA.
+    Private Shared Sub AssegnaESalva(A As CompWord24.frmAssociazioni, Codice As String)
+        A.FGrid1(0, A.FGrid1.Rows.Cast(Of DataGridViewRow).First(Function(R) CStr(R.Cells(3).Value) = Codice).Index).Tag = "1"
+        Chiama(A, "OpzioniSelezione", A.FGrid1, "varie")
+        A.ClicMenu(Etichetta("S A L V A"), EventArgs.Empty)
+    End Sub
+
+    ' Job 28, "Categorie Generali": OG 2 dragged onto the groups grid, with E02.001 assigned and
+    ' saved, is one line of <computo>_Ctg (its second line broke the file); the dialog opens again
+    ' with it (a saved category threw), its grid as wide as its panel and the article's row drawn;
+    ' the Capitolato printed in the same session lists it in Art. 2.
+    <Fact>
+    Public Sub Capitolato_CategoriaSalvataRiapertaEStampata()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        Dim K = CapitolatoSalvato("120", "1")
+        Dim G = Function() CompWord24.My.MyProject.Forms.frmGestioneGruppi
+        Associazioni(K, "Categorie Generali", Sub(A)
+                                                  ' The press on OG 2 that starts the drag makes it current.
+                                                  G().FGrid2.CurrentCell = G().FGrid2(1, 1)
+                                                  Chiama(G(), "FGrid1_DragDrop", G().FGrid1, Nothing)
+                                                  G().FGrid1.CurrentCell = G().FGrid1(1, 0)
+                                                  AssegnaESalva(A, "E02.001")
+                                              End Sub)
+        Dim Righi() As String = File.ReadAllLines(C & "/Progetto01_Ctg")
+        Assert.Single(Righi)
+        Assert.StartsWith("OG_2 - Restauro e manutenzione dei beni immobili sottoposti a tutela" & vbTab, Righi(0))
+        Assert.Contains(vbTab & "1.096,56" & vbTab, Righi(0))
+        Dim Larghezza, Pannello, Scuri As Integer
+        Associazioni(K, "Categorie Generali", Sub(A)
+                                                  Larghezza = G().FGrid1.Width : Pannello = G().SplitContainer1.Panel2.ClientSize.Width
+                                                  Scuri = PixelScuri(A.FGrid2)
+                                              End Sub)
+        Assert.InRange(Larghezza, Pannello - 10, Pannello)
+        Assert.True(Scuri > 100, Scuri & " dark pixels")
+        K.ClicMenu(Etichetta("STAMPA Capitolato"), EventArgs.Empty)
+        Assert.Contains("Restauro e manutenzione dei beni immobili sottoposti a tutela", Documento(C, "Capitolato.Rtf"))
+        K.Dispose()
+        FL.Dispose()
+    End Sub
+
+    ' Job 28, "Lavorazioni Omogenee": an archive group ticked and dropped onto the groups grid is
+    ' added as COPIA adds it (the drop threw); with E02.001 assigned and saved, the Capitolato
+    ' printed in the same session lists it in Art. 14 with its amount (the list was read only when
+    ' the Capitolato opened).
+    <Fact>
+    Public Sub Capitolato_GruppoTrascinatoDallArchivioEStampato()
+        Dim C As String = Lavoro()
+        Dim FL = Apre(C, "Progetto01")
+        ' The archive of groups the program's first start makes.
+        CompWord24.CreaDefGruppi(Application.StartupPath & "/Gruppi/LavorazioniCapitolato")
+        Dim K = CapitolatoSalvato("120", "1")
+        Associazioni(K, "Lavorazioni Omogenee", Sub(A)
+                                                    A.ClicMenu(Etichetta("Singole VOCI da Raggruppamenti in Archivio"), EventArgs.Empty)
+                                                    Dim G = CompWord24.My.MyProject.Forms.frmGestioneGruppi
+                                                    ' "Opere e strutture in fondazione" ticked, and current as the press that drags it makes it.
+                                                    G.FGrid2(0, 1).Tag = "1" : G.FGrid2.CurrentCell = G.FGrid2(1, 1)
+                                                    ' Dragged over the grid below its rows, and dropped.
+                                                    Dim Su As Drawing.Point = G.FGrid1.PointToScreen(New Drawing.Point(G.FGrid1.Width \ 2, G.FGrid1.Height - 5))
+                                                    For Each Evento In {"OnDragOver", "OnDragDrop"}
+                                                        Chiama(G.FGrid1, Evento, New DragEventArgs(New DataObject(""), 0, Su.X, Su.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+                                                    Next
+                                                    ' The grid's editor, hidden by the drag, leaves the row dropped in sight.
+                                                    Assert.False(CType(G.GetType.GetField("FEdit", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(G), Form).Visible)
+                                                    Assert.Equal("Opere e strutture in fondazione", G.FGrid1(1, 0).Value)
+                                                    G.FGrid1.CurrentCell = G.FGrid1(1, 0)
+                                                    AssegnaESalva(A, "E02.001")
+                                                End Sub)
+        K.ClicMenu(Etichetta("STAMPA Capitolato"), EventArgs.Empty)
+        Dim Testo As String = Documento(C, "Capitolato.Rtf")
+        Assert.Contains("Opere e strutture in fondazione", Testo)
+        Assert.Contains("1.096,56", Testo)
+        K.Dispose()
         FL.Dispose()
     End Sub
 
