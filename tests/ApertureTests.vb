@@ -10,6 +10,7 @@ Public Class ApertureTests
     Private ReadOnly Salvati() As String = {CompWord24.IngObneNix, CompWord24.FileTemp, CompWord24.CartellaCorrente, CompWord24.Cliente, CompWord24.ProgUfficiale}
     Private ReadOnly Timers As New List(Of Timer)
     Private ReadOnly OldPath As String = Environment.GetEnvironmentVariable("PATH")
+    Private ReadOnly Registrati(,) As String = GetAllSettings("CompWord24", "RecentFiles")
 
     ' The host's opener (xdg-open, reached by the stand-in's ShellExecute) is a script that writes
     ' down what it gets, so no document or folder opens for real.
@@ -34,6 +35,7 @@ Public Class ApertureTests
         CompWord24.SoloLettura = False : CompWord24.ConversioneInCorso = False
         Environment.SetEnvironmentVariable("PATH", OldPath)
         Try : Directory.Delete(Base, True) : Catch : End Try
+        RipristinaRecenti(Registrati)
     End Sub
 
     ' What the opener got (it runs apart from the program: waited for up to 5 s).
@@ -193,19 +195,12 @@ Public Class ApertureTests
     ' Job 3, "Computi Recenti" with none recorded says so.
     <Fact>
     Public Sub ComputiRecenti_NessunoRegistrato()
-        Dim Registrati(,) As String = GetAllSettings("CompWord24", "RecentFiles")
-        Try
-            If Registrati IsNot Nothing Then DeleteSetting("CompWord24", "RecentFiles")
-            Risponde(DialogResult.OK)
-            Dim GA = Apertura(Base)
-            GA.ClicMenu(Voce("Computi Recenti"), EventArgs.Empty)
-            Assert.Equal({"non vi sono documenti aperti di recente"}, Messaggi)
-            GA.Dispose()
-        Finally
-            For I As Integer = 0 To If(Registrati Is Nothing, -1, Registrati.GetUpperBound(0))
-                SaveSetting("CompWord24", "RecentFiles", Registrati(I, 0), Registrati(I, 1))
-            Next
-        End Try
+        RipristinaRecenti(Nothing)
+        Risponde(DialogResult.OK)
+        Dim GA = Apertura(Base)
+        GA.ClicMenu(Voce("Computi Recenti"), EventArgs.Empty)
+        Assert.Equal({"non vi sono documenti aperti di recente"}, Messaggi)
+        GA.Dispose()
     End Sub
 
     ' Job 4: a new work folder, and one made as a copy of it.

@@ -7,6 +7,21 @@ Friend Module Banco
         Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.OptionalParamBinding, Nothing, O, A)
     End Function
 
+    ' True while a timer ticks inside the program's own DoEvents, as a form's Load or first Paint
+    ' runs one while it sets itself up: a test's click waits, as a user's waits for the form.
+    Friend Function InPreparazione() As Boolean
+        Return New Diagnostics.StackTrace().GetFrames().Any(Function(F) F.GetMethod().Name = "DoEvents")
+    End Function
+
+    ' The program's recent-files list (SaveSetting), put back as a test found it, so that no test
+    ' leaves the path of its deleted work folder there.
+    Friend Sub RipristinaRecenti(Registrati(,) As String)
+        If GetAllSettings("CompWord24", "RecentFiles") IsNot Nothing Then DeleteSetting("CompWord24", "RecentFiles")
+        For I As Integer = 0 To If(Registrati Is Nothing, -1, Registrati.GetUpperBound(0))
+            SaveSetting("CompWord24", "RecentFiles", Registrati(I, 0), Registrati(I, 1))
+        Next
+    End Sub
+
     ' The work folder <Nome>_cwd24 made in Cartella by btnCrea_Click; A copies another work folder.
     Friend Function CreaLavoro(Cartella As String, Nome As String, Optional A As String = "") As String
         Dim GA As New CompWord24.frmGestioneApertura

@@ -70,7 +70,7 @@ Public Class CronoTests
         Dim T0 As New Timer With {.Interval = 200}, T1 As New Timer With {.Interval = 200}
         AddHandler T0.Tick, Sub(o, e)
                                 Dim Cr = Application.OpenForms.OfType(Of CompWord24.frmCrono).FirstOrDefault
-                                If Cr Is Nothing OrElse Not Cr.Visible Then Return
+                                If Cr Is Nothing OrElse Not Cr.Visible OrElse InPreparazione() Then Return
                                 T0.Stop()
                                 AddHandler MF.frmAssociazioni.Shown, Sub() T1.Start()
                                 Cr.FGrid1.CurrentCell = Cr.FGrid1(0, 1)
@@ -80,7 +80,7 @@ Public Class CronoTests
                             End Sub
         AddHandler T1.Tick, Sub(o, e)
                                 Dim A = Application.OpenForms.OfType(Of CompWord24.frmAssociazioni).FirstOrDefault
-                                If A Is Nothing OrElse Not A.Modal OrElse A.FGrid1.RowCount = 0 Then Return
+                                If A Is Nothing OrElse Not A.Modal OrElse A.FGrid1.RowCount = 0 OrElse InPreparazione() Then Return
                                 T1.Stop()
                                 For Each R As DataGridViewRow In A.FGrid1.Rows
                                     If CStr(R.Cells(3).Value) = "A.001" Then R.Cells(0).Tag = "1"
@@ -89,8 +89,9 @@ Public Class CronoTests
                                 A.ClicMenu(Voce("S A L V A"), EventArgs.Empty)
                                 A.ClicMenu(Voce("MENU' PRECEDENTE"), EventArgs.Empty)
                             End Sub
-        ' Each timer starts once its dialog is shown: their Load and Paint let timers tick
-        ' (DoEvents) while they set themselves up, which a user cannot click into.
+        ' Each timer starts once its dialog is shown, and acts only from the dialog's message loop:
+        ' their Load and first Paint let timers tick (DoEvents) while they set themselves up, which
+        ' a user cannot click into (frmAssociazioni closed there stays in its ShowDialog).
         AddHandler MF.frmCrono.Shown, Sub() T0.Start()
         Chiama(FL, "ClicMenu", Voce("Crono Programma"), EventArgs.Empty, "")
         T0.Stop() : T1.Stop()

@@ -7,6 +7,14 @@ Public Class RecentiTests
 
     Private ReadOnly Base As String = Path.Combine(Path.GetTempPath(), "cw24rc_" & Guid.NewGuid.ToString("N"))
     Private ReadOnly Salvati() As String = {CompWord24.IngObneNix, CompWord24.FileTemp, CompWord24.CartellaCorrente, CompWord24.Cliente}
+    Private ReadOnly Registrati(,) As String = GetAllSettings("CompWord24", "RecentFiles")
+
+    ' A failed test leaves the job's thread in the program's dialogs, and the test host aborts it
+    ' when it unloads: without a handler, Mono's Application.Exit closes the opening dialog, whose
+    ' End then waits on the unloading test host.
+    Shared Sub New()
+        AddHandler Application.ThreadException, Sub(o, e) System.Diagnostics.Debug.WriteLine(e.Exception)
+    End Sub
 
     Public Sub New()
         CompWord24.IngObneNix = Base & "/IOB/"
@@ -19,6 +27,7 @@ Public Class RecentiTests
         CompWord24.IngObneNix = Salvati(0) : CompWord24.FileTemp = Salvati(1) : CompWord24.CartellaCorrente = Salvati(2)
         CompWord24.Cliente = Salvati(3) : CompWord24.ConversioneInCorso = False
         Try : Directory.Delete(Base, True) : Catch : End Try
+        RipristinaRecenti(Registrati)
     End Sub
 
     <Fact>
@@ -26,10 +35,11 @@ Public Class RecentiTests
         Dim C As String = CreaLavoro(Base, "Recenti")
         Dim Aperti As New List(Of String), Fatto As New Threading.ManualResetEvent(False)
         ' Runs Azione every 200 ms on the job's thread until it returns True; a timer stays in its
-        ' tick while the forms it opened are shown, so each step has its own.
+        ' tick while the forms it opened are shown, so each step has its own. A step waits while a
+        ' form's Load still runs its DoEvents (the opening dialog's RipristinaFormDiApertura).
         Dim Ogni = Sub(Azione As Func(Of Boolean))
                        Dim T As New Timer With {.Interval = 200}
-                       AddHandler T.Tick, Sub() If Azione() Then T.Stop()
+                       AddHandler T.Tick, Sub() If Not InPreparazione() AndAlso Azione() Then T.Stop()
                        T.Start()
                    End Sub
         Dim Lavoro As New Threading.Thread(
