@@ -13,6 +13,11 @@ Friend Module Banco
         Return New Diagnostics.StackTrace().GetFrames().Any(Function(F) F.GetMethod().Name = "DoEvents")
     End Function
 
+    ' True once the program's form F is on screen and ready for a test's click.
+    Friend Function Pronto(F As Form) As Boolean
+        Return F.Visible AndAlso Not InPreparazione()
+    End Function
+
     ' The program's recent-files list (SaveSetting), put back as a test found it, so that no test
     ' leaves the path of its deleted work folder there.
     Friend Sub RipristinaRecenti(Registrati(,) As String)
@@ -57,6 +62,7 @@ Friend Module Banco
     Friend Sub InserisceArticoli(FL As CompWord24.frmFoglioLavoro, ParamArray Articoli() As String)
         Dim Chiudi As New Timer With {.Interval = 300}
         AddHandler Chiudi.Tick, Sub(o, e)
+                                    If Not Pronto(CompWord24.My.MyProject.Forms.frmGestioneArticoli) Then Return
                                     Chiudi.Stop()
                                     Dim G = CompWord24.My.MyProject.Forms.frmGestioneArticoli
                                     For I As Integer = 0 To Articoli.Length - 1 Step 2

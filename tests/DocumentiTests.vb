@@ -176,6 +176,7 @@ Public Class DocumentiTests
         V.Show()
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmCalendario) Then Return
                                T.Stop()
                                Dim K = CompWord24.My.MyProject.Forms.frmCalendario
                                Chiama(K, "Button1_Click_1", K.Button1, EventArgs.Empty)

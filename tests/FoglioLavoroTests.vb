@@ -177,6 +177,7 @@ Public Class FoglioLavoroTests
     Private Shared Sub CompilaEditor(Testo As String, Unità As String, Prezzo As String)
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmEditaArticoli) Then Return
                                T.Stop()
                                Dim G = CompWord24.My.MyProject.Forms.frmEditaArticoli.FGrid1
                                If Testo <> "" Then G(1, 1).Value = Testo : G(1, 3).Value = Unità
@@ -311,6 +312,7 @@ Public Class FoglioLavoroTests
         Chiama(FL, "ReportImportiComputo")
         Dim T As New Timer With {.Interval = 500}, N As Integer
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmInputGenerico) Then Return
                                N += 1
                                If N = 1 Then SendKeys.Send("{END}{BS 4}12,34{ENTER}") Else T.Stop() : CompWord24.My.MyProject.Forms.frmInputGenerico.btnOK.PerformClick()
                            End Sub
@@ -377,6 +379,7 @@ Public Class FoglioLavoroTests
         Dim FL = ApreNuovoLavoro()
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
                                T.Stop()
                                Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
                                FC.ClicMenu(New Label With {.Text = "Nuovo"}, EventArgs.Empty)
@@ -403,6 +406,7 @@ Public Class FoglioLavoroTests
         Dim FL = ApreNuovoLavoro()
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
                                T.Stop()
                                Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
                                FC.ClicMenu(New Label With {.Text = "Nuovo"}, EventArgs.Empty)
@@ -510,6 +514,7 @@ Public Class FoglioLavoroTests
         Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Testata(2) + 2 - FL.PrimoRigo) * 16), -1S, Nothing)
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmRiepilogo) Then Return
                                T.Stop()
                                Dim R = CompWord24.My.MyProject.Forms.frmRiepilogo
                                R.FGrid1.CurrentCell = R.FGrid1(2, 0)
@@ -522,6 +527,7 @@ Public Class FoglioLavoroTests
         Dim Lista() As String = Nothing
         Dim L As New Timer With {.Interval = 300}
         AddHandler L.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmListaRiferimenti) Then Return
                                L.Stop()
                                Dim R = CompWord24.My.MyProject.Forms.frmListaRiferimenti
                                Lista = {CStr(R.FGrid1(0, 0).Value), CStr(R.FGrid1(4, 0).Value), CStr(R.FGrid1(8, 0).Value)}
@@ -548,6 +554,7 @@ Public Class FoglioLavoroTests
         SalvaEMostra(FL)
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmSpostaArticoli) Then Return
                                T.Stop()
                                Dim S = CompWord24.My.MyProject.Forms.frmSpostaArticoli
                                S.FGrid1.CurrentCell = S.FGrid1(2, 1)
@@ -577,6 +584,7 @@ Public Class FoglioLavoroTests
         Chiama(FL, "ClicSuRigo", CShort(CompWord24.Module1.VLinea(0) + 1), CShort((Testata(1) + 1 - FL.PrimoRigo) * 16), -1S, Nothing)
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmMedie) Then Return
                                T.Stop()
                                Dim M = CompWord24.My.MyProject.Forms.frmMedie
                                For Each G In {M.FGrid1, M.FGrid2}
@@ -636,6 +644,7 @@ Public Class FoglioLavoroTests
         Dim FL = ApreNuovoLavoro()
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
                                T.Stop()
                                Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
                                FC.ClicMenu(New Label With {.Text = "Gruppo"}, EventArgs.Empty)
@@ -668,6 +677,7 @@ Public Class FoglioLavoroTests
         Dim T As New Timer With {.Interval = 300}
         Dim Righe As New List(Of String)
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
                                T.Stop()
                                Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
                                Dim U As Integer = FC.FGrid1.RowCount - 1
@@ -713,12 +723,14 @@ Public Class FoglioLavoroTests
         Dim Capitoli As New Timer With {.Interval = 500}
         Dim Foglio As New Timer With {.Interval = 500}
         AddHandler Capitoli.Tick, Sub(o, e)
+                                      If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
                                       Capitoli.Stop()
                                       Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
                                       FC.ClicMenu(New Label With {.Text = "Nuovo"}, EventArgs.Empty)
                                       FC.ClicMenu(New Label With {.Text = "Salva e Chiudi"}, EventArgs.Empty)
                                   End Sub
         AddHandler Foglio.Tick, Sub(o, e)
+                                    If Not Pronto(FL) Then Return
                                     Foglio.Stop()
                                     Capitoli.Start()
                                     Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
@@ -745,6 +757,7 @@ Public Class FoglioLavoroTests
         Dim T As New Timer With {.Interval = 300}
         Dim Rif As New List(Of String)
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
                                T.Stop()
                                Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
                                If Rif.Count = 0 Then
@@ -774,6 +787,7 @@ Public Class FoglioLavoroTests
         Dim FL = ApreNuovoLavoro()
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
                                T.Stop()
                                Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
                                FC.FGrid1.CurrentCell = FC.FGrid1(10, 0)
@@ -803,6 +817,7 @@ Public Class FoglioLavoroTests
         Dim Computi As Integer
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
+                               If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
                                T.Stop()
                                Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
                                FC.ClicMenu(New Label With {.Text = "Esistenti"}, EventArgs.Empty)
@@ -847,6 +862,7 @@ Public Class FoglioLavoroTests
             Dim Testi As String = ""
             Dim T As New Timer With {.Interval = 300}
             AddHandler T.Tick, Sub(o, e)
+                                   If Not Pronto(CompWord24.My.MyProject.Forms.formMessaggi) Then Return
                                    T.Stop()
                                    Dim M = CompWord24.My.MyProject.Forms.formMessaggi
                                    Testi = String.Join("¶", M.Controls.OfType(Of Label).Select(Function(l) l.Text))
