@@ -70,7 +70,7 @@ Public Class CronoTests
         Dim T0 As New Timer With {.Interval = 200}, T1 As New Timer With {.Interval = 200}
         AddHandler T0.Tick, Sub(o, e)
                                 Dim Cr = Application.OpenForms.OfType(Of CompWord24.frmCrono).FirstOrDefault
-                                If Cr Is Nothing OrElse Not Cr.Visible OrElse InPreparazione() Then Return
+                                If Cr Is Nothing OrElse Not Pronto(Cr) Then Return
                                 T0.Stop()
                                 AddHandler MF.frmAssociazioni.Shown, Sub() T1.Start()
                                 Cr.FGrid1.CurrentCell = Cr.FGrid1(0, 1)
