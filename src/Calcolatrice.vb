@@ -24,11 +24,11 @@ Module Calcolatrice
                         ' or "-", and r ^ + - x / must follow a digit or ")".
                         If H <= 4 And (Z & "sctar^%").Contains(F) Then G = "" : Exit For
                         If Q(H) = "%" And Not (Z & "+-").Contains(F) Then G = "" : Exit For
-                        If H >= 5 And Not (Z.Contains(F)) And F <> ")" Then G = "" : Exit For
+                        If H >= 5 And Not (Z.Contains(F)) And F <> ")" And Not (Q(H) = "-" And F = "(") Then G = "" : Exit For
                     Else
                         If Not (Pa > G.Length - 1) Then F = G.Substring(Pa, 1)
                         ' The end of G leaves F as a space, so a trailing symbol fails here.
-                        If Not (Z & "scta(").Contains(F) Then G = "" : Exit For
+                        If Not (Z & "scta(").Contains(F) And Not (F = "%" And (Q(H) = "+" Or Q(H) = "-")) Then G = "" : Exit For
                     End If
                 Next
                 If G = "" Then
@@ -52,6 +52,7 @@ Module Calcolatrice
         G = G.Replace(" ", "")
         G = G.Replace("-(", "-1(")
         G = G.Replace("+%", "#"c)
+        G = G.Replace("+-%", "§"c)
         G = G.Replace("-%", "§"c)
         ' Subtraction becomes addition of a negative operand, which Val reads with its sign, e.g.
         ' "5@-3".
@@ -85,7 +86,7 @@ Module Calcolatrice
                 If Pa > -1 Then
                     ' The last "(" before the first ")" opens the innermost pair, which is
                     ' evaluated and replaced by its value.
-                    Pf = G.LastIndexOf("(", Pa - 1)
+                    Pf = If(Pa > 0, G.LastIndexOf("(", Pa - 1), -1)
                     If Pf < 0 Then G = "aggiungi: (" : Exit Sub
                     F = G.Substring(Pf + 1, Pa - Pf - 1)
                     CalcolaParentesi(F, Q, R)
@@ -101,6 +102,7 @@ Module Calcolatrice
                 End If
             Loop
             F = C & G
+            If C = "-" And F.IndexOfAny(String.Join("", Q).ToCharArray()) < 0 Then R = -R
             If Not Np Then CalcolaParentesi(F, Q, R)
             If F.StartsWith("a") Or F.StartsWith("c") Then G = F
         End If
@@ -153,12 +155,15 @@ Riprova:
                             Case "c"
                                 If Pa = 0 Then Pa = 1
                                 R = Math.Cos(C * Math.PI / 180)
+                                If D.StartsWith("-") Then R = -R
                             Case "t"
                                 If Pa = 0 Then Pa = 1
                                 R = Math.Tan(C * Math.PI / 180)
+                                If D.StartsWith("-") Then R = -R
                             Case "a"
                                 If Pa = 0 Then Pa = 1
                                 R = Math.Atan(C) * 180 / Math.PI
+                                If D.StartsWith("-") Then R = -R
                             Case "@"
                                 R = Val(B) + C
                             Case "x"
@@ -166,17 +171,20 @@ Riprova:
                             Case "%"
                                 R = Val(B) * C / 100
                             Case "#"
-                                ' The percent is added to the magnitude of the left side: "200#10"
-                                ' gives 200 + 20 = 220, and "§" gives 180.
+                                ' The percent is added to the magnitude of the left side, which keeps
+                                ' its sign: "200#10" gives 200 + 20 = 220, "§" gives 180, and
+                                ' "-20§10" gives -18.
                                 R = Math.Abs(Val(B)) * C / 100
                                 R = Math.Abs(Val(B)) + R
+                                If Val(B) < 0 Then R = -R
                             Case "§"
                                 R = Math.Abs(Val(B)) * C / 100
                                 R = Math.Abs(Val(B)) - R
+                                If Val(B) < 0 Then R = -R
                             Case "/"
                                 R = Val(B) / C
                             Case "^"
-                                R = Math.Pow(Val(B), C)
+                                R = Math.Pow(Math.Abs(Val(B)), C)
                                 If Val(B) < 0 Then R = -R
                             Case "r"
                                 Dim NC As Boolean = False
