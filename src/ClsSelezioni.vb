@@ -292,6 +292,7 @@ Public Class ClsSelezioni
     Private Sub DgV_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
         Dim iUp As Int16 = DgV.HitTest(e.X, e.Y).RowIndex
         If iDown = -1 Then Exit Sub
+        Cursor.Clip = Nothing
         ' Releasing below the last row extends the range to the last row.
         If iUp = -1 Then iUp = DgV.RowCount - 1
         If e.Y >= (DgV.Height - DgV.Rows(DgV.RowCount - 1).Height) And iUp = -1 Then iUp = DgV.RowCount - 1
@@ -352,7 +353,7 @@ Public Class ClsSelezioni
                     If i2 > DgV.RowCount - 1 Then Exit For
                 End If
                 If DgV.Item(nCol, i2).Tag = "-1" Then Continue For
-                If DgV.Item(nCol, i2).Tag = "" Or DgV.Item(nCol, i2).Tag = "2" Then
+                If DgV.Item(nCol, i2).Tag = "" Or DgV.Item(nCol, i2).Tag = "0" Or DgV.Item(nCol, i2).Tag = "2" Then
                     Deselezione = -1
                 Else
                     Selezione = -1
@@ -442,6 +443,7 @@ Public Class ClsSelezioni
             menu.MenuItems.Add(Menu1(I), AddressOf MenùSelezione)
         Next
         menu.MenuItems.Item(2).Enabled = (lbSel.ImageIndex <> 11)
+        If lbMenu.ContextMenu IsNot Nothing Then lbMenu.ContextMenu.Dispose()
         lbMenu.ContextMenu = menu
         lbMenu.ContextMenu.Show(lbMenu, New Point(0, lbMenu.Height))
     End Sub
@@ -459,6 +461,7 @@ Public Class ClsSelezioni
         If MenuItemClicked.Text.StartsWith("S") Then TutteDeselez = 14
         If MenuItemClicked.Text.StartsWith("D") Then TutteDeselez = 12
         For I1 As Int16 = 0 To DgV.RowCount - 1
+            If DgV.Item(nCol, I1).Tag = "-1" Or DgV.Item(nCol, I1).Tag = "2" Then Continue For
             If TutteDeselez = 0 Then
                 If DgV.Item(nCol, I1).Tag = "1" Then
                     DgV.Item(nCol, I1).Tag = ""
@@ -572,6 +575,7 @@ Public Class ClsSelezioni
         Dim w As Int16 = RigaVis.RowIndex
         Do
             w = w + R1 'UorD = -1 or 1
+            If w < 0 Or w >= G.RowCount Then Exit Sub
             If G.Rows(w).Visible = True Then Exit Do   'trovata riga visibile
         Loop
         G.FirstDisplayedCell = G.Item(C, w) 'Scorre la riga
@@ -599,6 +603,7 @@ Public Class ClsSelezioni
                     sf.Alignment = StringAlignment.Near
                     sf.LineAlignment = StringAlignment.Center
                     e.Graphics.DrawString(e.Value, e.CellStyle.Font, Brushes.Black, CType(pr, RectangleF), sf)
+                    sf.Dispose()
                     ' Setting Style.BackColor makes e.CellStyle.BackColor cyan on later paints, so
                     ' the fill above becomes cyan from then on.
                     DgV.Item(e.ColumnIndex, e.RowIndex).Style.BackColor = Color.Cyan
