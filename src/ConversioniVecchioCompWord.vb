@@ -163,7 +163,7 @@ Esci:   FileClose(fn)
                     P = T.IndexOf("(")
                     If P > -1 Then
                         A = T.Substring(P + 1)
-                        T = (T.Substring(0, P - 1)).Trim
+                        T = (T.Substring(0, P)).Trim
                     End If
                     D = T & "\" & D
                     R = I
@@ -218,6 +218,7 @@ Esci:   FileClose(fn)
         Dim A As String
         Dim R As Short
         Dim A1, A2, A3, A4, A5, A8 As String
+        Dim RigheArt As New List(Of Short)
 
         ' ListaPrezzariWeb holds the name and, two places after it, an update number. The list is
         ' reloaded and the grid's column 3 updated only when the stored number differs; only the
@@ -248,6 +249,7 @@ Esci:   FileClose(fn)
         ' Bullets become "-" so they do not collide with the "•" separator inserted later into the
         ' percentage text.
         L = RTB.Text.Replace("•", "-")
+        RTB.Dispose()
 
         Dim A6 As String = ""
         B = L.IndexOf(cCod)
@@ -332,6 +334,7 @@ Tit:        R += 1
             R += 1
             ReDim Preserve Q(R)
             Q(R) = A & vbTab & T
+            RigheArt.Add(R)
 
             If A = Articolo Then y = R 'per ritornare alla funzione "Compara Articoli ELenco"
 
@@ -365,7 +368,7 @@ Tit:        R += 1
                     End If
                     A5 = vbTab & A5
                 End If
-                If A1.Contains("Contratto") Then Stop
+                If A1.Contains("Contratto") AndAlso System.Diagnostics.Debugger.IsAttached Then Stop
                 If Not A3.Contains("Contratto") Then A3 = A3.Replace(" di Progetto", "")
                 If A3 = "" Then A3 = "0,00"
                 R += 1
@@ -394,9 +397,9 @@ Tit:        R += 1
 
         If Indice = "Prezzi Interni" Then
             F = Path.GetDirectoryName(F) & "\PrezziInterni"
-            ' Step 4 requires every article in Q to take exactly four entries. Codes found by
+            ' Only the article code lines recorded in RigheArt are visited. Codes found by
             ' ArticoloNP or ArticoloPFT get the "Np" or "Pft" prefix; other codes are kept.
-            For I = 0 To Q.Length - 1 Step 4
+            For Each I In RigheArt
                 X = Q(I).Split(vbTab)(0)
                 L = ArticoloNP(X)
                 If L <> "" Then
@@ -551,7 +554,7 @@ Stop
             Else
                 PrimieRighe = 6
             End If
-            If INC.Length < (PrimieRighe + 2) Then F = ""
+            If INC.Length < (PrimieRighe + 2) Then Continue For
             ' A bare "þ" as the first body line is replaced by a default first row. Otherwise the
             ' file is skipped unless that line holds both a tab and "þ".
             If F <> "" AndAlso INC(PrimieRighe) = "þ" Then
@@ -942,11 +945,12 @@ Stop
                         ' Internal prices and lump-sum items never go into ArticoliLavoro, and a
                         ' key already contained in T is not written again.
                         If Indice.StartsWith("Prezzi Interni¶") Or Indice.StartsWith("CorpiDopera¶") Then GoTo Riga
-                        If T.Contains(Indice) Then GoTo Riga
+                        If ("," & T).Contains("," & Indice & ",") Then GoTo Riga
 
                         T &= Indice & ","
 
                         PrintLine(fl, Indice)
+                        ArtTar = ""
                         If Im = "%" Then 'se il F.E. è 1 aggiungo la tariffa dei Dsp. e Tras.)
                             ' The local Indice hides the module variable, so the lookup sets
                             ' Module1.Indice explicitly.
@@ -1385,7 +1389,7 @@ Fine1:
             For I As Short = 1 To K4 : S14(I) = LineInput(fn)
                 Dim K As Short = S14(I).IndexOf(",")
                 If K > -1 Then
-                    S14(I) = S14(I).Substring(0, K - 1) & "¥" & S14(I).Substring(K + 1).Trim
+                    S14(I) = S14(I).Substring(0, K) & "¥" & S14(I).Substring(K + 1).Trim
                 End If
                 S13(0) &= "¶" & S14(I)
             Next I
@@ -1396,7 +1400,7 @@ Fine1:
                 For I As Short = 1 To K5
                     S15(I) = LineInput(fn)
                     Dim InA As Short = S15(I).IndexOf(",")
-                    If InA > -1 Then S15(I) = S15(I).Substring(InA - 1) & "¥" & S15(I).Substring(InA + 1).Trim
+                    If InA > -1 Then S15(I) = S15(I).Substring(0, InA) & "¥" & S15(I).Substring(InA + 1).Trim
                     S13(1) &= "¶" & S15(I)
                 Next I
             End If
@@ -1413,7 +1417,7 @@ Fine1:
                 S &= "," & Sp(I)
             Next I
             S = S.Substring(1)
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
             Dim fm As Short = FreeFile()
             FileOpen(fm, FileDef, OpenMode.Output)
             PrintLine(fm, MaxSLV.ToString & ";" & "Capitolato" & "/" & "1")
@@ -1529,6 +1533,7 @@ Fine1:
                     End If
                 End If
             Next I
+            If F > 0 Then FileClose(F)
         End If
 
 
