@@ -15,7 +15,6 @@ Partial Module CreaRTF
         Dim riga, Cap0, Cap1 As String
         Dim CapRep(,) As String = New String(2, 0) {}
 
-        Stop
         Dim Flag As Short
         Fl = FreeFile()
         Dim FileSal As String
