@@ -237,7 +237,8 @@ riformattare:
                 For k As Short = 1 To xg.Length - 1
                     V = V & vbTab & xg(k)
                 Next
-                Avz += H
+                Avz += 0.431
+                If Val(xg(7)) < 0 Then qNegativa += Val(xg(7))
                 GoTo riformattare
             End If
         Else
