@@ -159,7 +159,6 @@ Partial Module CreaRTF
                 ' la descrizione fa scorrere la pagina
                 If Avz + 0.375 * nRighi > 26.2 Then
                     nRighi = (26.2 - Avz) / 0.38
-                    Stop
                     L = New List(Of String)
                     L = UtilitàVarie.GetTextBoxLines(TextB)
                     Pr = TextB.Text
@@ -276,7 +275,7 @@ Partial Module CreaRTF
         Dn = 0
 
         ' scrive su rigo Sommano dopo sottocolonna scritta da Xp..Um
-        Dim Av1 As Short
+        Dim Av1 As Double
         Av1 = Avz + 0.04 + 0.385 + 0.035
 
         ' ----------------------------------------------------------------
