@@ -117,7 +117,8 @@ Partial Module CreaRTF
         End If
         Dim Riga1 As String = New String("-"c, 123)
         Dim nV As Short = 0
-        ' A suffix after "°" carries the report number, e.g. "sospensione°2" gives nV = 2.
+        ' A suffix after "°" carries the report number, e.g. "sospensione n° 02" gives nV = 2 and
+        ' the flag "sospensione".
         If Flag.Contains("°") Then
             nV = Val(Flag.Split("°")(1))
             Flag = Flag.Split()(0)
@@ -169,6 +170,7 @@ Partial Module CreaRTF
             End If
 
             ' 07/03/2016
+            gSospensioni(1) = 0
             If Val(vv(j + 1)) > 0 Then gSospensioni(1) = (CDate(vv(j + 1)) - CDate(vv(j))).TotalDays
             gProroghe(1) = Val(vv(j + 2))
             ' The triple for verbal nV itself is not added, so a suspension or resumption report
@@ -260,12 +262,12 @@ Partial Module CreaRTF
 
 
                         PrintLine(Fl, "\par\par Tempo utile concesso per la ultimazione dei lavori:  ")
-                        If gSospensioni(0) = 0 Then
+                        If gSospensioni(0) = 0 And gProroghe(0) = 0 Then
                             ' The closing brace ends the group opened with the handover date
                             ' above.
                             PrintLine(Fl, "\f1\fs20\b giorni " & gContratto.ToString & "} \par \par")
                         Else
-                            If gSospensioni(0) > 0 Then
+                            If gSospensioni(0) > 0 Or gProroghe(0) > 0 Then
                                 PrintLine(Fl, "\par \tab - Per contratto\tab giorni\tab " & gContratto.ToString)
                                 If gSospensioni(0) <> 0 Then
                                     PrintLine(Fl, "\par \tab - Per sospensioni\tab \~\~\~\~\~«\tab " & gSospensioni(0).ToString)
