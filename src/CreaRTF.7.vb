@@ -47,8 +47,8 @@ Partial Module CreaRTF
                 PrintLine(Fl, "\paperw11906\paperh16838\margl1985\margr851\margt1021\margb1134\deftab709\widowctrl\ftnbj\aenddoc\hyphhotz283\hyphcaps0\formshade\viewkind4\viewscale100\pgbrdrhead\pgbrdrfoot\fet0\sectd\linex0\headery709\footery709\colsx709\endnhere\sectdefaultcl")
             Case 3, 4
                 'dati progetto
+                MarginiLogo(Index, Fl)
                 If DatiProgetto(1, 4) = "" Then
-                    MarginiLogo(Index, Fl)
                     ' Both layouts use a first column ending at 2552 twips, about 4.5 cm. Index 4
                     ' shifts the row 142 twips right and widens it to 9498.
                     If Index = 3 Then
