@@ -37,7 +37,7 @@ Partial Module CreaRTF
                     If prcRibasso Then
                         vv = impRibasso * prcRibasso / 100
                         Imp = Formatta(vv, "", "")
-                        S = S & "contrattuale (" & prcRibasso.ToString("0.000") & "%) "
+                        S = S & "contrattuale (" & Math.Abs(prcRibasso).ToString("0.000", nfi) & "%) "
                         PrintLine(Fl, "{\par\f1 " & S & "\tab " & SimbMon & "\tab " & Imp & "}")
                         PrintLine(Fl, "\par \tab \tab ================")
                         ' The net is rebuilt from the formatted discount text, so it matches the
@@ -96,7 +96,7 @@ Partial Module CreaRTF
                 If offertaPrezzi Then
                     impRibasso -= Importo
                 Else
-                    impRibasso = precedenti - Importo
+                    impRibasso = precedenti + Val(CompattaMoneta(Imp)) - Importo
                 End If
                 PrintLine(Fl, "\par Per cui resta il credito netto dell'Impresa di\tab " & SimbMon & "\tab " & Formatta(impRibasso, "", ""))
                 PrintLine(Fl, "\par\par }")
@@ -177,6 +177,7 @@ Partial Module CreaRTF
             If prcRibasso Then
                 PrintLine(Fl, "{\f1 " & S & Math.Abs(prcRibasso).ToString("0.000", nfi) & "%\tab " & SimbMon & "\tab " & Formatta(vRibasso, "", "") & " \par }")
             End If
+            If Importo = "compreso" Then Importo = ""
             PrintLine(Fl, "{\f1 Importo Netto di Variante " & Importo & "\tab " & SimbMon & "\tab " & Formatta(Importo2, "", "") & " \par }")
         End If
     End Sub
