@@ -47,6 +47,8 @@ Public Class Form3
         e1Graphics.FillRectangle(drawBrush1, X, Y, 100, 30)
         e1Graphics.DrawString(color1.ToString(), drawFont, Brushes.Black, _
             X + 120, Y)
+        drawFont.Dispose()
+        drawBrush1.Dispose()
     End Sub
 
 
