@@ -119,8 +119,9 @@ Public Class FormEdit
     ''' follows a value change. -32767 follows placing the overlay, and Enter when carInvio is 0.
     ''' -32766 marks a space in a numeric cell. -11 marks Up from row 0. -10, -5 and -6 come from
     ''' lbNoEdit (double click, left and right mouse up), and -5 also after a drop. -4 comes from
-    ''' the question label, -1 and -2 from the pen image, -100 from copy, and -1000 from the wheel
-    ''' in label mode. Host code must tell these apart from real indexes.
+    ''' the question label, -1 and -2 from the pen image, -2 also from Down on the last row when
+    ''' several grids are set, -100 from copy, and -1000 from the wheel in label mode. Host code
+    ''' must tell these apart from real indexes.
     ''' </summary>
     Friend GestioneCelle As [Delegate]
     Friend GestioneFrecce As [Delegate]
@@ -146,6 +147,8 @@ Public Class FormEdit
 
 #Region "Caret Cursore Lampeggiante"
     Private caretBitmap As Drawing.Bitmap
+    Private caretHBitmap As IntPtr = IntPtr.Zero
+    Private Declare Function DeleteObject Lib "gdi32" (ByVal hObject As IntPtr) As Boolean
     Private Declare Function CreateCaret Lib "User32" (ByVal hWnd As IntPtr, ByVal hBitmap As IntPtr, ByVal nWidth As Int32, ByVal nHeight As Int32) As Boolean
     Private Declare Function DestroyCaret Lib "User32" () As Int64
     Private Declare Function SetCaretBlinkTime Lib "User32" (ByVal wMSeconds As Int64) As Int64
@@ -161,8 +164,12 @@ Public Class FormEdit
     Private Sub txtEdit_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEdit.GotFocus
         txtEdit.SelectionStart = iSel
         txtEdit.SelectionLength = iLen
+        If caretBitmap IsNot Nothing Then caretBitmap.Dispose()
         If txtEdit.ReadOnly Then caretBitmap = CreateCaretBitmap(0, 0) Else caretBitmap = CreateCaretBitmap(10, 10)
-        CreateCaret(txtEdit.Handle, caretBitmap.GetHbitmap, 5, 10)
+        Dim hOld As IntPtr = caretHBitmap
+        caretHBitmap = caretBitmap.GetHbitmap
+        CreateCaret(txtEdit.Handle, caretHBitmap, 5, 10)
+        If hOld <> IntPtr.Zero Then DeleteObject(hOld)
         ShowCaret(txtEdit.Handle)
     End Sub
 
@@ -172,6 +179,7 @@ Public Class FormEdit
         Dim bm As Drawing.Bitmap = New Drawing.Bitmap(CaretWidth, CaretHeight)
         Dim G As Graphics = Graphics.FromImage(bm)
         G.FillRectangle(Brushes.Black, I, J, CaretWidth, CaretHeight)
+        G.Dispose()
         Return bm
     End Function
 #End Region
@@ -514,10 +522,10 @@ errore_trovato:
 
         Dim WD As String() = DatiCella.Split(";")
         ReDim Preserve WD(4)
+        TestoEdit(iSel, iLen) = CtrlO
+
         ' Padding to five parts makes an absent read-only flag read as 0.
         TxtEditReadOnly(Val(WD(4)) > 0)
-
-        TestoEdit(iSel, iLen) = CtrlO
 
 Mostra:
         ' Image columns jump here, skipping the text load and the read-only setup.
@@ -645,6 +653,7 @@ Mostra:
         AnnullaToolStripMenuItem.Enabled = False
         RipristinaToolStripMenuItem.Enabled = False
         IncollaToolStripMenuItem.Enabled = Clipboard.GetText <> "" And Not Flag
+        URC = New clsUndoRedo(Of String, Integer)
         URC.AddItem(txtEdit.Text, txtEdit.SelectionStart)
     End Sub
 
@@ -784,7 +793,7 @@ Mostra:
             If Asc(K) = 13 And carInvio = 2 Then e.Handled = True
             If WO(3) = "DATA" And Not IsNumeric(K) Then K = "/"
             ' Typing replaces the selection, except when CC is a single space.
-            If CC <> " " Then txtEdit.SelectedText = ""
+            If CC <> " " AndAlso txtEdit.SelectionLength > 0 Then txtEdit.SelectedText = "" : AggiornaCellaStringa(WO(3), " ")
             Ins = txtEdit.SelectionStart
             Dim Pos As Int16 = Ins
             Dim SS As String = txtEdit.Text
@@ -1076,6 +1085,7 @@ Cont:
     ''' </summary>
     Private Sub txtEdit_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEdit.TextChanged
         Dim ISS As Int16 = IStart
+        IStart = -1
         If ISS = -1 Then ISS = txtEdit.SelectionStart
         If NoAdd = False Then
             URC.AddItem(txtEdit.Text, ISS)
@@ -1193,7 +1203,7 @@ Cont:
 
         Dim I As Int16 = txtEdit.SelectionStart     'Posizione del caret
         Dim K As Int16 = e.KeyCode
-        Dim K1 As Int16 = 0
+        Dim K1 As Int16 = K
 
         iSel = 0 : iLen = 0
         If GestioneFrecce Is Nothing = False Then
@@ -1417,7 +1427,7 @@ resetta_Coordinate:
             Case Keys.Down
                 While True
                     JR += 1
-                    If JR >= GrigliaEdit.RowCount Then Exit Sub
+                    If JR > R2 + 1 Then Exit Sub
                     If JR = R2 + 1 Then
                         GrigliaBack = GrigliaEdit
                         OffstT = Me.Top
@@ -1451,7 +1461,7 @@ resetta_Coordinate:
                 If K = Keys.End Then
                     JR = GrigliaEdit.RowCount - 1
                     Dim Fd As Int16 = GrigliaEdit.FirstDisplayedScrollingRowIndex
-                    GrigliaEdit.FirstDisplayedScrollingRowIndex = Fd + 1
+                    If Fd < GrigliaEdit.RowCount - 1 Then GrigliaEdit.FirstDisplayedScrollingRowIndex = Fd + 1
                 End If
                 If K = Keys.Home Then JR = 0
             Case Else
@@ -2140,15 +2150,16 @@ coper:
                 Next
 
                 ' On the first pass the characters on both sides of the selection join D, and the
-                ' selection widens by one each way so the paste replaces them with the checked
-                ' sequence. SS is cleared, so the next pass ends here.
+                ' selection widens by one each way (at the start of the text only to the right) so
+                ' the paste replaces them with the checked sequence. SS is cleared, so the next pass
+                ' ends here.
                 If SS = "" Then Exit Sub
                 Ts = SS.Substring(0, I)
                 SS = SS.Substring(I + txtEdit.SelectedText.Length)
                 If SS <> "" Then D &= SS.Substring(0, 1)
-                D = Ts.Substring(Ts.Length - 1) & D 'Aggiunge l'ultimo carattere a sinistra
-                txtEdit.SelectionStart = I - 1
-                txtEdit.SelectionLength += 2
+                If I > 0 Then D = Ts.Substring(Ts.Length - 1) & D 'Aggiunge l'ultimo carattere a sinistra
+                If I > 0 Then txtEdit.SelectionStart = I - 1 : txtEdit.SelectionLength += 1
+                txtEdit.SelectionLength += 1
                 SS = ""
                 GoTo coper
             End If
@@ -2412,14 +2423,16 @@ Aggiorna_Testo:
     End Sub
 
     ''' <summary>
-    ''' A becomes "" unless S has 16 characters, with letters at 8, 11 and 15 and digits at the
-    ''' other positions from 6 onward.
+    ''' A becomes "" unless S has 16 characters, with letters at 0 to 5, 8, 11 and 15 and digits
+    ''' at the other positions from 6 onward.
     ''' </summary>
     Public Sub VerificaCodiceFiscale(ByRef A As String)
         Dim S As String = A
         A = ""
         If S Is Nothing OrElse S.Length <> 16 Then Exit Sub
-        If Not Char.IsLetter(CChar(S.Substring(0, 6))) Then Exit Sub
+        For I As Int16 = 0 To 5
+            If Not Char.IsLetter(S(I)) Then Exit Sub
+        Next
         For I As Int16 = 6 To S.Length - 1
             Dim Ch As Char = S.Substring(I, 1)
             Select Case I
@@ -2475,19 +2488,20 @@ Aggiorna_Testo:
         For J As Int16 = 1 To Abbr.Length - 1
             Dim WA() As String = Abbr(J).Split(",")
             ' The first variant of a row found is replaced by the row's last item. Matching is
-            ' done in lower case with a leading space, so a match begins at a word start. Only the
-            ' last occurrence is replaced, and only one per row.
+            ' done in lower case with a leading space and no letter after it, so a match is a
+            ' whole word or words. Only the last occurrence is replaced, and only one per row.
             Dim Sost As String = " " & WA(WA.Length - 1)
             For I = 0 To WA.Length - 1
                 Dim Cerca As String = " " & WA(I)
-                Dim P As Int16 = A.ToLower.LastIndexOf(Cerca)
-                If P = -1 Then Continue For
+                Dim Trovati As MatchCollection = Regex.Matches(A.ToLower, Regex.Escape(Cerca) & "(?!\p{L})")
+                If Trovati.Count = 0 Then Continue For
+                Dim P As Int16 = Trovati(Trovati.Count - 1).Index
                 A = A.Substring(0, P) & Sost & A.Substring(P + Cerca.Length)
                 Exit For
             Next
         Next
-        ' Case-insensitive replace of every "fraz", done only when "Frazione" is not present.
-        If Not A.Contains("Frazione") Then A = Replace(A, "fraz", "Frazione", , , CompareMethod.Text)
+        ' Case-insensitive replace of every word "fraz", done only when "Frazione" is not present.
+        If Not A.Contains("Frazione") Then A = Regex.Replace(A, "(?<!\p{L})fraz(?!\p{L})", "Frazione", RegexOptions.IgnoreCase)
     End Sub
 
     ''' <summary>
@@ -2645,6 +2659,7 @@ Aggiorna_Testo:
         If WD.Length <> 3 Then GoTo DataErrata
         Dim G As Int16 = Val(WD(0))
         Dim M As Int16 = Val(WD(1))
+        If M < 1 Or M > 12 Or G < 1 Then GoTo DataErrata
         Dim A As String = WD(2).Trim
         If A.Length = 3 Then
             If A.StartsWith("9") Then A = "1" & A Else A = "2" & A
