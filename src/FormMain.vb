@@ -6,12 +6,18 @@ Imports System.IO
 Imports System.Media
 Public Class FormMain
     Private nomeProgetto As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name
+    Private resourceSets As New Dictionary(Of String, ResourceSet)
 
     Private Function GetResxFiles(ByVal nomeFileResx As String) As ResourceSet
         ' Resources are found only if their embedded names begin with the assembly name followed
         ' by the resx file name.
+        Dim resourceSet As ResourceSet = Nothing
+        If resourceSets.TryGetValue(nomeFileResx, resourceSet) Then
+            Return resourceSet
+        End If
         Dim resourceManager As ResourceManager = New ResourceManager(nomeProgetto + "." + nomeFileResx, Assembly.GetExecutingAssembly())
-        Dim resourceSet As ResourceSet = resourceManager.GetResourceSet(CultureInfo.InvariantCulture, True, False)
+        resourceSet = resourceManager.GetResourceSet(CultureInfo.InvariantCulture, True, False)
+        resourceSets(nomeFileResx) = resourceSet
         Return resourceSet
     End Function
 
