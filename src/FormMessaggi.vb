@@ -53,7 +53,7 @@ Public Class formMessaggi
             '************************************** calcola larghezza
             Btn.Add(Button1) : Btn.Add(Button2) : Btn.Add(Button3)
 
-            Won += 2 * lft : Me.Width = Won : Won = Me.Width - (Me.ClientSize.Width - Me.Width)
+            Won += 2 * lft : Me.Width = Won : Won = Me.Width - (Me.Width - Me.ClientSize.Width)
             ' Left edge that centres the button row: half the width beyond Oldw.
             Won = (Won - Oldw) / 2
             Dim b As Button : b = Button1 : Button1.Top = Top1
