@@ -392,8 +392,9 @@ EsciCausaNonImpostato:
             FGrid1.Item(0, J).Value = ""
             Dim sSal As Short = Val(FGrid1.Item(10, J).Value)
 
-            ' Rows of other SALs and "Senza Codice" rows keep an empty key and so sort ahead of
-            ' the current SAL's rows.
+            ' Rows of other SALs keep an empty key and so sort ahead of the current SAL's rows.
+            ' The N.P. prefix above means the "SenzaCodice" test never matches, so the current
+            ' SAL's rows without a code are keyed and listed in the Registro like the others.
             If FGrid1.Item(2, J).Value = "SenzaCodice" Or sSal <> NumSal Then Continue For
             Dim M As String = Val(FGrid1.Item(10, J).Value).ToString("00") & Val(FGrid1.Item(11, J).Value).ToString("000") & Val(FGrid1.Item(12, J).Value).ToString("00000")
             FGrid1.Item(0, J).Value = M
@@ -425,6 +426,7 @@ EsciCausaNonImpostato:
                             Exit For
                         Else
                             FGrid1.Rows(jj).Visible = True
+                            If jj = FGrid1.RowCount - 1 Then J = jj
                         End If
                     Next
                 End If
@@ -525,7 +527,7 @@ EsciCausaNonImpostato:
             For J = S2 To S1
                 '''' INTESTAZIONE SAL, ARTICOLI, TARIFFA ecc... ''''
                 If Nc < Righi.Length Then
-                    If J = Righi(Nc) Then
+                    If J = Righi(Nc) And (J < S1 Or ih = ColR.Length - 1) Then
                         Nc += 1
                         ScriveTariffa(H, J)
                     End If
