@@ -48,7 +48,7 @@ Public Class FrmCaricaCapitoli
         End If
         If CartellaCorrente = "" And Cart <> "" Then Cart = IO.Path.GetDirectoryName(Cart)
         If CartellaCorrente = "" Then
-            Cart = Application.StartupPath
+            If Cart = "" Then Cart = Application.StartupPath
         Else
             Cart = CartellaCorrente
         End If
