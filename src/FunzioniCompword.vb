@@ -109,7 +109,7 @@ Module FunzioniCompword
                     If n < Q.Length - 1 AndAlso Q(n + 1).StartsWith(CA) Then
                         .Rows(rw).DefaultCellStyle.BackColor = SystemColors.Control : .Item(1, rw).Style.Font = F1 : .Rows(rw).DividerHeight = 2
                     Else
-                        If CA = "Testo Ridotto" And PZ = "" Then .Rows(n).Visible = False
+                        If CA = "Testo Ridotto" And PZ = "" Then .Rows(rw).Visible = False
 
                         If PZ.Contains(" • ") And Not Indice.StartsWith("§") And
                          Not Indice = "Prezzi Interni" Then                                         'é una riga di prezzo non di voce
