@@ -66,16 +66,15 @@ Module GestioneCodici
             'PER M2 , 2=lunghezza del secondo layout del gruppo "GC"
             Msg = Mid$(Cp(1), S + 1) : Gr = Msg.Split(",")
             Lg = UBound(Gr)
-            For S = 1 To Lg
+            For S = 0 To Lg
                 If A.ToUpper.StartsWith(Gr(S).Substring(0, 1)) Then
                     G = Val(Gr(S).Substring(1)) : Exit For
                 End If
             Next S
         End If
         Msg = A.Substring(0, G) & " " : A = A.Substring(G).Trim
-        ' A is ByRef, so when nothing follows the first group the caller gets back "" rather than
-        ' that group.
-        If A = "" Then Exit Sub
+        ' A is ByRef, so when nothing follows the first group the caller gets back that group.
+        If A = "" Then A = Msg.Trim : Exit Sub
         'Trasforma gruppo in TXT Costante
         Select Case Asc(A.Substring(0, 1))
             Case 48 To 57
@@ -157,10 +156,10 @@ Module GestioneCodici
                     ' "GC(A1" gives "A1". Its first character is compared with Ps, and a "0" in
                     ' second place requests the merge.
                     P = Mid$(P, S + 1) 'estrae il formato del gruppo GC(A1)
-                    If Left$(Ps, 1) = Left$(P, 1) And Mid$(P, 2, 1) = "0" Then
+                    If Left$(Ps, 1) = Left$(P, 1) And Mid$(P, 2, 1) = "0" And Ct > 2 Then
                         C(1) = C(1) & C(2)
-                        For S = 2 To Ct - 1 : C(S) = C(S + 1) : Next S
-                        ReDim Preserve C(Ct - 1)
+                        For S = 2 To Ct - 2 : C(S) = C(S + 1) : Next S
+                        ReDim Preserve C(Ct - 2)
                     End If
                 End If
             Case "f" 'AddfineCodice
@@ -168,16 +167,16 @@ Module GestioneCodici
                 'Se il precedente è numerico, fonde il successivo con quello precdente
                 'estrae il formato del gruppo GC(A1) senza la sua specifica A1
                 If Ct = Tot + 1 Then
-                    C(Ct - 1) = C(Ct - 1) & C(Ct) : ReDim Preserve C(Ct - 1)
+                    C(Ct - 2) = C(Ct - 2) & C(Ct - 1) : ReDim Preserve C(Ct - 2)
                 End If
                 '-----------------------------------------------------------
                 If Ct = Tot Then
                     'Se la lunghezza di un gruppo nel listino andrebbe oltre quello in allist
                     '(questo mi mangia le prime cifre del gruppo allist di tipo alfanumerico)
-                    Dim J As Int16 = Len(C(Ct - 1)) - Len(Cp(Ct - 1))
+                    Dim J As Int16 = Len(C(Ct - 2)) - Len(Cp(Ct - 1))
                     If J > 0 Then
-                        C(Ct) = Right$(C(Ct - 1), J) & C(Ct)
-                        C(Ct - 1) = Left$(C(Ct - 1), Len(C(Ct - 1)) - J)
+                        C(Ct - 1) = Right$(C(Ct - 2), J) & C(Ct - 1)
+                        C(Ct - 2) = Left$(C(Ct - 2), Len(C(Ct - 2)) - J)
                     End If
                 End If
             Case "t" 'Da trovare nel codice e fondere in un solo gruppo
