@@ -603,7 +603,7 @@ Fatto:
                 Exit Do
             Else
                 If xK = 38 Then K = K - 1 Else K += 1
-                If K = 0 Or K = G.RowCount Then Exit Sub
+                If K < 0 Or K = G.RowCount Then Exit Sub
             End If
         Loop Until False
 
@@ -758,6 +758,7 @@ Fatto:
     Sub SortSuDueColonneOld(ByVal Grd As DataGridView, ByVal I As Short, ByRef e As System.Windows.Forms.DataGridViewSortCompareEventArgs,
                             ByVal J1 As Short, ByVal J2 As Short)
         Dim c1, c2 As String
+        Dim n1, n2 As Double
 
         Dim row1 As DataGridViewRow
         Dim row2 As DataGridViewRow
@@ -768,16 +769,20 @@ Fatto:
         c1 = e.CellValue1.ToString()
         c2 = e.CellValue2.ToString()
 
-        ' Numbers are zero-padded to a fixed width so that string order matches numeric order.
-        ' For example, 5 becomes "00000005.00" and 12 becomes "00000012.00".
+        ' Numbers are zero-padded to a fixed width and numeric and currency columns are
+        ' compared by value. For example, 5 becomes "00000005.00" and 12 becomes "00000012.00".
         If J1 = -1 Then    ' valore numerico
-            c1 = Val(c1).ToString("00000000.00")
-            c2 = Val(c2).ToString("00000000.00")
+            n1 = Val(c1)
+            n2 = Val(c2)
+            c1 = n1.ToString("00000000.00")
+            c2 = n2.ToString("00000000.00")
         End If
 
         If J1 = -2 Then    ' valuta
-            c1 = Val(CompattaMoneta(c1)).ToString("00000000.00")
-            c2 = Val(CompattaMoneta(c2)).ToString("00000000.00")
+            n1 = Val(CompattaMoneta(c1))
+            n2 = Val(CompattaMoneta(c2))
+            c1 = n1.ToString("00000000.00")
+            c2 = n2.ToString("00000000.00")
         End If
 
         If J1 = -3 Then     ' data
@@ -791,6 +796,7 @@ Fatto:
         End If
 
         e.SortResult = String.Compare(c1, c2)
+        If J1 = -1 Or J1 = -2 Then e.SortResult = n1.CompareTo(n2)
         row1 = Grd.Rows(e.RowIndex1)
         row2 = Grd.Rows(e.RowIndex2)
 
@@ -829,7 +835,7 @@ Fatto:
             If Not K = 38 Then K = 40
         End If
 
-        If K = 40 Then
+        If K = 40 Or K = 34 Then
             For i = R + xVari To Grd.RowCount - 1
                 ' A Nothing value compares equal to "", so empty and unset cells are both
                 ' skipped.
