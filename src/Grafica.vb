@@ -50,6 +50,7 @@ Module Grafica
                       Optional ByVal P3 As Object = Nothing, _
         Optional ByVal P4 As Object = Nothing, Optional ByVal S As Short = 1)
 
+        If Penna IsNot Nothing Then Penna.Dispose()
         Penna = New Pen(C, S)
         ' Omitting the end point gives a zero-length line at P1, P2.
         If P3 Is Nothing Then P3 = P1
@@ -71,6 +72,7 @@ Module Grafica
         ' G dove riempirlo
 
         If G Is Nothing Then G = Grf
+        If solidBrush IsNot Nothing Then solidBrush.Dispose()
         solidBrush = New SolidBrush(C)
 
 
@@ -92,6 +94,7 @@ Module Grafica
         If AlV <> 0 Then stringFormat.LineAlignment = StringAlignment.Near
 
 
+        If solidBrush IsNot Nothing Then solidBrush.Dispose()
         solidBrush = New SolidBrush(C)
         G.DrawString(Ts, Fnt, solidBrush, Rct, stringFormat)
 
@@ -120,6 +123,8 @@ Module Grafica
         Dim P As New System.Drawing.PointF(50, 100)
 
         Grf.DrawString("AAAAAAAAAAAAAAAAAAA", FFnt, SldBrs, P)
+        FFnt.Dispose()
+        SldBrs.Dispose()
         SalvaImmagine()
     End Sub
 
