@@ -28,8 +28,8 @@ Public Class GrigliaMerge
                                 End If
                             End If
                             ' Disegna bordo della griglia solo nel valore precedente alla riga con contenuto successivo
-                            If e.ColumnIndex < Griglia.ColumnCount - 2 Then
-                                If Griglia(e.ColumnIndex + 1, e.RowIndex).Value <> e.Value Then
+                            If e.ColumnIndex < Griglia.ColumnCount Then
+                                If e.ColumnIndex = Griglia.ColumnCount - 1 OrElse Griglia(e.ColumnIndex + 1, e.RowIndex).Value <> e.Value Then
                                     Tf = True 'TROVATO TRUE
                                     iMergeLast = e.ColumnIndex
                                     e.Graphics.DrawLine(gridLinePen, e.CellBounds.Right - 1, e.CellBounds.Top, e.CellBounds.Right - 1, e.CellBounds.Bottom)
@@ -66,7 +66,8 @@ Public Class GrigliaMerge
                         Case Else
                             If Griglia.Rows(e.RowIndex).Cells(c - 1).Value <> cell.Value Then 'Primo Gruppo Merge di Cella 
                                 mergeFirst = c
-                            ElseIf Griglia.Rows(e.RowIndex).Cells(c + 1).Value <> cell.Value Then 'Ultimo Gruppo Merge di Cella
+                            End If
+                            If Griglia.Rows(e.RowIndex).Cells(c + 1).Value <> cell.Value Then 'Ultimo Gruppo Merge di Cella
                                 mergeLast = c
                             End If
                     End Select
