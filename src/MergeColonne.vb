@@ -35,7 +35,7 @@ DataGridView1.CellPainting
 
     Private Sub DataGridView1_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
 
-        If e.RowIndex = 0 Then Exit Sub
+        If e.RowIndex < 1 Or e.ColumnIndex < 0 Then Exit Sub
         If (IsTheSameCellValue(e.ColumnIndex, e.RowIndex)) Then
             ' Only the displayed text is blanked. Value keeps the original, so the next row still
             ' compares against it.
