@@ -262,7 +262,7 @@ Module Module1
             Case 1
                 DatiProgetto = dProgetto.Split("¶")(I).Trim
             Case 21, 22
-                DatiProgetto = dProfessionisti(I - 20).Split("¶")(I)
+                DatiProgetto = dProfessionisti(Index - 21).Split("¶")(I)
         End Select
     End Function
 
@@ -332,7 +332,7 @@ Module Module1
             Pr = "P" & p.ToString("00")
             Vr = "V" & p.ToString("00")
             If PrCorr And VvCorr Then Exit For
-            If (tipoComp = "P" Or tipoComp = "") Then
+            If (tipoComp = "P" Or tipoComp = "") And Not PrCorr Then
                 MinC = Lst.IndexOf(Pr)
                 If MinC < 0 Then
                     Lst.Add(Pr + " (nuovo)") : PrCorr = True
@@ -341,7 +341,7 @@ Module Module1
                 End If
                 If tipoComp = "P" Then Continue For
             End If
-            If tipoComp = "V" Or tipoComp = "" Then
+            If (tipoComp = "V" Or tipoComp = "") And Not VvCorr Then
                 MinC = Lst.IndexOf(Vr)
                 If MinC < 0 Then
                     Lst.Add(Vr + " (nuovo)") : VvCorr = True
@@ -495,9 +495,9 @@ Module Module1
         'carattere speciale e restituisce un valore Booleano per Abilitare
         'o meno la modifica di celle con Codici Articoli specifici
 
+        If A Is Nothing Then A = ""
         Dim I As Short = A.LastIndexOf(Sgn) + 1
         RigoSpeciale = False
-        If A Is Nothing Then A = ""
         With A
             Select Case I
                 Case 0 : RigoSpeciale = En = NoEditR.No : If .Contains(Chr(16)) Then RigoSpeciale = En = NoEditR.ACorpo
@@ -716,7 +716,7 @@ Module Module1
     ''' </summary>
     Public Function CampoTotale(ByVal I As Short, ByVal C As String, Optional ByVal Grd As DataGridView = Nothing) As String
         Dim Col As Short
-        Debugger.Break()
+        If Debugger.IsAttached Then Debugger.Break()
         If I = 0 Then Return ""
         If Grd Is Nothing Then Grd = GrRiepiloghi
         Select Case C
@@ -823,6 +823,7 @@ Module Module1
                         J = TarNutMe
                     Else
                         TarVecchia = Indice
+                        TarNuova = I : TarNutMe = J
                     End If
                 End If
             End If
@@ -850,7 +851,7 @@ Module Module1
                 IncidenzeTariffa = False
                 FlagTariffa = False
                 Dim Y As Short
-                For Y = 1 To UBound(ElTar, 2)
+                For Y = 1 To UBound(ElTar, 1)
                     If LCase(IndiceFottuto) = LCase(Trim(ElTar(Y, 1))) Then
                         If ElTar(Y, 4) = "%" Then
                             FlagTariffa = True
@@ -914,7 +915,7 @@ Module Module1
             End If
             If B.Contains("c") Then
                 If C.Contains("©") Then
-                    Debugger.Break()
+                    If Debugger.IsAttached Then Debugger.Break()
                     I = 0
                     CorpoOpera = True
                 End If
@@ -1441,6 +1442,7 @@ ses:
         Dim Br As String = ""
         If Not BrdC Is Nothing Then 'Bordo per Colonna
             For I As Short = 0 To Ar.Length - 1
+                Br = ""
                 If BrdC(I, 0) = 1 Then Br &= "\clbrdrt\brdrs\brdrw10"
                 If BrdC(I, 1) = 1 Then Br &= "\clbrdrl\brdrs\brdrw10"
                 If BrdC(I, 2) = 1 Then Br &= "\clbrdrb\brdrs\brdrw10"
@@ -1510,10 +1512,10 @@ ses:
 
     Public Sub DocumentoInWord(ByVal B As String)
         If CodiceFile <> CodiceCreato Then
-            ' Once set, On Error Resume Next also covers SalvaComeDOC below, so its errors are not
-            ' raised here.
+            ' Errors from Kill are ignored; SalvaComeDOC below still raises its own errors.
             On Error Resume Next
             If CodiceFile <> "RIGO RISERVATO" Then Kill(FileTemp)
+            On Error GoTo 0
         End If
 
         Call SalvaComeDOC(B)
