@@ -505,6 +505,7 @@ Partial Public Class frmFoglioLavoro
                         If Not (PrimoRigo + VScrollBar1.LargeChange < lstQ(SubCor).RowCount) Then Exit Sub
                         If PrimoRigo = lstQ(SubCor).RowCount - 1 Then Exit Sub
                         PrimoRigo += 1
+                        RigoCorrente += 1
                         ScriveFoglio(0)
                         VScrollBar1.Value = PrimoRigo
                         CurrentRow = VScrollBar1.LargeChange - 1
