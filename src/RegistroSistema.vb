@@ -27,10 +27,12 @@ Module RegistroSistema
             Else
                 If ChiaveFin.GetValue("Directory") <> Nothing Then
                     D = ChiaveFin.GetValue("Directory")
+                    ChiaveFin.Close()
                     ' The first key holding Directory wins, so the WOW6432Node path is not read
                     ' after it.
                     Exit Sub
                 End If
+                ChiaveFin.Close()
             End If
 
         Next
