@@ -17,7 +17,6 @@ Module VecchieProcedure
                 Else
                     Exit Do
                 End If
-                Stop
                 Dim Riga As String = lstQ(S)(0, Pt).Value
                 If RigoSpeciale(NoEditR.ACorpo, Riga) Then
                     Val2 = ""
