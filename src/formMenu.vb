@@ -287,7 +287,7 @@ Public Class formMenu
                         ABtn.Size = New Point(L_ + 9, Heigth)
                         ' A "\" prefix hides the button and leaves P unchanged, so it takes no
                         ' room.
-                        If Not IntoC.StartsWith("\") Then P = P + Heigth
+                        If Not of12.StartsWith("\") Then P = P + Heigth
                     Else
                         ' Horizontal buttons are laid leftwards from the parent's right edge at
                         ' the starting P. With a parent 800 wide, buttons 100 and 80 wide land at
@@ -483,6 +483,8 @@ Public Class formMenu
                 End If
                 ' The label gets the width left after the indent and the right-hand column ll.
                 FissaDimControlli(Lb1, L_ - Left - ll, Heigth)
+                .Text = Linea
+                .Font = Fnt
                 .Location = New Point(Left, P)
                 h = Heigth
                 Heigth = Lb1.Height
