@@ -6,6 +6,7 @@ Public Class formSpostaRighi
     Private Cln, Hf, oldT As Int16, Sposta As Int16 = -1
     Private MeH As Int16
     Private FMobili As Boolean
+    Private MoveNascosti, MoveVis1, MoveVis2 As Boolean
     Private Delegato1 As [Delegate]
     Private btnSalva, btnAnnulla As Button
     Friend GestioneRighi, GestioneFocus As [Delegate]
@@ -125,12 +126,8 @@ Public Class formSpostaRighi
             ' Non fa nulla sposterebbe sopra righe storici e potrebbe essere 
             ' pericoloso e il comportamento non logico
         Else
-            ' A downward target is moved one past the hovered row before the source is removed.
-            ' With Sposta 1 and hovered row 3, the index becomes 4. After removing row 1, the rows
-            ' below shift up by one, and the row is inserted at 4.
-            If NewRc > Sposta Then
-                NewRc = NewRc + 1
-            End If
+            ' A downward target keeps the hovered index. With Sposta 1 and hovered row 3, removing
+            ' row 1 shifts the rows below up by one, and the row is inserted at 3.
             Dim Row As DataGridViewRow = DgV.Rows(Sposta)
             DgV.Rows.RemoveAt(Sposta)
             ' The index is clamped after the removal, so the insert never goes past the last index
@@ -179,9 +176,11 @@ Public Class formSpostaRighi
         ' visible paint repositions the panel.
         If Val = 0 Then
             oldT = -1
+            If Not MoveNascosti Then MoveVis1 = btnMove1.Visible : MoveVis2 = btnMove2.Visible : MoveNascosti = True
             btnMove1.Visible = False : btnMove2.Visible = False
             Exit Sub
         End If
+        If MoveNascosti Then btnMove1.Visible = MoveVis1 : btnMove2.Visible = MoveVis2 : MoveNascosti = False
         ' Skips repositioning when the row has not moved, because this runs on every row paint.
         If Val = oldT Then
             Exit Sub
@@ -279,6 +278,8 @@ Public Class formSpostaRighi
                 Exit Sub
             ElseIf UltimoRigo > 0 And RC > Rt Then
                 Exit Sub
+            ElseIf DgV.RowCount = 0 Then
+                Exit Sub
             End If
             DgV.Rows.RemoveAt(RC)
             If RC > DgV.RowCount - 1 And DgV.RowCount > 0 Then
@@ -299,6 +300,15 @@ Public Class formSpostaRighi
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+        If sender IsNot Nothing And Sposta > -1 Then
+            DgV.Rows(Sposta).DefaultCellStyle.BackColor = DgV.DefaultCellStyle.BackColor
+            For N As Int16 = DgV.RowCount - 1 To 0 Step -1
+                If DgV(0, N).Value = "" Then
+                    DgV.Rows.RemoveAt(N)
+                    Exit For
+                End If
+            Next
+        End If
         Me.Height = MeH
         LinkLabel1.Dock = DockStyle.None
         LinkLabel1.Visible = False
