@@ -15,11 +15,12 @@ Public Class frmArticoloDiRiferimento
     End Sub
 
     ''' <summary>
-    ''' Handles both buttons. Cancel empties Label1; OK leaves the code in Label1 and the extracted
-    ''' value in btnOK.Text, for the caller to read after the dialog closes.
+    ''' Handles both buttons. Cancel, or OK with no entry listed, empties Label1; OK leaves the
+    ''' code in Label1 and the extracted value in btnOK.Text, for the caller to read after the
+    ''' dialog closes.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click, btnAnnulla.Click
-        If sender Is btnAnnulla Then
+        If sender Is btnAnnulla OrElse FGrid1.CurrentCell Is Nothing Then
             Label1.Text = ""
             Me.Close()
             Exit Sub
@@ -86,8 +87,10 @@ Public Class frmArticoloDiRiferimento
             End If
         Next
         ' Selects the code row of the last entry added.
-        FGrid1.CurrentCell = FGrid1.Item(0, FGrid1.RowCount - 3)
-        FGrid1.FirstDisplayedScrollingRowIndex = FGrid1.CurrentCell.RowIndex
+        If FGrid1.RowCount >= 3 Then
+            FGrid1.CurrentCell = FGrid1.Item(0, FGrid1.RowCount - 3)
+            FGrid1.FirstDisplayedScrollingRowIndex = FGrid1.CurrentCell.RowIndex
+        End If
         Me.ShowDialog()
     End Sub
 
