@@ -253,14 +253,14 @@ Public Class frmAssociazioni
       ' For _Ctg, Load loads the archive right after this call, so the file lookup below is
       ' skipped.
       If Comp = "_Ctg" Then Return
-      Stop
       NomeFile = Application.StartupPath & "\Gruppi\"
       CreaDirectory(NomeFile)
       NomeFile = Application.StartupPath & "\Gruppi\LavorazioniCapitolato\"
+      CreaDirectory(NomeFile)
       Dim Lista() As String = IO.Directory.GetFiles(NomeFile)
       If Lista Is Nothing OrElse Lista.Length = 0 Then
-        frmGestioneGruppi.CreaDefGruppi()
-        NomeFile = "Edilizia"
+        CreaDefGruppi(Application.StartupPath & "\Gruppi\LavorazioniCapitolato")
+        NomeFile &= "Edilizia"
       Else
         ' The first file in LavorazioniCapitolato is used. With none, default groups are created
         ' and "Edilizia" is loaded.
@@ -447,7 +447,7 @@ fineRimozione:
           Dim P As Integer = InStr(StrDes(K1), NCapitoloPrincipale) - 1
           If P > -1 Then
             ' The matched key is cut out of the group string before the next item is tried.
-            StrDes(K1) = StrDes(K1).Substring(0, P) & "¥" & StrDes(K1).Substring(NCapitoloPrincipale.Length)
+            StrDes(K1) = StrDes(K1).Substring(0, P) & "¥" & StrDes(K1).Substring(P + NCapitoloPrincipale.Length)
             StrRif(K1) = StrRif(K1) & "¶" & StrRef & NCapitoloPrincipale
             GoTo ProxElemento
           End If
@@ -756,7 +756,7 @@ ProxElemento:
     PrintLine(NumF, "\par\pard\plain\nowidctlpar\widctlpar\adjustright \fs18\lang1040\cgrid")
     PrintLine(NumF, "{\f1 \par }")
     PrintLine(NumF, "\pard \nowidctlpar\widctlpar\tx3828\tqr\tx5670\adjustright")
-    PrintLine(NumF, "{\f1 IMPORTO COMPLESSIVO DEI LAVORI \tab " & SimbMon & "\tab " & S1 & "\par }")
+    PrintLine(NumF, "{\f1 IMPORTO COMPLESSIVO DEI LAVORI \tab " & SimbMon & "\tab " & Formatta(Val(CompattaMoneta(frmFoglioLavoro.ssTotLordo.Text)), "", "") & "\par }")
     PrintLine(NumF, "\pard \nowidctlpar\widctlpar\adjustright {\par }")
 
     ImpostaTabella({3969, 5670, 6691, 8279, 9243}, NumF, Nothing, Nothing)
@@ -858,7 +858,11 @@ ProxElemento:
     ' Selection label images are 14 when every row is tagged, 13 when some are, and 12 when none
     ' are. Other handlers read 12 as "nothing selected".
     Sel = 14 : If Cpt < DG.Rows.Count Then Sel = 13
-    If Cpt = 0 Then Sel = 12 Else FGrid1.CurrentCell = FGrid1(1, 0)
+    If Cpt = 0 Then
+      Sel = 12
+    ElseIf FGrid1.RowCount > 0 Then
+      FGrid1.CurrentCell = FGrid1(1, 0)
+    End If
     If DG Is FGrid1 Then
       Cls1.lbSel.ImageIndex = Sel
     Else
