@@ -24,7 +24,7 @@ Public Class frmCalendario
         Me.Width = MonthCalendar1.Width + txtEdit.Width + 20
 
         ' Per sicurazza, é già sceso da solo
-        If Me.Left < 0 Then Me.Left = Math.Abs(Me.Left) - Me.Width
+        If Me.Left < 0 Then Me.Left = 0
         Button4.Width = Label2.Left + Label2.Width - Button4.Left + 5
         Dim Altezza As Short = MonthCalendar1.Top + MonthCalendar1.Height
         Dim Altezza2 As Short = RadioButton3.Top + RadioButton3.Height
@@ -54,7 +54,7 @@ Public Class frmCalendario
         'Adesso è una data ISO inserita nella struttura
         Dim Rng As SelectionRange = New SelectionRange()
         If A Is Nothing Then A = ""
-        If Val(A) = 0 Then A = ""
+        If Val(Replace(A, "--", "01")) = 0 Then A = ""
         If A.Contains("--") Then RadioButton2.Checked = True
         If A.Contains("/--/") Then RadioButton3.Checked = True
         A = Replace(A, "--", "01")
@@ -136,7 +136,7 @@ Public Class frmCalendario
         ' stays open.
         If (Val(txtEdit.Text) < AnnoMin) Or (Val(txtEdit.Text) > AnnoMax) Then
 
-            txtEdit.Text = Str(Date.Parse(Label2.Text).Year)
+            txtEdit.Text = Str(HScrollBar1.Value)
             txtEdit.Focus()
             MsgBox("L'anno digitato non è corretto. E' stato assegnato l'anno della data corrente")
 
