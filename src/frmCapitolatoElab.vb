@@ -132,6 +132,8 @@ Public Class frmCapitolatoElab
 
             If A = "" Then
                 FGrid1.Rows.RemoveAt(r)
+                ' The grid keeps at least one row even after its only row is removed.
+                If FGrid1.RowCount = 0 Then FGrid1.RowCount = 1
                 ' After removing the last row, the current cell moves to the new last row.
                 If r > FGrid1.RowCount - 1 Then r = FGrid1.RowCount - 1
                 FGrid1.CurrentCell = FGrid1.Item(0, r)
