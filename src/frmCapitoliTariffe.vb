@@ -17,6 +17,7 @@ Public Class frmCapitoliTariffe
                 ' selectable.
                 FGrid1.Rows.Add(New Object() {texto(i).Substring(texto(i).IndexOf(",") + 1), descr(0), texto(i).Split(",")(0)})
                 chiave = descr(0)
+                chiave2 = ""
                 If descr.Length > 1 Then
                     r = FGrid1.Rows.Count - 1
                     FGrid1(0, r).Value = ""
