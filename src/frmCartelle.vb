@@ -164,6 +164,7 @@ Public Class frmCartelle
                     Arc &= A(I) & If(A(I).EndsWith(Path.DirectorySeparatorChar), "", "\")
                     GrigliaDir.Rows.Add(Arc, Space(I * 4) & A(I))
                 Next
+                Spz = Space(I * 4)
             End If
 10:         If Directory.Exists(Arc) = False Then GoTo 30
             With My.Computer.FileSystem
@@ -245,7 +246,7 @@ Public Class frmCartelle
         Dim GF As DataGridView = FGrid2, I As Int16 = GF.CurrentCell.RowIndex
         If DgV IsNot Nothing Then GF = DgV
         Dim F As String = DirAttiva() + GF.Item(0, I).Value + GF.Item(1, I).Value
-        If File.Exists(F) = False Then Stop
+        If File.Exists(F) = False Then Exit Sub
         If lbImmagine Is Nothing Then Exit Sub
         ' Picking the original file hides the origin button, and the folder grid moves up over its
         ' place.
@@ -257,7 +258,9 @@ Public Class frmCartelle
         GrigliaDir.Height = FGrid2.Height - GrigliaDir.Top
         btnOrigine.Visible = Not F.ToLower = Arc.ToLower
         lbImmagine.Text = F
+        Dim Precedente As Image = PicLogo.Image
         PicLogo.Image = Image.FromFile(F)
+        If Precedente IsNot Nothing Then Precedente.Dispose()
         If lbNoImmagine IsNot Nothing Then lbNoImmagine.Visible = False
         F = btnOrigine.Text
         ' The path is added only once, so the first original path is kept across later picks.
@@ -275,7 +278,7 @@ Public Class frmCartelle
             ElseIf A = btnProgramma.Name Then
                 G = Application.StartupPath
             ElseIf A = btnDocumenti.Name Then
-                G = Environment.GetFolderPath(Environment.SpecialFolder.Favorites)
+                G = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             ElseIf A = btnCondivisi.Name Then
                 G = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
             ElseIf A = btnWindows.Name Then
@@ -283,16 +286,14 @@ Public Class frmCartelle
             Else
                 Exit Sub
             End If
-            ' A system folder the host does not have (Favorites, CommonDocuments off Windows) opens the user's own folder.
+            ' A system folder the host does not have (CommonDocuments off Windows) opens the user's own folder.
             If G = "" Then G = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             GrigliaDir.RowCount = 0 : PopolaGrigliaDir(G)
         End With
     End Sub
 
     Private Sub btnAssegnaUtente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAssegnaUtente.Click
-        Stop
         ArcDef = GrigliaDir.Item(0, GrigliaDir.CurrentCell.RowIndex).Value
-        Stop
     End Sub
     Private Sub lstComputer_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lstComputer.Click
         Static J As Int16 = -1
@@ -331,7 +332,7 @@ Public Class frmCartelle
             Case "desktop"
                 D = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\"
             Case "allocazioneprogramma"
-                D = Application.StartupPath : N = "ove è allocato il Programma"
+                D = Application.StartupPath & "\" : N = "ove è allocato il Programma"
             Case "cartelladilavorodefinitadalpro"
                 D = Application.StartupPath & "\Comuni\" : N = "di Lavoro Principale"
             Case "cartelladilavorodefinitadallut"
