@@ -27,10 +27,10 @@ Public Class frmCerca
             If optSu.Checked Then mSu = -1
             Dim mCapitolo As Short = 0
             If optTutto.Checked Then
-                mSu = 1
+                mCapitolo = 1
             Else
                 If optPrezzario.Checked Then
-                    mSu = 2
+                    mCapitolo = 2
                 End If
             End If
             Dim mSenzaAccento As Short = 0
