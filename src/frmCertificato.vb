@@ -583,7 +583,7 @@ Public Class frmCertificato
         End If
         Dim Rib As String = FGrid0(1, 0).Value
         If offertaPrezzi Then
-            Rib = FGrid0(3, 0).Value
+            Rib = FGrid0(2, 0).Value
         End If
         ' Share of work done against the base amount in FGrid0, capped at 100. Example: a gross of
         ' 50.000 against 200.000 gives 25.000%, so an advance of 20.000 yields a recovery of
@@ -655,7 +655,12 @@ Public Class frmCertificato
         Imp = Val(CompattaMoneta(txtResto.Text)) - Val(CompattaMoneta(lbAcconti.Text))
         txtDaPagare.Text = Formatta(Imp)
         'arrotonda...)
-        If Imp <> 0 Then optArrotonda0_Click(Nothing, Nothing)
+        If Imp <> 0 Then
+            optArrotonda0_Click(Nothing, Nothing)
+        Else
+            txtTonda.Text = txtDaPagare.Text
+            FGrid2(1, 0).Value = lbTotaleLordo.Text : FGrid2(2, 0).Value = txtTonda.Text
+        End If
     End Sub
 
 
