@@ -28,10 +28,10 @@ Public Class frmComunicati
                 Dim row As String() = New String() {xPrezzario, ListaPrezzariWeb.Item(Ie + 1), ListaPrezzariWeb.Item(Ie + 2), xEsiste}
                 FGrid1.Rows.Add(row)
             Next
-            ' An empty list is taken to mean no connection, and the form is disposed during Load.
+            ' An empty list is taken to mean no connection, and the form is closed once Load has finished.
             If FGrid1.Rows.Count = 0 Then
                 MsgBox("Il computer non è connesso")
-                Me.Dispose()
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             Else
                 .CurrentCell = FGrid1(0, 0)
                 .FirstDisplayedCell = .CurrentCell
