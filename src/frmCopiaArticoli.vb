@@ -24,7 +24,6 @@ Public Class frmCopiaArticoli
         Me.Dispose()
     End Sub
     Public Sub btnChiude_Click(sender As System.Object, e As System.EventArgs)
-        Stop
 
         With frmGestioneArticoli
             .AggiornaIndici()
