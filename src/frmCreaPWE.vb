@@ -5,7 +5,7 @@ Public Class frmCreaPWE
 
 
     Private Sub BloccoMedie(ByVal Fl As Short, ByRef C As String)
-        Select Case C.Substring(0, 9)
+        Select Case Mid(C, 1, 9)
             Case "" & vbTab & "SviL.di" & vbTab & ""
             Case "" & vbTab & "Bmed.di" & vbTab & ""
             Case "" & vbTab & "BmeP.di" & vbTab & ""
@@ -185,6 +185,7 @@ Uscita:
 
         FileOpen(FileDestination, NomeFile, OpenMode.Input)
         GrigliaCapitoli(0, frmImporta.FGrid1)
+        Dim D As String = ""
         Do While EOF(FileDestination) = False
             Str = LineInput(FileDestination)
 
@@ -195,7 +196,6 @@ Uscita:
             BloccoMedie(FileDestination, Str)
             If Str = "" Then GoTo Uscita
             Dim Flag As Boolean = False
-            Dim D As String = ""
             FGrid1.Rows.Add(Str.Split(vbTab))
             S1 = FGrid1.RowCount - 1
             LeggeRigoGriglia(Str, FGrid1, S1, 0, 0)
@@ -412,6 +412,7 @@ Uscita:
         Dim H1 As Short = FreeFile()
         Dim sNomeFile As String = Cliente + ".Pwe"
         FileOpen(H1, sNomeFile, OpenMode.Output)
+        Try
         If Flag = "rtf" Then
             Cliente = sNomeFile
             A = ""
@@ -483,6 +484,7 @@ Uscita:
                 End If
             Next
 
+            If N1 > FGrid1.RowCount - 1 Then Continue For
             A = FGrid1.Item(2, N1).Value
             Rig = InStr(A, "=")
             If Rig > 0 Then A = Trim(Mid(A, Rig + 1))
@@ -562,7 +564,9 @@ Uscita:
         Next
         PrintLine(H1, "@;Fine Voci di Misurazione")
         PrintLine(H1, "@;Fine del file PWE")
-        FileClose(H1)
+        Finally
+            FileClose(H1)
+        End Try
     End Sub
 
     ''' <summary>
@@ -570,14 +574,11 @@ Uscita:
     ''' "%" units the value gets a decimal point and the unit is column 18 up to "¶".
     ''' </summary>
     Private Sub ScriveRigoSomma(ByVal Iy As Short)
-        Stop
         Dim Str As String = GrRiepiloghi(10, Iy).Value
         Dim Str1 As String = GrRiepiloghi(6, Iy).Value
         If Str1 = "%" Then
-            Stop
             Articolo = GrRiepiloghi(2, Iy).Value
             Dim D As Double = Val(Str)
-            Stop
             Str = Replace(Format(D, ""), ",", ".")
             Str1 = GrRiepiloghi(18, Iy).Value
             Str1 = Str1.Split("¶")(0)
