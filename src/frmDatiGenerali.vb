@@ -66,7 +66,7 @@ Public Class frmDatiGenerali
                 Case Else
                     If Index = 0 Then frmDatiProgetto.SalvaAnnulla(Cm(0))
                     If Index = 1 Then
-                        Debugger.Break()
+                        If Debugger.IsAttached Then Debugger.Break()
                         frmComputiRiferimento.SalvaAnnulla(Cm(0))
                     End If
                     If Index = 2 Then frmSicurezza.SalvaAnnulla(Cm(0))
