@@ -422,7 +422,10 @@ Public Class frmDocumentiStampa
             If ConS <> "" Then If CDate(V) <= ConS Then V = "La data di questo S.A.L. non può essere anteriore o uguale a quella del S.A.L. precedente." : GoTo ErrMsg
 
 
-            If DaUtente = "" Then Exit Sub
+            If DaUtente = "" Then
+                If sender Is lbDataSal Then frmVerbali.FGrid5(3, frmVerbali.FGrid5.Rows.Count - 1).Value = V
+                Exit Sub
+            End If
             ' A resume date, when one exists, replaces the suspension date as the lower bound.
             If AUtente <> "" Then DaUtente = AUtente
             If CDate(V) <= DaUtente Then
@@ -615,7 +618,7 @@ ErrMsg:
             Else
                 A = ectM(Pvx + 1)
                 ValQ = Val(GrRiepiloghi(7, I).Value) + Val(A.Split(vbTab)(2))
-                ectM(Pvx + 1) = A.Split(vbTab)(0) & vbTab & A.Split(vbTab)(1) & vbTab & ValQ.ToString
+                ectM(Pvx + 1) = A.Split(vbTab)(0) & vbTab & A.Split(vbTab)(1) & vbTab & ValQ.ToString(nfi)
             End If
         Next
 
@@ -683,13 +686,14 @@ ErrMsg:
         PrintLine(F, "{\f1\fs24 l'Impresa\par \par \par ____________________________\par }")
         PrintLine(F, "}")
         FileClose(F)
-        A = CartellaCorrente & "\AttiDefinitivi\" & System.IO.Path.GetDirectoryName(Cliente) & "_ListaGara.Doc"
+        A = CartellaCorrente & "\AttiDefinitivi\" & System.IO.Path.GetFileName(Cliente) & "_ListaGara.Doc"
         ' The temporary file is deleted unless CodiceFile equals CodiceCreato or "RIGO RISERVATO".
-        ' On Error Resume Next stays in force until the end of the procedure.
+        ' On Error Resume Next applies only to the deletion.
         If CodiceFile <> CodiceCreato Then
             On Error Resume Next
             If CodiceFile <> "RIGO RISERVATO" Then Kill(FileTemp)
         End If
+        On Error GoTo 0
         SalvaComeDOC(A)
     End Sub
 
