@@ -182,7 +182,7 @@ Public Class frmEditaArchivi
         Dim M As New ContextMenu, Prec As String = ""
         For I As Short = 0 To lstF.Length - 1
             S = IO.Path.GetFileName(lstF(I))
-            If FGrid1.Visible And Val(nMat) = 0 And S = G Then Continue For
+            If FGrid1.Visible And Val(nMat) = 2 And S = G Then Continue For
             M.MenuItems.Add(New MenuItem(S, AddressOf SelezionaMateriali))
         Next
         ' The menu is attached to btnMateriali2 for both buttons but shown under the clicked one.
