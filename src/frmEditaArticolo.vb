@@ -101,6 +101,8 @@ Public Class frmEditaArticolo
         Dim WSx As DataGridView = FGrid2
         Dim WSn As DataGridView = FGrid3
         Dim Stringa As String = "Pft"
+        WSx.Rows.Clear()
+        WSn.Rows.Clear()
         ' The lists match only when each code has a comma on both sides. Example: with StringaPFT
         ' ",002,005*," the codes Pft002 and Pft005 are skipped and Pft001, Pft003... are listed.
         For Nx As Int16 = 1 To 999
@@ -136,6 +138,7 @@ Public Class frmEditaArticolo
         FGrid1.Height = FGrid1.GetCellDisplayRectangle(0, R, True).Y + FGrid1.Rows(R).Height + 1
         Panel3.Top = FGrid1.Top + FGrid1.Height + 5
         Me.Height = FGrid1.Height + Panel3.Height + 37
+        If Not (Indice = "Prezzi Interni" Or Indice.StartsWith("§")) Then Me.Height -= Panel3.Height + 7
         ' Must follow Note, which sets noEdit.
         CambiaMenu(0)
         Me.CenterToScreen()
@@ -167,6 +170,7 @@ Public Class frmEditaArticolo
                 Exit Sub
             Else
                 For I As Int16 = 0 To FGrid1.Rows.Count - 1
+                    If I = 0 And idArticolo(0) = "¥" Then Continue For
                     If FGrid1(1, I).Value <> idArticolo(I) Then GoTo Salva
                 Next
                 FGrid1.Rows.Clear()
@@ -301,14 +305,14 @@ Chiudi:
         Dim C As String = Cod.ToLower
         Dim Grd As DataGridView = FGrid2
         If C.StartsWith("pft") Then
-            C = C.Substring(3) : If Val(C) < 1 And Val(C) > 999 Or Not IsNumeric(C) Or C.Length > 3 Then _
+            C = C.Substring(3) : If Val(C) < 1 Or Val(C) > 999 Or Not IsNumeric(C) Or C.Length > 3 Then _
                                 C = "La sigla ""Pft"" (Prezzi Fuori Tariffa) è riservata al Programma ed è ammessa solo se seguita da un numero compreso tra 1 e 999." : GoTo vai
             C = "Pft" & Val(C).ToString("000")
             Grd = FGrid2
         Else
             If C.StartsWith("np") Then
                 Grd = FGrid3
-                C = C.Substring(2) : If Val(C) < 1 And Val(C) > 999 Or Not IsNumeric(C) Or C.Length > 3 Then _
+                C = C.Substring(2) : If Val(C) < 1 Or Val(C) > 999 Or Not IsNumeric(C) Or C.Length > 3 Then _
                                      C = "La sigla ""Np"" (Nuovi Prezzi) è riservata al Programma ed è ammessa solo se seguita da un numero compreso tra 1 e 999." : GoTo vai
                 C = "Np" & Val(C).ToString("000")
                 Grd = FGrid3
@@ -613,6 +617,7 @@ NEXT1:
         'analizzo se l'articolo è utilizzato nel lavoro corrente. Se è utilizzato lo devo lasciare non editabile
         Dim NN As String = ""
         Dim PP As String = ""
+        Util = ""
         'VOGLIO CONTROLLARE SE GLI ARTICOLI DAI PREZZI UFFICIALI SONO COINVOLTI IN PRECEDENZA NEL SAL CORRENTE
         If NuovoArticolo Then
             PP = "INPUT NUOVO ARTICOLO." : GoTo SaltoStep1
@@ -660,13 +665,14 @@ NEXT1:
         Else
             ' Joins names for the message: "A,B" becomes "A e B", and "A,B,C" becomes "A, B e C".
             Dim aU() As String = Util.Split(CType(",", Char))
-            If aU.Length = 2 Then Util = Util.Replace(",", " e ")
+            Dim Elenco As String = Util
+            If aU.Length = 2 Then Elenco = Elenco.Replace(",", " e ")
             If aU.Length > 2 Then
-                Dim il As Int16 = Util.LastIndexOf(",")
-                Util = Util.Substring(0, il) & " e " & Util.Substring(il + 1)
-                Util = Util.Replace(",", ", ")
+                Dim il As Int16 = Elenco.LastIndexOf(",")
+                Elenco = Elenco.Substring(0, il) & " e " & Elenco.Substring(il + 1)
+                Elenco = Elenco.Replace(",", ", ")
             End If
-            PP = "Prezzo Interno UTILIZZATO da " & Util & ", ma PUO' ESSERE MODIFICATO perchè detto Computo NON è di RIFERIMETO a SAL già emessi o in corso."
+            PP = "Prezzo Interno UTILIZZATO da " & Elenco & ", ma PUO' ESSERE MODIFICATO perchè detto Computo NON è di RIFERIMETO a SAL già emessi o in corso."
             If aU.Length >= 2 Then PP = PP.Replace("detto Computo NON è", "detti Computi NON sono")
             PP &= "¶Tutti i Computi interessati saranno aggiornati con i nuovi Valori derivanti da eventuali modifiche, Codice compreso."
         End If
@@ -721,8 +727,8 @@ SaltoStep2:
                                      FGrid1(1, 5).Value + vbCrLf + _
                                      FGrid1(1, 6).Value + vbCrLf + _
                                      analisi)
-        Dim Arr() As String = FormAvvio.lbCopiaAnalisi.Text.Split(Chr(13))
-        Dim Brr() As String = lbCopiaAnalisi.Text.Split(Chr(13))
+        Dim Arr() As String = FormAvvio.lbCopiaAnalisi.Text.Split(New String() {vbCrLf}, StringSplitOptions.None)
+        Dim Brr() As String = lbCopiaAnalisi.Text.Split(New String() {vbCrLf}, StringSplitOptions.None)
         If sender Is Elimina Then
             lbCopiaAnalisi.Text = InsCopia
             txtAnalisi.Text = ""
