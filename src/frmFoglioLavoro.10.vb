@@ -181,6 +181,8 @@ Partial Public Class frmFoglioLavoro
                 If vS > Val(SM(0)) Then vS = Val(SM(0))
                 vS = (vS * T) / (TotalGen(0) + TotSalPrecedenti(2))
             End If
+        ElseIf SM(2) = "5" Then
+            vS = Val(SM(1)) * T / 100
         Else
             vS = 0
         End If
@@ -195,9 +197,8 @@ Partial Public Class frmFoglioLavoro
             End If
         Else
             vM = 0
-            If SM(2) = "2" Or SM(2) = "3" Then Stop
-            ' These two lines sit inside the Else of the labour test, so a percentage safety share
-            ' (SM(2) = "5") is applied only when labour is not in mode "4".
+            ' The percentage safety share (SM(2) = "5") is also set above, so it applies whatever
+            ' the labour mode.
             If SM(2) = "5" Then vS = Val(SM(1)) * T / 100
             If SM(5) = "5" Then vM = Val(SM(4)) * T / 100
         End If
@@ -580,7 +581,7 @@ Fine:
             Else
                 Stx = FunzioniRif(E, "q", "§") & "x" & Stx
             End If
-            If Stx.StartsWith("x") Then Stx = Stx.Substring(0, Stx.Length - 1)
+            If Stx.StartsWith("x") Then Stx = Stx.Substring(1)
         End If
 
         If PartiSimili = "" Then    'E' la voce principale su cui viene premuto "Canc" nella Gr_Quantità
