@@ -130,7 +130,7 @@ Partial Public Class frmFoglioLavoro
         Selezione = TxtWord.Text.TrimEnd(New Char() {}) & " "
         ' Key 46 (Delete) joins the next paragraph; it is refused when the row after the block
         ' holds numbers.
-        If K = 46 AndAlso RigoDatiNumerici(isRig + nRighi - 1) Then Exit Sub
+        If K = 46 AndAlso RigoDatiNumerici(isRig + nRighi) Then Exit Sub
         ' Key 8 (Backspace) joins the previous paragraph; it is refused on row 1 or after a
         ' numeric row.
         If K = 8 AndAlso (isRig = 1 Or RigoDatiNumerici(isRig - 1)) Then Exit Sub
