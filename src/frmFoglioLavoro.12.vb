@@ -93,8 +93,6 @@ Partial Public Class frmFoglioLavoro
         ' *************************************************************************
         Dim dfm As String = sDecim, decimM As Short = Decim(1), pezzi As String = GrSub(7, J).Value, vNum As String, K As Short = -1
 
-        Stop
-
         If D = "" Then
             Dim vNumero As String, vDecimali As String, vDecimali1 As String, vDecimali2 As String
             vNumero = GrSub(2, J).Value : vDecimali = GrSub(3, J).Value
@@ -409,7 +407,7 @@ Partial Public Class frmFoglioLavoro
         If Prz = 0 Then
 
         Else
-            Dim msg1 As String = "ad associarsi all'Art. """ + FGrid1(3, rg - 1).Value + """ che è un Prezzo ""a Corpo""."
+            Dim msg1 As String = "ad associarsi all'Art. """ + FGrid1(3, Math.Max(rg - 1, 0)).Value + """ che è un Prezzo ""a Corpo""."
             vTipo = GrSub(0, RigoCorrente).Value
             ' A special-tag row belongs to the previous item, so that item is checked. With rg
             ' = 0 there is no previous item, and the message is shown.
