@@ -59,7 +59,7 @@ Partial Public Class frmFoglioLavoro
                 nVoce = CShort(Val(RifQ) - numPrez)
                 ' A reference is accepted only within this page's item count and never to the item
                 ' itself. Otherwise NoRif keeps the "Non valido" marker tested below.
-                If nVoce <= NumPrezSub(nSc) And Val(RifQ) <> nVoceA Then 'The reference is on this page
+                If nVoce > 0 And nVoce <= NumPrezSub(nSc) And Val(RifQ) <> nVoceA Then 'The reference is on this page
                     CommentoX = CStr(GrRiepiloghi(7, nVoce).Value)
                     Comm = CStr(GrRiepiloghi(5, nVoce).Value)
                     NoRif = CStr(GrRiepiloghi(1, nVoce).Value)
@@ -98,7 +98,7 @@ Partial Public Class frmFoglioLavoro
             Call ScriveFoglio(0)
         End If
         If SoloLettura Or NoModifiche Then Flag = False
-        frmListaRiferimenti.btnAggiornaRif.Enabled = ErroreQ
+        frmListaRiferimenti.btnAggiornaRif.Enabled = ErroreQ And Flag
         If frmListaRiferimenti.FGrid1.RowCount > 0 Then
             frmListaRiferimenti.ShowDialog()
         Else
