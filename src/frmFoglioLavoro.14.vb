@@ -104,7 +104,7 @@ Partial Class frmFoglioLavoro
         If lbTotaleCorpi.Visible Then
             S = "Si ricorda che in questo Capitolo non è consentito il Copia-Incolla. Per cui i Corpi d'Opera eliminati possono solo essere reinseriti, e la Percentuale d'Avanzamento dovrà essere ridigitata."
             S &= vbCrLf & "Se si vuole modificare l'ordine di inserimento dei Corpi d'Opera UTILIZZARE la Procedura ""Movimenta Articoli"" (vedi menù ""Strumenti"" o barra verticale a sinistra, pulsante ""ma"")."
-            If MsgBox(S & vbCrLf & vbCrLf & "Sicuro di volere eliminare il blocco selezionato ?", vbYesNoCancel) = vbCancel Then Exit Sub
+            If MsgBox(S & vbCrLf & vbCrLf & "Sicuro di volere eliminare il blocco selezionato ?", vbYesNoCancel) <> vbYes Then Exit Sub
             T = "Corpo"
         Else
             Dim ZImp As Short = 0
@@ -457,8 +457,9 @@ Partial Class frmFoglioLavoro
             End If
         End If
         S = FGrid1.CurrentCell.RowIndex
-        ' At the start of a subchapter, S is taken from Prz rather than the selected grid row.
-        If Prz = 0 Or Prz = NumPrezSub(SubCor - 1) + 1 Then S = Prz
+        ' At the start of a subchapter, S is set to grid row 0, the row of that first price,
+        ' rather than the selected grid row.
+        If Prz = 0 Or Prz = NumPrezSub(SubCor - 1) + 1 Then S = 0
         If S < FGrid1.RowCount - 1 Then
             SelezionaArticolo(S + 1, False, False, True, False)
             Exit Sub
