@@ -63,7 +63,12 @@ Partial Public Class frmFoglioLavoro
                     Dim q1 As String = TxtWord.Text
                     If frmCerca.CheckBox1.Checked = False Then q1 = q1.ToLower
                     P = q1.IndexOf(txt)
-                    If P = TxtWord.SelectionStart Then T = T + D : Continue For
+                    ' The match selected is the first one of the open block, so a search down
+                    ' goes on after the block's last row.
+                    If P = TxtWord.SelectionStart Then
+                        If D = 1 Then T = T + CShort(pnlBlocco.Height / hCar) - 1
+                        Continue For
+                    End If
                 End If
                 If Q.Contains(txt) Then
                     'Esiste il testo nel rigo
@@ -155,13 +160,13 @@ Partial Public Class frmFoglioLavoro
                 If RigoSpeciale(NoEditR.C, Q) Then
                     If C = SubCor Then
                         ' The item number minus numPrez gives the GrRiepiloghi row. The matching
-                        ' FGrid1 row is one less.
+                        ' FGrid1 row leaves out the previous chapters' items and is one less.
                         Dim Ar As Int16 = Val(Q) - numPrez
                         ' Column 5 holds the sheet row of the item header, reduced here by the
                         ' rows removed so far (rD).
                         rS = Val(GrRiepiloghi.Item(5, Ar).Value) - rD
                         GrRiepiloghi.Item(5, Ar).Value = rS.ToString
-                        FGrid1.Item(1, Ar - 1).Value = rS.ToString
+                        FGrid1.Item(1, Ar - NumPrezSub(SubCor - 1) - 1).Value = rS.ToString
                     End If
                 Else
                     u2 = "" : LeggeRigoGriglia(u2, lstQ(C), T, 0, 0)
@@ -250,7 +255,7 @@ Partial Public Class frmFoglioLavoro
                 Else
                     'Eliminare il denominatore
                     If m = "Acorpo" And m <> P(6) Then lstQ(SubCor).Item(0, RigoCorrente + 1).Value = ""
-                    If m <> "Acorpo" And P(6) = "a Corpo" Then
+                    If m <> "Acorpo" And P(6) = "Acorpo" Then
                         ' The change is refused if any measurement line of this item, up to the
                         ' next header, has a value in column 2 or 7.
                         For I As Int16 = RigoCorrente + 1 To lstQ(SubCor).Rows.Count - 1
