@@ -160,6 +160,11 @@ Partial Public Class frmFoglioLavoro
         Dim oldHC As Short = hCar
         btnData.Visible = NumSal > 0
 
+        If sender Is Nothing AndAlso lstQ IsNot Nothing Then
+            For Each Griglia As DataGridView In lstQ
+                If Griglia IsNot Nothing Then Griglia.Dispose()
+            Next
+        End If
         lstQ = Nothing
         RigoCorrente = 0
         CurrentRow = 0

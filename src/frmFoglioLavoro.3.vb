@@ -61,14 +61,12 @@ Partial Public Class frmFoglioLavoro
                     End If
                     T = T.Split("(")(0).Trim
                     lbComputo.Text = T
-                    Stop
                     ' The target is deleted before copying because File.Copy does not overwrite.
                     ' Cliente then points to the copy, so later saves go there.
                     File.Delete(CartellaCorrente & "\" & T)
                     File.Copy(Cliente, CartellaCorrente & "\" & T)
                     Cliente = CartellaCorrente & "\" & T
                     Call SaveRecentFiles()
-                    Stop
                     Exit Sub
                 End If
             End If
@@ -283,6 +281,11 @@ Partial Public Class frmFoglioLavoro
             IterazioniRiferimenti = Val(PrimiRighi(0).Split(sep)(2))
             ' ListaCap(0) is an empty placeholder; chapters start at index 1. When comparing or
             ' loading chapters, the existing list and decimals are kept.
+            If ListaCap IsNot Nothing Then
+                For Each Griglia As DataGridView In ListaCap
+                    If Griglia IsNot Nothing Then Griglia.Dispose()
+                Next
+            End If
             ReDim ListaCap(0)
             ListaCap(0) = New DataGridView
             ListaCap(0).AllowUserToAddRows = False
@@ -384,14 +387,13 @@ Partial Public Class frmFoglioLavoro
                 End If
             End If
         Next
-        If Ricalcola And Tr > 1 Then
+        If Ricalcola And Tr > 0 Then
             GrRiepiloghi(7, Tr).Value = Tot.ToString("0.00", nfi)
             Tot = 0
         End If
         ' ChrW(27) in CambiaTar(0) asks for a single recovery of missing data; clearing it stops a
         ' repeat on the next read.
         If CambiaTar(0) = ChrW(27) Then
-            Stop
             RecuperaDatiMancanti(0, 0, Nothing)
             CambiaTar(0) = ""
         End If
