@@ -130,7 +130,7 @@ Partial Public Class frmFoglioLavoro
             Griglia(14, Col).Value = PrezzoUnitarioSal(A, s)
             Griglia(3, Col).Value = s
             If d = "zzzz3" Then 'IN CORPI D'OPERA ED INTERNIO D'OPERA DEL NUOVO SAL Cè LA % DI MANODOPERA
-                GrSal(3, r).Value = "%" : GrSal(4, r).Value = "100.00"
+                Griglia(3, Col).Value = "%" : Griglia(4, Col).Value = "100.00"
             End If
         Next r
         If I < NumSal Then
@@ -575,7 +575,7 @@ Partial Public Class frmFoglioLavoro
 
             A = A.Substring(1)
             Dim vF As Short = CShort(wTesto(" " + A).Width)
-            If vF > VLinea(5) - VLinea(4) Then vF = CShort(VLinea(5) - VLinea(4))
+            If vF > VLinea(6) - VLinea(5) Then vF = CShort(VLinea(6) - VLinea(5))
             Rettangolo(Color.Yellow, VLinea(6) - vF, CurrentRow * hCar + 3, vF, hCar - 5, Nothing)
         Else
             Rettangolo(Color.Cyan, VLinea(5), CShort(CurrentRow * hCar + 1), CShort(VLinea(6) - 1 - VLinea(5)), hCar, Nothing)
