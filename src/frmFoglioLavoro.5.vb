@@ -229,8 +229,8 @@ Partial Public Class frmFoglioLavoro
             NRes = Val(GrR(5, R).Value + 1)
             Dim Col As String = CStr(GrR(6, R).Value)
 
-            ' Exit For stops reading every remaining entry, not only this one.
-            If NRes > Lst(Nriga).Rows.Count - 1 Then Exit For
+            ' An entry past its sheet's last row is dropped; later entries are still read.
+            If NRes > Lst(Nriga).Rows.Count - 1 Then GrR.Rows.RemoveAt(R) : R -= 1 : Continue For
 
 
             Dim cSt As String = Lst(Nriga)(1, NRes).Value
@@ -328,9 +328,7 @@ Partial Public Class frmFoglioLavoro
         End If
         If GrR Is Nothing Then GrR = GrBloccoArticoli
 
-        If ListaCorretti.Count = 0 Then
-            Stop
-        End If
+
 
 
         Dim V() As String
@@ -338,6 +336,7 @@ Partial Public Class frmFoglioLavoro
         ' variabili della ricerca
         If Indice = "CorpiDopera" Then
             Ind = CInt(listaCorpi.IndexOf(Articolo))
+            If Ind = -1 Then Exit Sub
             V = listaCorpi(Ind + 1).Split(vbTab)
         Else
             S = GrR(17, Iy).Value
