@@ -525,7 +525,7 @@ dopo:
         ' the marker, then "... " and the text after the first ¶.
         J1 = E.IndexOf(" ...(come all'art. ")
         If J1 >= 0 Then
-            Ct = E.Substring(0, J1 - 1)
+            Ct = E.Substring(0, J1)
             E = "... " & E.Substring(E.IndexOf(VB.ChrW(1)) + 1)
             E = Ct & E
         End If
@@ -543,7 +543,7 @@ dopo:
                 AdattaTesto(E, 5)
                 Testo(E, Color.Black, 1, 0, Nothing)
                 Rettangolo(VLinea(5), R, VLinea(6) - 1 - VLinea(5), hCar)
-                Ct = FGrid1(8, RigoGriglia(Prz)).Value
+                Ct = FGrid1(8, RigoGriglia(PrV)).Value
                 AdattaTesto(Ct, 6)
                 Testo(Ct, Color.Black, 1, 0, Nothing)
             End If
