@@ -116,6 +116,7 @@ Partial Public Class frmFoglioLavoro
         ' Cerca all'indietro il primo rigo del blocco
         For I = CurrentRow + PrimoRigo - 1 To 1 Step -1
             T = GrSub.Item(0, I).Value
+            If T Is Nothing Then T = ""
             If GrSub.Item(1, I).Value = ChrW(15) Or RigoSpeciale(NoEditR.ACorpo, T) Or (T.Contains(Sgn) And InStr(T, Sgn) <> chrPos(2)) Then
                 ' If no delimiter row is found, Inizio keeps its default 0.
                 Inizio = I + 1
@@ -128,9 +129,9 @@ Partial Public Class frmFoglioLavoro
             H = H + hCar
             If GrSub.Item(0, J).Value = ChrW(15) Then Stop
             If GrSub.Item(1, J).Value = ChrW(15) Then
-                ' J goes back to the closing row of the block, counted from the row above the
-                ' block start plus the rows written; its column 2 text becomes the label text.
-                J = I + H / hCar
+                ' J goes back to the closing row of the block, counted from the block start plus
+                ' the rows written; its column 2 text becomes the label text.
+                J = Inizio + H / hCar - 1
                 T = GrSub.Item(2, J).Value
                 If T Is Nothing Then
                     T = ""
@@ -299,7 +300,7 @@ Linea1:
         ' 5 Immissione normale
 Linea2:
         MetteTxt(iCol, "")
-        If ColonnaCorrente = 1 And GrSub.Item(1, X).Value.ToString.Trim = "" Then J = -1
+        If ColonnaCorrente = 1 AndAlso (GrSub.Item(1, X).Value Is Nothing OrElse GrSub.Item(1, X).Value.ToString.Trim = "") Then J = -1
 
         ' 6 Impostazione TESTI
         ' 6.1 Se è un testo che va allineato a sinistra dello scritto ne determina il testo
@@ -324,7 +325,9 @@ Linea2:
             Else
                 Y = Y + hCar
             End If
-            If Y > picForm.Height Then PrimoRigo = PrimoRigo + 1 : Y = Y - hCar
+            ' picForm is one pixel taller than its rows (HpicForm), so a row starting at
+            ' Height - 1 is already out of sight.
+            If Y >= picForm.Height - 1 Then PrimoRigo = PrimoRigo + 1 : Y = Y - hCar
 
             ' After the first skip the direction is fixed as downward, so the search keeps going
             ' the same way.
