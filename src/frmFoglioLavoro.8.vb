@@ -727,7 +727,8 @@ riga2:
             GrSub(0, oldRiga).Value = alinee(r1).TrimEnd
             oldRiga += 1
         Next
-        oldRiga = CShort(CurrentRow + alinee.Count)
+        ' The block's last row is the one that carries the parts text.
+        oldRiga = CShort(CurrentRow + PrimoRigo + alinee.Count - 1)
         Fine = 0
         Call LunghezzaCommento((oldRiga), -1, "", "", 0, 0, Fine)
         ' When LunghezzaCommento returns -1, a row carrying the whole text is inserted and the PS
