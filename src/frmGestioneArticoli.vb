@@ -26,6 +26,7 @@ Public Class frmGestioneArticoli
     Dim iStart As Short = -1
     Dim StringaInterni As String
     Dim NuoviArticoli As Boolean
+    Dim TestoCorpi As String = Nothing
     Public Sub New()
         ' This call is required by the designer.
         InitializeComponent()
@@ -188,8 +189,8 @@ dopo:
             frmCopiaArticoli.Close()
             If Indice <> CopiaPrezzi(0) Then
                 Indice = CopiaPrezzi(0)
-                PzE = CopiaPrezzi(1)
             End If
+            PzE = CopiaPrezzi(1)
             If Indice.StartsWith("§") Then
                 frmGestioneIndici.PopolaGrigliaIndice(, , True)
                 PzE = "§" & CopiaPrezzi(1)
@@ -733,7 +734,8 @@ dopo3:
             If t.Contains("€") Then
                 t = t.Split("€")(1)
             End If
-            lbCorpi.Text &= t
+            If TestoCorpi Is Nothing Then TestoCorpi = lbCorpi.Text
+            lbCorpi.Text = TestoCorpi & t
         End If
         lbCorpi.Visible = Indice = "CorpiDopera"
         FGrid1.BringToFront()
@@ -869,7 +871,6 @@ dopo:
         For k As Short = riga + 3 To riga Step -1
             FGrid1.Rows.RemoveAt(k)
         Next
-        Stop
     End Sub
 
     ''' <summary>
@@ -877,12 +878,17 @@ dopo:
     ''' RowCount to be a multiple of four.
     ''' </summary>
     Public Sub OrdinaGriglia()
-        Dim Codice As String
+        Dim Codice As String, Lung As Integer = 0
         FGrid1.Columns.Insert(0, New DataGridViewTextBoxColumn())
         For Riga As Short = 0 To FGrid1.RowCount - 1 Step 4
+            Lung = Math.Max(Lung, Len(CStr(FGrid1.Item(1, Riga).Value)))
+        Next
+        For Riga As Short = 0 To FGrid1.RowCount - 1 Step 4
             Codice = FGrid1.Item(1, Riga).Value
-            ' A temporary key of code plus row offset keeps the block order. "A01" gives "A010" to
-            ' "A013", so the rows follow the code row after sorting.
+            Codice &= Space(Lung - Len(Codice))
+            ' A temporary key of code, padded to the longest code, plus row offset keeps the block
+            ' order. "A01" gives "A01 0" to "A01 3" when the longest code has four characters, so
+            ' the rows follow the code row after sorting.
             FGrid1.Item(0, Riga).Value = Codice & "0"
             FGrid1.Item(0, Riga + 1).Value = Codice & "1"
             FGrid1.Item(0, Riga + 2).Value = Codice & "2"
@@ -921,7 +927,7 @@ dopo:
         If s.EndsWith("_cwd24") = False Then
             s = "La Cartella selezionata non è una Cartella di Lavoro di CompWord"
         Else
-            Exit Sub
+            s = ""
         End If
         frmCopiaArticoli.Label1.Visible = s <> ""
         frmCopiaArticoli.Label1.Text = vbCrLf & vbCrLf & s.Replace("¶", vbCrLf)
@@ -1098,7 +1104,8 @@ dopo:
                 If inc = 1 Then testo = FEdit.txtEdit.Text.Substring(iStart + 1) Else testo = FEdit.txtEdit.Text.Substring(0, iStart)
                 testo = testo.ToLower
                 If testo.Contains(sCerca) Then
-                    GoTo 100
+                    If inc = 1 Then iStart += 1 + testo.IndexOf(sCerca) Else iStart = testo.IndexOf(sCerca)
+                    GoTo 101
                 Else
                     .Rows(r).Height = .RowTemplate.Height
                     r += inc
@@ -1132,6 +1139,7 @@ dopo:
             If CellStart > FGrid1.Rows.Count - 1 Or CellStart < RowStart Then MsgBox("Il testo specificato non è stato trovato") : Exit Sub
 100:
             iStart = testo.ToLower.IndexOf(sCerca)
+101:
             FEdit.txtEdit.SelectionStart = iStart
             FEdit.txtEdit.SelectionLength = sCerca.Length
 
@@ -1180,7 +1188,7 @@ dopo:
                 If Indice = "zzz1" Then Indice = "Prezzi Interni"
             End If
             Articolo = grComputo.Item(1, row).Value.ToString.Split("(")(0).Trim
-            Indice = grComputo.Item(2, row).Value.ToString.Split("(")(0).Trim
+            If Not ElencoPrezzi Then Indice = grComputo.Item(2, row).Value.ToString.Split("¥")(0).Trim
 
             ' Same list: only the code row is selected, without reloading the chapter.
             If Indice = IndAnte Then
@@ -1279,16 +1287,17 @@ dopo:
 
     ''' <summary>
     ''' Restores the row height enlarged by a search and hides the edit overlay. With I = -1 it also
-    ''' resets the expand button and clears even when no search is active.
+    ''' shrinks an expanded grid, resets the expand button and clears even when no search is active.
     ''' </summary>
     Public Sub AnnullaRicerca(Optional ByVal I As Short = 0)
         If I = -1 Then
+            If btnEspande.Text = "S T R I N G E" Then btnEspande_Click(btnEspande, Nothing)
             btnEspande.Image = FormAvvio.ImageList1.Images(5)
             btnEspande.Text = "E S P A N D E"
         Else
             If iStart = -1 Then Exit Sub
-            FGrid1.Rows(FGrid1.CurrentCell.RowIndex).Height = FGrid1.RowTemplate.Height
         End If
+        If iStart > -1 AndAlso FGrid1.CurrentCell IsNot Nothing Then FGrid1.Rows(FGrid1.CurrentCell.RowIndex).Height = FGrid1.RowTemplate.Height
         iStart = -1
         FEdit.Visible = False : FEdit.Enabled = False
         FEdit.CreaFormEdit()
@@ -1337,12 +1346,12 @@ dopo:
             ' "A1000".
             For k As Short = CODICE.Length - 1 To 0 Step -1
                 If Char.IsDigit(CODICE.Substring(k, 1)) = False Or s.Length = 3 Then
-                    CODICE = CODICE.Substring(0, k + 1)
                     Exit For
                 Else
                     s = CODICE.Substring(k, 1) & s
                 End If
             Next
+            CODICE = CODICE.Substring(0, CODICE.Length - s.Length)
             Elem(0) = CODICE & (Val(s) + 1).ToString(New String("0", s.Length))
         End If
         frmEditaArticoli.idArticolo = Elem
