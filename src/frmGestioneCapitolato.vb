@@ -697,7 +697,7 @@ Public Class frmGestioneCapitolato
 
             Else
                 B &= "\pard\f1\qj\fi-350\li1080\tx1080 "
-                B &= "\b0 " & I.ToString & ".\tab " & xStr(2) & "\par "
+                B &= "\b0 " & I.ToString & ".\tab " & xStr(0) & "\par "
             End If
         Next
     End Sub
@@ -1059,7 +1059,7 @@ NonProcede:
         Dim SysU, Importo, Incidenze As String, N, Nd As Int32, PosCatPrev, FileSic As Int16
         Dim Cc, Py, Aa, Aman, NT As String
         ' Codes are searched as ",CODE,", so OG1 does not match OG11.
-        Dim LavTitoli = ",OS2A,OS2B,OS3,OS4,OS5,OS8,OS10,OS11,OS12A,OS13,OS14,OS18A,OS18B,OS20A,OS20B,OS21,OS24,OS25,OS28,OS30,OS33,OS30,OS34,OS35"
+        Dim LavTitoli = ",OS2A,OS2B,OS3,OS4,OS5,OS8,OS10,OS11,OS12A,OS13,OS14,OS18A,OS18B,OS20A,OS20B,OS21,OS24,OS25,OS28,OS30,OS33,OS30,OS34,OS35,"
         Dim Divieto = ",OG11,OS2A,OS2B,OS4,OS11,OS12A,OS13,OS14,OS18A,OS18B,OS21,OS25,OS30,OS32,"
         Dim [NoT] As String = ""
         ' arr(0,0) is the prevalent category. Rows 1 to 3 are filled from column 1 on, holding
@@ -1127,8 +1127,8 @@ NonProcede:
         ' PosCatPrev is now a flag, set when a category is moved to row 3.
         PosCatPrev = 0
 
-        ' Codes in both lists end in row 1 only. Codes only in Divieto end in row 2 only. Codes in
-        ' neither list move to row 3.
+        ' Codes in LavTitoli (alone or in both lists) end in row 1 only. Codes only in Divieto end
+        ' in row 2 only. Codes in neither list move to row 3.
         For A = 1 To 2
             For J = 0 To EvProp
                 If arr(A, J) > 0 Then
@@ -1145,7 +1145,7 @@ NonProcede:
                         PosCatPrev = 1
                     End If
 
-                    If A = 1 And N > 0 And Nd > 0 Then arr(2, J) = 0
+                    If A = 1 And N > 0 Then arr(2, J) = 0
                     If A = 2 And Nd > 0 Then arr(1, J) = 0
 
                 End If
@@ -1364,7 +1364,7 @@ NonProcede:
             C = C.Replace(Chr(1), "¥")
             C = C.Replace(Chr(2), "¶")
 
-            Dim V = C.Split("¶"), IncMa As Double = 0, IncOp As Double = 0
+            Dim V = C.Split("¶"), IncMa As Double = 0, IncOp As Double = 0, A2In As String = A2
             Dim uNo() As String, Rpc As Int16, PreU, Importo As Double, N As String, Rp As Int16
 
             For Z As Int16 = 0 To V.Length - 1
@@ -1388,7 +1388,7 @@ NonProcede:
 
             Next
 
-            If IncMa > 0 Then A2 = Val(IncMa).ToString("0.00", nfi)
+            If IncMa > 0 Then A2 = Val(IncMa).ToString("0.00", nfi) Else A2 = A2In
             If IncOp > 0 Then A3 = Val(IncOp).ToString("0.00", nfi)
         End If
 
@@ -1402,15 +1402,13 @@ NonProcede:
             For J As Int16 = 0 To Voci.Length - 1
                 C = ""
                 Znl = Voci(J).Split("¥")
-                Znl(3) = Znl(3).Substring(0, 25)
+                If Len(Znl(3)) > 25 Then Znl(3) = Znl(3).Substring(0, 25)
                 C &= Space(5 - Len(Znl(1))) & Znl(1)
                 C &= Space(25 - Len(Znl(3))) & Znl(3)
                 If InStr(VociSic, C) > 0 Then
-                    Stop
                     Importo += Val(Val(Znl(4)).ToString("0.00"))
                 End If
             Next
-            Stop
 
             A2 = Importo.ToString("0.00")
         End If
