@@ -121,7 +121,8 @@ Public Class frmGestioneGruppi
             ' "Edilizia". Names shorter than eight characters throw.
             Path = System.IO.Path.GetFileName(FileNames(I)).Substring(4)
             Path = Path.Substring(0, Path.Length - 4)
-            MyPopup.MenuItems.Add(New MenuItem(Path, AddressOf SelezionaMateriali))
+            Dim Mi As New MenuItem(Path, AddressOf SelezionaMateriali) : Mi.Tag = FileNames(I)
+            MyPopup.MenuItems.Add(Mi)
         Next
         btnMateriali.ContextMenu = MyPopup
         ' Point(Integer) puts x in the low word, so the menu opens at the button's right edge with
@@ -130,14 +131,13 @@ Public Class frmGestioneGruppi
 
     End Sub
     Private Sub SelezionaMateriali(ByVal sender As Object, ByVal e As System.EventArgs)
-        Stop
         Dim oMenu As MenuItem = CType(sender, MenuItem)
         Dim Mat As String = ""
         Dim I As Short = -1
 
 
         Dim s As String = oMenu.Text
-        s = Application.StartupPath & "\Gruppi\" & oMenu.Text
+        s = CStr(oMenu.Tag)
         CaricaRaggruppamentiArchivio(s)
         lbMateriali.Text = oMenu.Text
         Exit Sub
@@ -219,6 +219,7 @@ Public Class frmGestioneGruppi
         If Comp <> "_Ctg" Then Exit Sub
         Dim C As Short = FGrid2.HitTest(e.X, e.Y).ColumnIndex
         Dim R As Short = FGrid2.HitTest(e.X, e.Y).RowIndex
+        If C < 0 Or R < 0 Then Exit Sub
 
         ' Only FGrid1 accepts the drop, because the grids of frmAssociazioni are closed to drops
         ' first.
@@ -654,6 +655,7 @@ Pippo4:
 Pippo1:
             J = J + 1
         Loop
+        FileClose(Fl)
         CaricamentoInCorso = False
 
     End Sub
