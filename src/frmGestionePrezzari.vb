@@ -28,9 +28,9 @@ Public Class frmGestionePrezzari
             Dim pzStr As String = IO.Path.GetFileName(PzE)
             ' With no file name in PzE, the first index row is used. Codes ending in "." are
             ' skipped for the next row, and the name is appended to PzE.
-            If pzStr = "" Then
+            If pzStr = "" AndAlso fG.Rows.Count > 0 Then
                 pzStr = fG(0, 0).Value
-                If pzStr.EndsWith(".") Then pzStr = fG(0, 1).Value
+                If pzStr.EndsWith(".") AndAlso fG.Rows.Count > 1 Then pzStr = fG(0, 1).Value
                 PzE &= pzStr
             End If
             ' Moves the index grid's current cell to the row whose code matches the chosen file.
@@ -41,7 +41,6 @@ Public Class frmGestionePrezzari
                 End If
             Next riga
             If Cliente <> "" Then
-                Stop
                 frmPrezzari.SelezionaIndice(-1, False, "")
                 PzE = ""
                 Module1.Indice = ""
