@@ -78,6 +78,9 @@ Public Class frmImmagini
 
 
         ' Annulla also ends here, leaving CellaAttiva untouched.
+        Dim Img As System.Drawing.Image = PicLogo.Image
+        PicLogo.Image = Nothing
+        If Img IsNot Nothing Then Img.Dispose()
         Dispose()
     End Sub
 End Class
