@@ -64,13 +64,13 @@ Public Class frmImporta
             If MsgBox("Vuoi veremente interrompere l'elaborazione in corso ?", vbYesNo) = vbYes Then Picture1.Visible = False
             Exit Sub
         End If
-        If e.KeyCode = Keys.Escape Then Stop
     End Sub
     Private Sub FGrid0_CellMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles FGrid0.CellMouseMove
         If e.RowIndex > -1 Then FGrid0.CurrentCell = FGrid0.Item(e.ColumnIndex, e.RowIndex)
     End Sub
     Private Sub FGrid0_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles FGrid0.CellMouseClick
         ' FGrid0 is read-only, so the tick is toggled here.
+        If e.RowIndex < 0 Then Exit Sub
         FGrid0.Item(0, e.RowIndex).Value = Not FGrid0.Item(0, e.RowIndex).Value
     End Sub
     Public Sub LeggeGeneralitàXPWE(ByRef File As String)
@@ -121,7 +121,7 @@ Public Class frmImporta
             Exit Sub
         End If
         '
-        Dim Fl As String = ""
+        Dim Fl As String = File
         Dim R As Integer = 1
         Dim I As Short = 0
         Dim Dati(5) As String
@@ -377,8 +377,8 @@ Public Class frmImporta
                 Dim SepG() As String = dProgetto.Split("¶")
                 dProgetto = ""
                 SepG(0) = txtPwe0.Text
-                SepG(1) = txtPwe0.Text
-                SepG(2) = txtPwe0.Text
+                SepG(1) = txtPwe2.Text
+                SepG(2) = txtPwe3.Text
                 For I = 0 To SepG.Length - 1
                     dProgetto = dProgetto & "¶" & SepG(I)
                 Next
@@ -458,12 +458,13 @@ Rilegge:
         End If
         For M As Short = I To X
             Dim K As Integer = -1
+            Dim Cr As Short = 0
             Do While Not EOF(Fl)
                 ' Only the full pass (X = 3) can be cancelled. The key handler hides Picture1, and
                 ' this check then ends the read.
                 If X = 3 Then
                     System.Windows.Forms.Application.DoEvents()
-                    If Not Picture1.Visible Then Exit Sub
+                    If Not Picture1.Visible Then FileClose(Fl) : Exit Sub
                 End If
                 If Cmp = "" Then Cmp = LineInput(Fl)
                 '
@@ -481,11 +482,10 @@ Rilegge:
                     Exit Do
                 End If
                 Cmp = Trim(Cmp)
-                Dim Cr As Short = 0
                 If Cmp <> "" Then
                     If Not Cmp.StartsWith("@") And Cr > 0 Then
                     Else
-                        Dim C As String = Cmp.Substring(0, 2)
+                        Dim C As String = Mid(Cmp, 1, 2)
                         Select Case C
                             Case "@a" : Cr = 1
                             Case "@b" : Cr = 1
@@ -652,11 +652,11 @@ Rilegge:
                     E = "</DesSintetica>"
                     I = InStr(CpXpwe(J), E)
                     If I = 0 Then Exit Do
-                    T1 = CpXpwe(J).Substring(0, I - 1) : CpXpwe(J) = CpXpwe(J).Substring(I + 1)
+                    Dim Ds As String = CpXpwe(J).Substring(0, I - 1) : CpXpwe(J) = CpXpwe(J).Substring(I + 1)
                     ' Mid(E, 3) is "DesSintetica>", which finds where the value starts.
                     ' "<DesSintetica>Scavi</DesSintetica>" adds "Scavi|".
-                    I = InStrRev(T1, Mid(E, 3))
-                    S = S & Mid(T1, I + Len(E) - 2) & "|"
+                    I = InStrRev(Ds, Mid(E, 3))
+                    S = S & Mid(Ds, I + Len(E) - 2) & "|"
                 Loop
             End If
             VerificaCaratteri(S)
@@ -860,7 +860,7 @@ Rilegge:
         Dim DirInterni As String = frmGestioneApertura.lbIndirizzo.Text & "\"
         C0 = -1
         '
-        If IO.File.Exists(DirInterni & "0_Ine") And Not IO.File.Exists(DirInterni & "0_\PrezziInterni") Then
+        If IO.File.Exists(DirInterni & "0_Ine") And Not IO.File.Exists(DirInterni & "PrezziInterni") Then
             IO.File.Move(DirInterni & "0_Ine", DirInterni & "\PrezziInterni")
         End If
         DirInterni = DirInterni & "PrezziInterni"
@@ -903,7 +903,7 @@ DopoInterni:
                 If Pzz.ToLower = Rs.ToLower Then Exit For
             Next
             '
-            If J < FGrid1.RowCount - 1 Then
+            If J < FGrid1.RowCount Then
                 Art = FGrid1.Item(0, I).Value
                 If Art Is Nothing Then Art = ""
                 Art = Art.Trim
@@ -997,7 +997,7 @@ DopoInterni:
                         SxV = "@B"
                         If J = 2 Then SxV = "@E"
                         If J = 3 Then SxV = "@W"
-                        If Cap(I).StartsWith(SxV) Then
+                        If Cap(I) IsNot Nothing AndAlso Cap(I).StartsWith(SxV) Then
                             EspVari(J) = Mid(Cap(I), 3)
                             Exit For
                         End If
@@ -1041,7 +1041,7 @@ DopoInterni:
                 '
                 For RV = 0 To FGrid1.RowCount - 1
                     A = FGrid1.Item(1, RV).Value
-                    If A.StartsWith(P & Chr(1)) Then Exit For
+                    If A IsNot Nothing AndAlso A.StartsWith(P & Chr(1)) Then Exit For
                 Next
                 ' A code with no record in the price-list section writes nothing for this item.
                 If RV > FGrid1.RowCount - 1 Then Exit Sub
@@ -1188,6 +1188,7 @@ DopoInterni:
                     RigoComputo("Dati da ridigitare secondo CompWord:" & vbTab & Chr(15))
                     If C <> "" Then C = "=>Parti simili = " & C : RigoComputo(C & vbTab & Chr(15))
                     C = D & "|" & A & "|" & X
+                    RV = InStr(C, "||")
                     If C.StartsWith("|") Then
                         C = C & "---"
                         RV = InStr(C, "||")
@@ -1486,7 +1487,7 @@ RigoSuccessivo:
                 Exit Do
             Loop
             Do
-                If Cmp(I).StartsWith("+") Then Cmp(I) = Mid(Cmp(I), 2) : Segno = "-" : Continue Do
+                If Cmp(I).StartsWith("+") Then Cmp(I) = Mid(Cmp(I), 2) : Continue Do
                 Exit Do
             Loop
             ' Normalises to the expression syntax: commas become dots, "*" becomes "x" and ":"
@@ -1588,7 +1589,7 @@ RigoSuccessivo:
         If Val(D3) = 0 Then D3 = "1"
         If Val(D4) = 0 Then D4 = "1"
         '
-        A = (Val(A) / Val(D1) / Val(D2) / Val(D4)).ToString("0.00", nfi)
+        A = (Val(A) / Val(D1) / Val(D2) / Val(D3)).ToString("0.00", nfi)
         If A.StartsWith("-") Then A = A.Substring(1)
         '
         Cmp(2) = A & V2
