@@ -70,7 +70,7 @@ Public Class frmImportaInterni
             If F.Contains("¨") Then
                 PrintLine(mp, mdlNumeri.Formatta(Val(F.Split("¨")(1)), "", "") + vbTab + "/ " + F.Split("¨")(0).Trim + " (di Contratto=0,00)  --> Mano d'Opera= 0.00% • Sicurezza= 0.00%")
             Else
-                Debugger.Break()
+                PrintLine(mp, mdlNumeri.Formatta(Val(F), "", "") + vbTab + "/ " + " (di Contratto=0,00)  --> Mano d'Opera= 0.00% • Sicurezza= 0.00%")
             End If
 
             PrintLine(mp, "Analisi Prezzo")
