@@ -56,6 +56,7 @@ Public Class frmInputCodice
             wr = 250
             FGrid1.ColumnCount = 1
             FTedit = {"1;0;¨30¨¨¨¨;0"}
+            Cmp1 = {"", ""} : Cmp2 = {""}
         Else
             If t.StartsWith("§") Then
                 t = Application.StartupPath & "\Prezzari\" & t & "\" & "0_Indice"
@@ -202,6 +203,7 @@ Public Class frmInputCodice
                 frmArticoloDiRiferimento.Dispose()
                 ' An empty reference keeps this dialog open for another try.
                 If artRif = "" Then 'quindi dovrebbe lasciare la Form Aperta
+                    Articolo = Art : Indice = Ind
                     FEdit.txtEdit.Focus() : Exit Sub
                 Else
                     vet(17) = artRif
