@@ -109,9 +109,9 @@ Public Class frmInputGenerico
     End Sub
     Private Sub GestioneCelle(ByVal C As Short, ByVal R As Short)
         Dim A, S As String, N As Short, L() As String = {}, d As String = ""
+        If FGrid1 Is Nothing OrElse FGrid1.CurrentCell Is Nothing Then Exit Sub
         A = FGrid1(0, FGrid1.CurrentCell.RowIndex).Value
         S = ""
-        If FGrid1 Is Nothing OrElse FGrid1.CurrentCell Is Nothing Then Exit Sub
         If C = -2 Then
             ' A "DATA" format with 2 after "¨" keeps year/month, with 4 keeps the year, from a
             ' dd/mm/yyyy value. "-" clears the cell.
@@ -289,7 +289,7 @@ Public Class frmInputGenerico
             e.Graphics.DrawRectangle(Pens.Blue, rc)
 
             If Not e.Value Is Nothing Then
-                Dim s1 As New StringFormat
+                Using s1 As New StringFormat
                 s1.Alignment = StringAlignment.Far : s1.LineAlignment = StringAlignment.Center
                 If Al = ContentAlignment.MiddleLeft Then s1.Alignment = StringAlignment.Near
                 If Al = ContentAlignment.MiddleCenter Then s1.Alignment = StringAlignment.Center
@@ -297,6 +297,7 @@ Public Class frmInputGenerico
                 ' drawn.
                 Fonte(0, 8, 1, 0, 0)
                 e.Graphics.DrawString(e.Value, Fnt, Brushes.Blue, rc, s1)
+                End Using
             End If
             e.Handled = True
         Finally
