@@ -26,7 +26,7 @@ Public Class frmListaPrezzariWeb
             ' An empty list is taken as offline.
             If FGrid1.Rows.Count = 0 Then
                 MsgBox("Il computer non è connesso")
-                Me.Dispose()
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             Else
                 .CurrentCell = .Item(0, 0)
                 .FirstDisplayedCell = .CurrentCell
