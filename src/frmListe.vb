@@ -143,9 +143,11 @@ Public Class frmListe
 
         ' With a callback set, the caller receives the grid and the row, or -1 from btnAltro. If
         ' the callback clears CurrentCell the form stays open. Otherwise it is disposed and
-        ' lbNotazioni is left untouched.
+        ' lbNotazioni is left untouched. OK with no current row does nothing.
         If D_Liste IsNot Nothing Then
-            Dim r As Short = FGrid1.CurrentCell.RowIndex
+            Dim r As Short = -1
+            If FGrid1.CurrentCell IsNot Nothing Then r = FGrid1.CurrentCell.RowIndex
+            If r = -1 And sender IsNot btnAltro Then Exit Sub
             If sender Is btnAltro Then r = -1
             D_Liste.DynamicInvoke(New Object() {FGrid1, r})
             If FGrid1.CurrentCell Is Nothing Then
@@ -300,8 +302,8 @@ Public Class frmListe
 
             For R = 0 To Lst.Count - 1
                 If Lst(R) = "" Then Continue For
-                If array.Length = 1 Then .Rows.Add(Lst(R))
-                If array.Length > 1 Then
+                If .ColumnCount = 1 Then .Rows.Add(Lst(R))
+                If .ColumnCount > 1 Then
                     array = Lst(R).Split(vbTab)
                     .Rows.Add(array)
                 End If
@@ -347,8 +349,8 @@ Public Class frmListe
                 dimColonne = S(0)
             End If
             .Width = ClientSize.Width
-            ' "a" anywhere in the widths auto-sizes and wraps rows. Without any "b", rows get the
-            ' fixed SizeH height.
+            ' "a" anywhere in the widths auto-sizes and wraps rows. Without any "b", the row
+            ' template gets the fixed SizeH height; the rows added above keep their own.
             If Not dimColonne.Contains("b") Then .RowTemplate.Height = SizeH
             If dimColonne.Contains("a") Then SizeMode = DataGridViewAutoSizeRowsMode.AllCells : FGrid1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells : FGrid1.DefaultCellStyle.WrapMode = DataGridViewTriState.True
 
@@ -396,6 +398,7 @@ Public Class frmListe
                 lbEtichetta.Text = "Clic sul Rigo selezionato"
             End If
 
+            Dim Adatta As Boolean = (F = "/")
             For R = 0 To FGrid1.RowCount - 1
                 Debug.Print(FGrid1.Rows(R).Visible)
                 If FGrid1.Rows(R).Visible = False Then
@@ -403,7 +406,7 @@ Public Class frmListe
                 End If
                 F = FGrid1.Rows(R).Height
             Next
-            If F = "/" Then
+            If Adatta Then
                 ColDaNascondere = -1
                 Do
                     ColDaNascondere += 1 'causa lento Visible iniziale DGV 
