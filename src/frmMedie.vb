@@ -177,8 +177,8 @@ Public Class frmMedie
             ' Cancel keeps the form open. Any answer other than "Non Salvare" saves first.
             If msgResult = Mess(2) Then e.Cancel = True : Exit Sub
             If msgResult <> Mess(1) Then
-                Dim Y As String = ""
-                SalvaMedie(Y) : If Y <> "" Then e.Cancel = True : Exit Sub
+                Dim Y As String = Mess(0)
+                SalvaMedie(Y) : If Y = "" Then e.Cancel = True : Exit Sub
             End If
         End If
         Dispose()
@@ -297,7 +297,7 @@ Public Class frmMedie
             ' The blank last row is left out of the check.
             For i As Short = 0 To LGriglie(h).Rows.Count - 2
                 Dim s As String = LGriglie(h)(0, i).Value, Molt As String = LGriglie(h)(2, i).Value
-                If s.Contains("-") Then NegL = True : MxMlt = True
+                If s IsNot Nothing AndAlso s.Contains("-") Then NegL = True : MxMlt = True
                 If Val(Molt) > 0 Then MltL = True : MxMlt = True
             Next
             If k.EndsWith("1") Then
@@ -320,7 +320,7 @@ Public Class frmMedie
             NegL = False : MltL = False
             For i As Short = 0 To FGrid1.Rows.Count - 2
                 Dim s As String = FGrid1(0, i).Value, Molt As String = FGrid1(2, i).Value
-                If s.Contains("-") Then NegL = True
+                If s IsNot Nothing AndAlso s.Contains("-") Then NegL = True
                 If Val(Molt) > 0 Then MltL = True
             Next
 
@@ -511,7 +511,7 @@ Public Class frmMedie
         Dim s As String = lbTotale.Text, Lk As String = "", v As String = ""
 
         If s = "Errore" Then
-            MsgBox("Prima di salvare occorre correggere gli errori di INPUT nei righi segnalati in Seconda colonna con la sigla ""er"".") : Exit Sub
+            MsgBox("Prima di salvare occorre correggere gli errori di INPUT nei righi segnalati in Seconda colonna con la sigla ""er"".") : Y = "" : Exit Sub
         End If
 
         If Not s.Length <= 11 Then
@@ -637,12 +637,13 @@ UscitaImp:
         Next
     End Sub
     Private Sub btnPiu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPiu.Click, btnMeno.Click
+        If Index = -1 Then Exit Sub
         Dim R As Short = LGriglie(Index).CurrentCell.RowIndex
         If sender Is btnPiu Then LGriglie(Index).Rows.Insert(R) : LGriglie(Index).CurrentCell = LGriglie(Index)(0, R)
         If sender Is btnMeno Then
             ' The blank last row cannot be removed.
             If R = LGriglie(Index).RowCount - 1 Then Exit Sub
-            LGriglie(Index).Rows.RemoveAt(R) : SoloSomma()
+            LGriglie(Index).Rows.RemoveAt(R) : UnisceRighiGriglia()
         End If
         FEdit.TestoEdit(, ) = LGriglie(Index).CurrentCell.Value : FEdit.txtEdit.Focus()
     End Sub
@@ -720,11 +721,11 @@ Aa:     For i = n To Ti.Length - 1
             If Ti(i).Contains("x") Then
                 If EspInterna Then
                     A &= "+" & Ti(i).Replace(")", "") : A = A.Substring(1) : A = A.Replace("+-", "-") : A = A.Replace("x", "|x|")
-                    G.Rows.Add(A.Split("|")) : EspInterna = False : A = "" : n = i + 1
+                    G.Rows.Add(A.Split("|")) : EspInterna = False : A = "" : Sg = "" : n = i + 1
                     GoTo Aa
                 Else
-                    If Not A = "" Then G.Rows.Add(A.Substring(1)) : A = ""
-                    G.Rows.Add(Ti(i).Split("x")(0), "x", Ti(i).Split("x")(1)) : n = i + 1
+                    If Not A = "" Then G.Rows.Add(Sg & A.Substring(1).Replace("+-", "-")) : A = "" : Sg = ""
+                    G.Rows.Add(Sg & Ti(i).Split("x")(0), "x", Ti(i).Split("x")(1)) : Sg = "" : n = i + 1
                     GoTo Aa
                 End If
             End If
@@ -740,7 +741,7 @@ Aa:     For i = n To Ti.Length - 1
         Next
         A = A.Replace("+-", "-")
         If A.StartsWith("+") Then A = A.Substring(1)
-        If Not A = "" Then G.Rows.Add(A)
+        If Not A = "" Then G.Rows.Add(Sg & A)
     End Sub
     Private Sub RichTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RichTextBox1.KeyPress, RichTextBox2.KeyPress, RichTextBox3.KeyPress
         Dim r As RichTextBox = sender, sS As Short = r.SelectionStart
@@ -807,6 +808,7 @@ exitIf:
                 If t = 0 And Not Jl = "" Then Tx = "(" & ps Else Tx &= "+" & ps
             Next
             If Tx.StartsWith("+") Then Tx = Tx.Substring(1)
+            If Tx.StartsWith("(") Then Tx = "(" & Ix & Tx.Substring(1) : Ix = ""
             Tx = Ix & Tx : If Tx.StartsWith("+") Then Tx = Tx.Substring(1)
             If Tx.StartsWith("(") Then Tx = Tx & ")x" & Jl
             St &= "+" & Tx
@@ -837,6 +839,8 @@ Aa:     For z As Short = Cnt To Ti.Length - 1
         If Not A = "" Then L.Add(A)
     End Sub
     Private Sub GestioneFocus(ByVal G As DataGridView, ByVal R As Short)
+        ' After FSposta moves or deletes a row, the text box is rebuilt from the grid.
+        Dim i As Short = Index : Index = LGriglie.IndexOf(G) : UnisceRighiGriglia() : Index = i
         FEdit.CellaGrigliaAttiva(G.CurrentCell.ColumnIndex, G.CurrentCell.RowIndex)
     End Sub
 #End Region
