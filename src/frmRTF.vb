@@ -18,10 +18,10 @@ Public Class frmRTF
 
     Private Sub frmRTF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Controllo IsNot Nothing Then
-            ' This opens the dialog beside C. The form's height minus its client height adds the
-            ' title bar and borders.
-            Me.Left = Controllo.FindForm.Left + Controllo.Parent.Left + Controllo.Left + Controllo.Width
-            Me.Top = Controllo.FindForm.Top + Controllo.Parent.Top + Controllo.Top + (Controllo.FindForm.Height - Controllo.FindForm.ClientSize.Height)
+            ' This opens the dialog beside C, using C's position on the screen.
+            Dim Pos As System.Drawing.Point = Controllo.Parent.PointToScreen(Controllo.Location)
+            Me.Left = Pos.X + Controllo.Width
+            Me.Top = Pos.Y
         Else
             ' Without a control, the dialog is centred on its parent.
             CenterToParent()
