@@ -204,9 +204,9 @@ Public Class frmRiepilogo
                 nDEuro = 3
                 GrC(9, Dimp).Value = mdlNumeri.Formatta(N, "", "") & " =" & cl
                 nDEuro = 2
-                cl = GrRiepiloghi(17, I).Value
+                cl = GrR(17, I).Value
                 GrC(5, Dimp).Value += " ->" & cl
-                cl = GrRiepiloghi(18, I).Value
+                cl = GrR(18, I).Value
                 GrC(7, Dimp).Value = cl.Split("¶")(0)
                 GrC.Rows(Dimp).Height = 32
                 GrC(5, Dimp).Style.WrapMode = DataGridViewTriState.[True]
@@ -351,7 +351,7 @@ Salta:
             ' subtotal row with zeros.
             FGrid1.Rows.Add(New Object() {Nothing, Chr(160)})
             Dimp = FGrid1.RowCount - 1
-            FGrid1(8, Dimp).Value = Im.ToString("0.00")
+            FGrid1(8, Dimp).Value = Im.ToString("0.00", nfi)
             FGrid1(10, Dimp).Value = mdlNumeri.Formatta(IMg, "", "")
             FGrid1.Rows(Dimp).DefaultCellStyle.Font = Fnt
             FGrid1.Rows(Dimp).DefaultCellStyle.ForeColor = Color.Blue
@@ -464,7 +464,7 @@ S_ot:
                 PrintLine(Fl, "\pard\plain \li150\nowidctlpar\widctlpar\tx1700\adjustright\fs20\lang1040\cgrid")
                 ' A blank paragraph separates each chapter from the previous one, but not at the
                 ' very start.
-                If I > 1 Then PrintLine(Fl, "{\par }")
+                If I > 0 Then PrintLine(Fl, "{\par }")
                 LeggeTitolo(S, A, B)
                 A = B & " - " & A
                 PrintLine(Fl, "{\b\fs24 " & A & "\par }")
