@@ -145,10 +145,10 @@ Public Class frmRTFHelp
                 RT.SelectionLength = 0
                 ' The read note is prepended only when the box is checked.
                 RT.SelectedText = S + ControlChars.Lf + ControlChars.Lf
+                RT.Select(0, S.Length)
+                RT.SelectionColor = Color.Red
+                RT.SelectionFont = New Font("Arial", 10, FontStyle.Regular)
             End If
-            RT.Select(0, S.Length)
-            RT.SelectionColor = Color.Red
-            RT.SelectionFont = New Font("Arial", 10, FontStyle.Regular)
             ' NumComunicato is used as the file path; the content is saved as RTF.
             RT.SaveFile(Me.NumComunicato)
             RT = Nothing
