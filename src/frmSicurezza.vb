@@ -126,7 +126,6 @@ Public Class frmSicurezza
 
         FormAvvio.VedeSeModificabile(NomeV, SicSoloLettura, 0)
         If NomeV <> "" Then Label2.Text = NomeV
-        SicSoloLettura = False
 
         CaricaOpzioni()
         If NumSal = 0 Then SommaOpzioni()
