@@ -25,7 +25,7 @@ Public Class frmSostituisciPrezzario1
             For C As Int16 = 0 To XX.Length - 1 Step 2
                 Pa = XX(C).Split(Chr(9))(1).Split(Chr(182))(0)
                 If Pa = "Prezzi Interni" Or Pa.StartsWith("§") Then Continue For
-                If UsatiNonSessione.Contains(Pa) = False Then UsatiNonSessione &= Pa & ","
+                If Not ("," & UsatiNonSessione).Contains("," & Pa & ",") Then UsatiNonSessione &= Pa & ","
             Next
         End If
 
@@ -49,10 +49,10 @@ Public Class frmSostituisciPrezzario1
             End Select
             If cartella.StartsWith("%") Then cartella = cartella.Substring(1)
             FGrid1.Rows.Add(Pa, cartella)
-            If UsatiNonSessione.Contains(Pa) Then
+            If ("," & UsatiNonSessione).Contains("," & Pa & ",") Then
                 FGrid0.Rows.Add(False, Pa, cartella)
                 ' Removing the name stops a repeated name from adding a second FGrid0 row.
-                UsatiNonSessione = UsatiNonSessione.Replace(Pa, "")
+                UsatiNonSessione = ("," & UsatiNonSessione).Replace("," & Pa & ",", ",").Substring(1)
             End If
         Next
         If FGrid1.CurrentCell IsNot Nothing Then FGrid1.CurrentCell.Selected = False
