@@ -197,7 +197,7 @@ Public Class frmSostituisciPrezzario2
                     If VecArticoloMisura <> "" Then
                         VecArticoloMisura = CodiceNuovo.Split(CChar(">"))(1)
                         CodiceNuovo = CodiceNuovo.Split(CChar("-"))(0).Trim
-                        ArticoloSostituito.Add(VecArticoloMisura)
+                        If ArticoloSostituito.Count Mod 2 > 0 Then ArticoloSostituito.Add(VecArticoloMisura)
                         .Item(2, g).Value = CodiceNuovo
                         .Item(17, g).Value = VecArticoloMisura
                         .Item(18, g).Value = FGrid2.Item(6, r).Value + "¶" + NewMisura.Split(CChar("i"))(1)
@@ -217,6 +217,7 @@ Public Class frmSostituisciPrezzario2
                     .Item(21, g).Value = CodiceNuovo.Split(CChar("/"))(1)
                     frmFoglioLavoro.CercaArticolo(g, GrRiepiloghi)
                 Next
+                If ArticoloSostituito.Count Mod 2 > 0 Then ArticoloSostituito.RemoveAt(ArticoloSostituito.Count - 1)
             Next
             ' Ora rettifico quelli spuntati di Q(Elenco Paragrafi)
             For c As Int16 = 1 To SubNum
@@ -272,7 +273,7 @@ Public Class frmSostituisciPrezzario2
         With e
             ' The grid is read-only, so the checkbox is toggled here by hand, and only for rows
             ' that have a match.
-            If .ColumnIndex <> 4 Then Exit Sub
+            If .ColumnIndex <> 4 OrElse .RowIndex < 0 Then Exit Sub
             If FGrid2.Item(5, .RowIndex).Value = "" Then Exit Sub
             FGrid2.Item(4, .RowIndex).Value = Not FGrid2.Item(4, .RowIndex).Value
         End With
