@@ -44,8 +44,8 @@ Public Class frmSpostamenti
         End Get
         Set(ByVal valore As TextBox)
             TXT = valore
-            TXT.Location = locTxt
-            TXT.Size = SizTxt
+            locTxt = TXT.Location
+            SizTxt = TXT.Size
         End Set
     End Property
 
@@ -76,6 +76,7 @@ Public Class frmSpostamenti
                 Else
                     sender.Enabled = False
                 End If
+                Finestra1.Visible = False
                 Finestra2.Visible = True
                 mnuIngrandisce.Enabled = False
                 mnuRipristina.Enabled = True
@@ -91,12 +92,13 @@ Public Class frmSpostamenti
                 Else
                     sender.Enabled = False
                 End If
+                Finestra2.Visible = False
                 Finestra1.Visible = True
                 mnuIngrandisce.Enabled = True
                 mnuRipristina.Enabled = False
 
             Case 3
-                ContextMenuStrip1.Show(Finestra3, New Point(Finestra3.Left, Finestra3.Height + 1))
+                ContextMenuStrip1.Show(Finestra3, New Point(0, Finestra3.Height + 1))
         End Select
     End Sub
 
