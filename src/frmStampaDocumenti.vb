@@ -501,7 +501,10 @@ ApriDocumento:
                         vNote = "La data di questo S.A.L. non può essere anteriore o uguale a quella del S.A.L. precedente." : GoTo JSJJSS
                     End If
                 End If
-                If vSospensione = "" Then Exit Sub
+                If vSospensione = "" Then
+                    If sender Is lbDataSal Then frmVerbali.FGrid5(3, frmVerbali.FGrid5.Rows.Count - 1).Value = vNote
+                    Exit Sub
+                End If
 
 
                 ' When a resumption exists, it replaces the suspension as the lower bound.
