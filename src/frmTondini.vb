@@ -63,7 +63,6 @@ Public Class frmTondini
         CambiaMenu(0)
         Me.Controls.Add(List1)
         List1.Items.Add(Chr(216) & "  4   =   Kg 0.098")
-        List1.Items.Add(Chr(216) & "  4   =   Kg 0.098")
         List1.Items.Add(Chr(216) & "  6   =   kg 0.222")
         List1.Items.Add(Chr(216) & "  8   =   kg 0.395")
         List1.Items.Add(Chr(216) & " 10   =   kg 0.617")
@@ -72,9 +71,6 @@ Public Class frmTondini
         List1.Items.Add(Chr(216) & " 16   =   kg 1.578")
         List1.Items.Add(Chr(216) & " 18   =   kg 1.998")
         List1.Items.Add(Chr(216) & " 20   =   kg 2.466")
-        List1.Items.Add(Chr(216) & " 22   =   kg 2.984")
-        List1.Items.Add(Chr(216) & " 24   =   kg 3.551")
-        List1.Items.Add(Chr(216) & " 26   =   kg 4.167")
         List1.Items.Add(Chr(216) & " 22   =   kg 2.984")
         List1.Items.Add(Chr(216) & " 24   =   kg 3.551")
         List1.Items.Add(Chr(216) & " 26   =   kg 4.167")
@@ -230,7 +226,7 @@ Public Class frmTondini
                     e.Cancel = True : Exit Sub
                 Case MsgBoxResult.No
                 Case Else
-                    Dim s As String = ""
+                    Dim s As String = "salva"
                     SalvaMedie(s)
                     ' If saving fails, closing is cancelled.
                     If s = "" Then e.Cancel = True : Exit Sub
@@ -306,9 +302,7 @@ Public Class frmTondini
         a = GR.Name : I = Val(a.Substring(a.Length - 1)) - 1
         X = LGriglie(I).CurrentCell.ColumnIndex : Y = LGriglie(I).CurrentCell.RowIndex
         ' The edit box is rebuilt only when the active grid changes.
-        If I <> Index Then
-            FEdit.CreaFormEdit(LGriglie(I), False, False, True)
-        Else
+        If I <> Index Then FEdit.CreaFormEdit(LGriglie(I), False, False, True)
             If I = 2 And Not FGrid3.ColumnHeadersVisible Then
                 If optH1.Checked Then
                     Index = I : FEdit.Visible = False : Exit Sub
@@ -325,7 +319,6 @@ Public Class frmTondini
                 Next
                 Panel1.Left = LGruppi(I).Left - Panel1.Width
             End If
-        End If
         Index = I
         FEdit.CellaGrigliaAttiva(X, Y)
     End Sub
@@ -555,7 +548,7 @@ Visualizza:
         NRR = VLinea(1) - VLinea(0)
         Ml = frmFoglioLavoro.Lsm
         s = lbTotale.Text
-        W = "" : yy = ""
+        W = "" : yy = "" : ReDim Rg(-1)
         If s.Length > 11 Then
             C = "Il risultato delle operazioni in corso (" & s & ") non può essere accettato perchè è un numero con più di 11 cifre."
             GoTo Errore
