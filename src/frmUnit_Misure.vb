@@ -300,13 +300,16 @@ Errore:
             ' Output mode rewrites the whole file: one line per unit, code and description
             ' separated by a tab.
             FileOpen(F, Application.StartupPath & "\Gruppi\Unità.txt", OpenMode.Output)
+            Dim Nuove As String = ""
             For R As Short = 0 To FGrid0.RowCount - 1
                 ' Rows with no code are left out; ControllaUM has already rejected rows with only
                 ' one of the two fields filled.
                 If FGrid0.Item(0, R).Value = "" Then Continue For
                 PrintLine(F, FGrid0.Item(0, R).Value.ToString & Chr(9) & FGrid0.Item(1, R).Value.ToString)
+                Nuove &= If(Nuove = "", "", "¥") & FGrid0.Item(0, R).Value.ToString & Chr(9) & FGrid0.Item(1, R).Value.ToString
             Next
             FileClose(F)
+            UnitaMisura(3) = Nuove
         End If
         btnSalva.Enabled = False
         btnAnnullaEdit.Enabled = False
