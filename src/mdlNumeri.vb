@@ -35,7 +35,7 @@ Module mdlNumeri
         ' Amounts strictly between -1 and 1 skip the grouping. With Flag 1 and two decimals, 0.456
         ' gives "0,46" and 0.999 rounds to "1,00".
         If Math.Abs(P) > 0 And Math.Abs(P) < 1 Then
-            fValuta = "," & Mid(P.ToString, 3)
+            fValuta = "," & Mid(Math.Abs(P).ToString, 3)
             If Flag = 1 Then
                 fValuta = Math.Abs(P).ToString("0." & New String("0", nSgn))
                 sLeft = "0,"
@@ -356,9 +356,9 @@ L1:
                 ' A full integer part rejects further digits.
                 If nS < nPos And nMax >= nAnBk Then K = 0 : Flag = True
             Case 45
-                ' A minus is accepted only near the start and only once, when F begins with "-"
+                ' A minus is accepted only at the start and only once, when F begins with "-"
                 ' and the text is not full.
-                If nS > 1 Or nLenT >= nAnBk + 1 + nLenL Then K = 0
+                If nS > 0 Or nLenT >= nAnBk + 1 + nLenL Then K = 0
                 If InStr(Ctr.Text, "-") > 0 Then K = 0
                 If Left(F, 1) <> "-" Then K = 0
                 Flag = True
@@ -1017,8 +1017,8 @@ L1:
         If Ci.StartsWith(".") Then Ci = Ci.Substring(1)
 
         wPos = Ci.IndexOf(".")
-        ' Without a point, three characters stay reserved for a point and two decimals.
-        If wPos = -1 Then wMaxD = wMaxD - 2 - 1
+        ' Without a point, N+1 characters stay reserved for a point and N decimals.
+        If wPos = -1 Then wMaxD = wMaxD - N - 1
 
         ' Limits the text, sign included, to wMaxD characters.
         If Ci.Length > wMaxD Then Ci = Ci.Substring(0, wMaxD)
