@@ -309,6 +309,7 @@ Module UtilitàVarie
         Dim A1 As String
         A1 = A
         A = "Programma"
+        F.Dispose()
         F = New Font("Arial", 8, FontStyle.Regular)
         SS = g.MeasureString(A, F)
         S -= SS.Width
@@ -321,7 +322,8 @@ Module UtilitàVarie
         XX = (YY - 1)
 
         A = "ing. Mario Bianchi"
-        F = New Font("Thaoma", 10, FontStyle.Bold)
+        F.Dispose()
+        F = New Font("Tahoma", 10, FontStyle.Bold)
         SS = g.MeasureString(A, F)
         S = I - SS.Width
         YY = SS.Height
@@ -329,6 +331,7 @@ Module UtilitàVarie
         g.DrawString(A, F, Brushes.Black, R, M)
 
         A = "a cura di:"
+        F.Dispose()
         F = New Font("Arial", 8, FontStyle.Regular)
         SS = g.MeasureString(A, F)
         S -= SS.Width
@@ -339,6 +342,7 @@ Module UtilitàVarie
         XX += YY + 2
 
         A = "Comune (XX) Tel. 0000 000000 - 000 0000000"
+        F.Dispose()
         F = New Font("Arial", 8, FontStyle.Regular)
         SS = g.MeasureString(A, F)
         S = I - SS.Width
@@ -346,6 +350,9 @@ Module UtilitàVarie
         R = New RectangleF(S, XX + (YY - SS.Height), SS.Width, YY)
         g.DrawString(A, F, Brushes.Black, R, M)
 
+        F.Dispose()
+        M.Dispose()
+        g.Dispose()
     End Sub
 
     ''' <summary>
