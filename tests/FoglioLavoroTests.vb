@@ -148,6 +148,19 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 14: a measure row's expression (column 2, Calcolatrice): a bracketed negative, a negated
+    ' bracket, a percent after plus or minus, a subtracted cosine and a negative odd power.
+    <Fact>
+    Public Sub Misure_EspressioniConSegniPercentualiEFunzioni()
+        Dim FL = ConDueArticoli()
+        Dim R As Integer = Testata(1) + 1
+        For Each Caso In {({"2x(-3)", "-6.00"}), ({"-(2+3)", "-5.00"}), ({"200+%10", "220.00"}), ({"100-20-%10", "82.00"}), ({"2-c60", "1.50"}), ({"-2^3", "-8.00"})}
+            Misura(FL, R, 2, Caso(0))
+            Assert.Equal(Caso(1), CompWord24.Module1.lstQ(1)(7, R).Value)
+        Next
+        FL.Dispose()
+    End Sub
+
     ' Job 21: a 10% discount is taken off the total and the chapter net alike, and an increase of
     ' 10% is added to both (the chapter's net used to subtract it).
     <Fact>
