@@ -185,6 +185,24 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
+    ' Job 24: safety as a percentage of the works is charged when labour is a budgeted amount too
+    ' (it used to be 0): 2% of 783,00.
+    <Fact>
+    Public Sub Sicurezza_PercentualeConManoDOperaPreventivata()
+        Dim FL = ConDueArticoli()
+        Misura(FL, Testata(1) + 1, 3, "75") : Misura(FL, Testata(2) + 1, 3, "6")
+        Dim SM() As String = CompWord24.Module1.SM
+        CompWord24.Module1.SM = SM.Clone
+        Try
+            CompWord24.Module1.SM(1) = "2" : CompWord24.Module1.SM(2) = "5" : CompWord24.Module1.SM(3) = "100" : CompWord24.Module1.SM(5) = "4"
+            FL.AggiornaComputo(False, True)
+            Assert.Equal(15.66, CompWord24.TotalGen(2), 2)
+        Finally
+            CompWord24.Module1.SM = SM
+        End Try
+        FL.Dispose()
+    End Sub
+
     ' Fills the article editor (frmEditaArticoli) that SenzaCodice opens, as a user types text,
     ' unit and price, and presses "Salva e Chiudi"; an empty price leaves it as it was.
     Private Shared Sub CompilaEditor(Testo As String, Unità As String, Prezzo As String)
