@@ -386,7 +386,8 @@ Public Class PrezzariTests
     End Sub
 
     ' Job 9, "AGGIUNGI Articolo - Nuovo" in a user chapter holding only its placeholder: the new
-    ' article takes the placeholder's place under its code, and SALVA writes it so.
+    ' article takes the placeholder's place under its code, and SALVA writes it so. After an
+    ' article with a code of digits alone, "12", the new one is "13" (it was "1213").
     <Fact>
     Public Sub NuovoArticolo_CapitoloColSoloSegnaposto_ConIlCodiceDelCapitolo()
         Prepara()
@@ -395,26 +396,28 @@ Public Class PrezzariTests
         Dim GA As CompWord24.frmGestioneArticoli = MF.frmGestioneArticoli
         Try
             Directory.CreateDirectory(Dir)
-            File.WriteAllLines(Cap, {"ZN01 001" & vbTab & "vuoto", "Testo Ridotto", "0,00" & vbTab & "/ Mc  --> Mano d'Opera= 0.00% • Sicurezza= 0.00%", "Analisi Prezzo"})
-            CompWord24.Indice = Path.GetFileName(Dir) : CompWord24.PzE = Cap
-            GA.ImpostaGriglia() : GA.CambiaMenu(0)
-            CompWord24.ApreCapitolo(Cap, GA.FGrid1)
-            GA.FGrid1.CurrentCell = GA.FGrid1(1, 0)
-            ' The editor as the user fills it: text, unit and price, then "Salva e Chiudi".
-            Dim T As New Timer With {.Interval = 300}
-            AddHandler T.Tick, Sub()
-                                   Dim EA = MF.frmEditaArticoli
-                                   If Not EA.Visible Then Exit Sub
-                                   T.Stop()
-                                   Codice = CStr(EA.FGrid1(1, 0).Value)
-                                   EA.FGrid1(1, 1).Value = "Rasatura" : EA.FGrid1(1, 3).Value = "Mq" : EA.FGrid1(1, 4).Value = "9,00"
-                                   EA.btnOK.PerformClick()
-                               End Sub
-            T.Start()
-            GA.ClicMenu(Nothing, EventArgs.Empty, "nuovo")
-            GA.ClicMenu(Nothing, EventArgs.Empty, "salva")
-            Assert.Equal("ZN01 001", Codice)
-            Assert.Equal({"ZN01 001" & vbTab & "Rasatura", "9,00"}, {File.ReadAllLines(Cap)(0), File.ReadAllLines(Cap)(2).Split(vbTab)(0)})
+            For Each Caso In {({"ZN01 001", "0,00", "ZN01 001", "0"}), ({"12", "5,00", "13", "4"})}
+                File.WriteAllLines(Cap, {Caso(0) & vbTab & "vuoto", "Testo Ridotto", Caso(1) & vbTab & "/ Mc  --> Mano d'Opera= 0.00% • Sicurezza= 0.00%", "Analisi Prezzo"})
+                CompWord24.Indice = Path.GetFileName(Dir) : CompWord24.PzE = Cap
+                GA.ImpostaGriglia() : GA.CambiaMenu(0)
+                CompWord24.ApreCapitolo(Cap, GA.FGrid1)
+                GA.FGrid1.CurrentCell = GA.FGrid1(1, 0)
+                ' The editor as the user fills it: text, unit and price, then "Salva e Chiudi".
+                Dim T As New Timer With {.Interval = 300}
+                AddHandler T.Tick, Sub()
+                                       Dim EA = MF.frmEditaArticoli
+                                       If Not EA.Visible Then Exit Sub
+                                       T.Stop()
+                                       Codice = CStr(EA.FGrid1(1, 0).Value)
+                                       EA.FGrid1(1, 1).Value = "Rasatura" : EA.FGrid1(1, 3).Value = "Mq" : EA.FGrid1(1, 4).Value = "9,00"
+                                       EA.btnOK.PerformClick()
+                                   End Sub
+                T.Start()
+                GA.ClicMenu(Nothing, EventArgs.Empty, "nuovo")
+                GA.ClicMenu(Nothing, EventArgs.Empty, "salva")
+                Assert.Equal(Caso(2), Codice)
+                Assert.Equal({Caso(2) & vbTab & "Rasatura", "9,00"}, {File.ReadAllLines(Cap)(Val(Caso(3))), File.ReadAllLines(Cap)(Val(Caso(3)) + 2).Split(vbTab)(0)})
+            Next
         Finally
             CompWord24.Indice = OldIndice : CompWord24.PzE = OldPzE
             GA.FGrid1.Rows.Clear()
