@@ -476,6 +476,24 @@ Public Class PrezzariTests
         End Try
     End Sub
 
+    ' Jobs 15 and 16: a "%" article first in its chapter has no article before it to refer to:
+    ' the list of reference articles opens empty (it threw) and OK leaves no reference.
+    <Fact>
+    Public Sub ArticoloDiRiferimento_PercentualePrimoNelCapitolo()
+        Dim R As CompWord24.frmArticoloDiRiferimento = MF.frmArticoloDiRiferimento
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub()
+                               If Not Pronto(R) Then Return
+                               T.Stop()
+                               R.btnOK.PerformClick()
+                           End Sub
+        T.Start()
+        R.Label1.Text = "X.001"
+        R.GrigliaRiferimenti("X.001" & vbTab & "Oneri" & vbLf & "Testo Ridotto" & vbLf & "10,00" & vbTab & "/ % --> Mano d'Opera= 0.00% • Sicurezza= 0.00%" & vbLf & "Analisi Prezzo")
+        Assert.Equal("", R.Label1.Text)
+        R.Dispose()
+    End Sub
+
     ' Job 11, EDITA ARCHIVI: a price typed in the archive being edited takes, SALVA writes the
     ' archive under the name given in the name dialog, and the archive menu reads it back.
     <Fact>
