@@ -1,7 +1,7 @@
 Imports System.Reflection
 
-' Jobs 1-8, 12 and 13: the start, the work folders and their computi, through the opening dialog
-' (frmGestioneApertura) as the program joins it. The dialogs the jobs open are answered by timers.
+' The start, the work folders and their computi, through the opening dialog
+' (frmGestioneApertura) as the program joins it. The dialogs the tests open are answered by timers.
 Public Class ApertureTests
     Implements IDisposable
 
@@ -95,7 +95,7 @@ Public Class ApertureTests
         File.WriteAllText(Path.Combine(C, Nome), ChrW(160) & "/" & ChrW(160) & "/þ010101" & vbTab & ChrW(15) & vbCrLf)
     End Sub
 
-    ' Job 1: first start, no Prezzari in the program folder: the help's first paint downloads the
+    ' First start, no Prezzari in the program folder: the help's first paint downloads the
     ' analysis archives and the first four web lists and writes DatiDef; frmPrezzari lists them.
     <Fact>
     Public Sub PrimoAvvio_ScaricaIPrezzariEScriveDatiDef()
@@ -136,7 +136,7 @@ Public Class ApertureTests
         End Try
     End Sub
 
-    ' Job 2: the program started with a computo's path as its first argument reads it in a
+    ' The program started with a computo's path as its first argument reads it in a
     ' worksheet with no saving, in its own work folder.
     <Fact>
     Public Sub SolaLettura_IlComputoDellArgomentoNelFoglioDiLavoro()
@@ -172,7 +172,7 @@ Public Class ApertureTests
         Assert.Equal("SOLO LETTURA|Progetto01|Lettura_cwd24|" & C, Visto)
     End Sub
 
-    ' Job 3: "Apri" (the double-click handler) opens the worksheet on the selected computo.
+    ' "Apri" (the double-click handler) opens the worksheet on the selected computo.
     <Fact>
     Public Sub Apri_IlComputoSelezionatoNelFoglioDiLavoro()
         Dim C As String = CreaLavoro(Base, "Apri")
@@ -192,7 +192,7 @@ Public Class ApertureTests
         Assert.True(GA.IsDisposed)
     End Sub
 
-    ' Job 3, "Computi Recenti" with none recorded says so.
+    ' "Computi Recenti" with none recorded says so.
     <Fact>
     Public Sub ComputiRecenti_NessunoRegistrato()
         RipristinaRecenti(Nothing)
@@ -203,7 +203,7 @@ Public Class ApertureTests
         GA.Dispose()
     End Sub
 
-    ' Job 4: a new work folder, and one made as a copy of it.
+    ' A new work folder, and one made as a copy of it.
     <Fact>
     Public Sub CreaLavoro_NuovoEComeCopia()
         Dim C As String = CreaLavoro(Base, "Scuola")
@@ -216,7 +216,7 @@ Public Class ApertureTests
         Assert.Equal(Directory.GetFiles(C).Select(AddressOf Path.GetFileName).OrderBy(Function(f) f), Directory.GetFiles(K).Select(AddressOf Path.GetFileName).OrderBy(Function(f) f))
     End Sub
 
-    ' Job 4 by mouse: with the controls scaled to the font, the middle of "CREA il Nuovo Lavoro"
+    ' By mouse: with the controls scaled to the font, the middle of "CREA il Nuovo Lavoro"
     ' lies inside every box that holds it, so a click there reaches it.
     <Fact>
     Public Sub CreaLavoro_IlPulsanteCreaRaggiungibileDalMouse()
@@ -234,7 +234,7 @@ Public Class ApertureTests
         GA.Dispose()
     End Sub
 
-    ' Job 5: an empty Variante and SAL, a Progetto copied from Progetto01; a second SAL is refused
+    ' An empty Variante and SAL, a Progetto copied from Progetto01; a second SAL is refused
     ' while the first is open, and allowed (Sal_02) once it is closed.
     <Fact>
     Public Sub AggiungeComputi_EUnSalSoloDopoLaChiusuraDelPrecedente()
@@ -261,7 +261,7 @@ Public Class ApertureTests
         GA.Dispose()
     End Sub
 
-    ' Job 6: the official project and a SAL that is not the last are refused; another project goes
+    ' The official project and a SAL that is not the last are refused; another project goes
     ' with its files once confirmed.
     <Fact>
     Public Sub Elimina_UfficialeESalNonUltimoRifiutati_AltroProgettoEliminato()
@@ -299,7 +299,7 @@ Public Class ApertureTests
         Assert.StartsWith("Numerazione SAL non corretta", CStr(G(2, 2).Value))
     End Sub
 
-    ' Job 7: an old "_cwd" folder is copied as "_cwd24" and converted: general data from 0_dgl,
+    ' An old "_cwd" folder is copied as "_cwd24" and converted: general data from 0_dgl,
     ' each computo with its _Prg, listed with the official project; the articles of Progetto01_Prz
     ' (number, code, price, sheet and row, unit, quantity, texts, list, incidences) go to
     ' ArticoliLavoro and Progetto01_Art, and the worksheet prices the converted computo with them.
@@ -363,7 +363,7 @@ Public Class ApertureTests
         GA.Dispose()
     End Sub
 
-    ' Job 8: the comparison of two computi of a work folder, printed as a final document
+    ' The comparison of two computi of a work folder, printed as a final document
     ' AD\Raffronto-<A>-<B>.
     <Fact>
     Public Sub Raffronto_ConfrontaEStampaInAttiDefinitivi()
@@ -416,7 +416,7 @@ Public Class ApertureTests
         GA.Dispose()
     End Sub
 
-    ' Job 12: the activation dialog shows the hardware code and refuses a wrong code; opened twice,
+    ' The activation dialog shows the hardware code and refuses a wrong code; opened twice,
     ' the program's name stays and the program stays a demo.
     <Fact>
     Public Sub CodiceDiAttivazione_CodiceErratoRifiutatoResta_Demo()
@@ -450,7 +450,7 @@ Public Class ApertureTests
         Assert.Equal(Prima, File.ReadAllText(CompWord24.IngObneNix & "StartCod.txt"))
     End Sub
 
-    ' Job 13: "Explorer di WINDOWS" hands the folder shown to the host's file manager.
+    ' "Explorer di WINDOWS" hands the folder shown to the host's file manager.
     <Fact>
     Public Sub Explorer_ApreLaCartellaNelGestoreDiFile()
         Dim GA As New CompWord24.frmGestioneApertura
@@ -460,7 +460,7 @@ Public Class ApertureTests
         GA.Dispose()
     End Sub
 
-    ' Job 3 off Windows: "/" in the drive list lists the root's folders, and a click on each folder
+    ' Off Windows: "/" in the drive list lists the root's folders, and a click on each folder
     ' of the path in turn goes down to a work folder, whose computi the dialog shows.
     <Fact>
     Public Sub Cartelle_DallaRadiceFinoAlLavoro()

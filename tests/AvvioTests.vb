@@ -13,7 +13,7 @@ Public Class AvvioTests
         If Prg IsNot Nothing Then File.WriteAllLines(Path.Combine(C, Nome & "_Prg"), Prg, System.Text.Encoding.UTF8)
     End Sub
 
-    ' Job 3: the list of computi of a work folder, built by FormAvvio.CartellaNuovoCompWord.
+    ' The list of computi of a work folder, built by FormAvvio.CartellaNuovoCompWord.
     <Fact>
     Public Sub CartellaNuovoCompWord_ElencaProgettiVariantiESalConIlLoroPrg()
         Dim C As String = CartellaDiProva()

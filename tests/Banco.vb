@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ' What every test class uses to drive the program: calls of its Friend and Private members, and a
-' new work folder made by the opening dialog's "CREA il Nuovo Lavoro" (job 4).
+' new work folder made by the opening dialog's "CREA il Nuovo Lavoro".
 Friend Module Banco
     Friend Function Chiama(O As Object, Nome As String, ParamArray A() As Object) As Object
         Return O.GetType.InvokeMember(Nome, BindingFlags.InvokeMethod Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.OptionalParamBinding, Nothing, O, A)
@@ -56,7 +56,7 @@ Friend Module Banco
         End Try
     End Sub
 
-    ' Job 15 as the worksheet runs it: "INSERISCI Articoli" opens frmGestioneArticoli, where each
+    ' As the worksheet inserts articles: "INSERISCI Articoli" opens frmGestioneArticoli, where each
     ' article (code, then record) is dropped as grComputo_DragDrop inserts it, before the trailing
     ' empty row, and kept with "SALVA e CHIUDI".
     Friend Sub InserisceArticoli(FL As CompWord24.frmFoglioLavoro, ParamArray Articoli() As String)

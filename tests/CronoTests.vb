@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Job 29: the works schedule (frmCrono), its groupings through frmAssociazioni and <computo>_Crn.
+' The works schedule (frmCrono), its groupings through frmAssociazioni and <computo>_Crn.
 Public Class CronoTests
     Implements IDisposable
 
@@ -57,7 +57,7 @@ Public Class CronoTests
         Return FL
     End Function
 
-    ' Job 29: the worksheet's "Crono Programma", "Attività del Crono Programma" on the first
+    ' The worksheet's "Crono Programma", "Attività del Crono Programma" on the first
     ' activity, the first article assigned to it (ASSEGNA), SALVA and back: <computo>_Crn keeps
     ' the activity with 750,00 and the article, and the schedule read back from it gives the same
     ' amount, totals and incidence.

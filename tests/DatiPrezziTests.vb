@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Jobs 24 (Dati GENERALI: pages frmDatiProgetto, frmComputiRiferimento and frmSicurezza) and 25 (Gestione
+' Dati GENERALI (pages frmDatiProgetto, frmComputiRiferimento and frmSicurezza) and Gestione
 ' Prezzi) from the worksheet.
 Public Class DatiPrezziTests
     Implements IDisposable
@@ -47,7 +47,7 @@ Public Class DatiPrezziTests
         Return New CompWord24.frmDatiProgetto With {.lbSalva = New Button, .lbAnnulla = New Button}
     End Function
 
-    ' Job 24: the fields typed in "Dati GENERALI" are saved to DatiGenerali and read back.
+    ' The fields typed in "Dati GENERALI" are saved to DatiGenerali and read back.
     <Fact>
     Public Sub DatiGenerali_SalvatiERilettiDaDatiGeneraliLegge()
         Dim F = PaginaDati()
@@ -66,7 +66,7 @@ Public Class DatiPrezziTests
         Assert.Equal("5¥Incremento n. 1¶¥¶¥", CompWord24.dIncrementi)
     End Sub
 
-    ' Rule of job 24: a ribasso with no rate is refused (T = "cancel") and nothing is saved.
+    ' A ribasso with no rate is refused (T = "cancel") and nothing is saved.
     <Fact>
     Public Sub RibassoSenzaPercentuale_AnnullaSenzaSalvare()
         Dim F = PaginaDati()
@@ -88,7 +88,7 @@ Public Class DatiPrezziTests
         Assert.False(File.Exists(Path.Combine(C, "DatiGenerali")))
     End Sub
 
-    ' Job 25: a project price typed in "Gestione Prezzi" and saved goes into the article's record,
+    ' A project price typed in "Gestione Prezzi" and saved goes into the article's record,
     ' the computo's amounts and, with the worksheet's SALVA, into ArticoliLavoro.
     <Fact>
     Public Sub GestionePrezzi_PrezzoDiProgettoNelRecordEnelComputo()
@@ -108,7 +108,7 @@ Public Class DatiPrezziTests
         FL.Dispose()
     End Sub
 
-    ' Job 24 on a SAL: "Computo Di RIFERIMENTO" (frmDatiGenerali page 1) gives the last SAL's reference
+    ' On a SAL: "Computo Di RIFERIMENTO" (frmDatiGenerali page 1) gives the last SAL's reference
     ' cell the official project and the variants; the one chosen is saved to the SAL's _Prg (line 6)
     ' and read back when the SAL is opened again (and listed as "V01").
     <Fact>

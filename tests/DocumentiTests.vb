@@ -116,7 +116,7 @@ Public Class DocumentiTests
         Return New Label With {.Text = T}
     End Function
 
-    ' Job 30 and PRINT: "S T A M P A" of frmStampaDocumenti writes the computo with each article's
+    ' PRINT: "S T A M P A" of frmStampaDocumenti writes the computo with each article's
     ' quantity, price and amount, in code page 1252 ("Quantità", "€").
     <Fact>
     Public Sub StampaComputo_ArticoliImportiETotale()
@@ -142,7 +142,7 @@ Public Class DocumentiTests
         O.Dispose()
     End Sub
 
-    ' Job 30: the dates of the verbali are saved to DatiGenerali, and "Consegna" prints the
+    ' The dates of the verbali are saved to DatiGenerali, and "Consegna" prints the
     ' verbale with the start date, the contract days and the completion date they give.
     <Fact>
     Public Sub VerbaleDiConsegna_DateSalvateEStampate()
@@ -165,7 +165,7 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
-    ' Job 28, a date from the calendar: its OK writes the date into the verbale's cell and the
+    ' A date from the calendar: its OK writes the date into the verbale's cell and the
     ' verbale is enabled again (the calendar only hid itself, and under Mono the verbale stayed
     ' disabled).
     <Fact>
@@ -191,7 +191,7 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
-    ' Job 27: the default quadro starts with its "Lavori in economia" row (the first line of a _Qdr
+    ' The default quadro starts with its "Lavori in economia" row (the first line of a _Qdr
     ' is the available amount); B sums its sub-items into their sub-chapter and A + B is the total.
     ' SALVA writes <computo>_Qdr, STAMPA the quadro with the amounts.
     <Fact>
@@ -223,7 +223,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 27, a percentage row's base from the reference list (a space in column 6): the row
+    ' A percentage row's base from the reference list (a space in column 6): the row
     ' chosen in frmListe ("A", the works) becomes the base, and the quadro is enabled again (the
     ' list was only disposed, and under Mono the quadro stayed disabled).
     <Fact>
@@ -252,7 +252,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 27, STAMPA with a B row current: the "Inserimento Voce" panel shown for the row leaves the
+    ' STAMPA with a B row current: the "Inserimento Voce" panel shown for the row leaves the
     ' menu's STAMPA free to click (placed at Top 250, it covered it).
     <Fact>
     Public Sub QuadroEconomico_StampaNonCopertaDaInserimentoVoce()
@@ -271,7 +271,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 26: the Elenco Prezzi "Con Importi" gives each price in figures and words, "Senza
+    ' The Elenco Prezzi "Con Importi" gives each price in figures and words, "Senza
     ' Importi" the same list with the prices left blank.
     <Fact>
     Public Sub ElencoPrezzi_ConESenzaImporti()
@@ -294,7 +294,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 23: the Riepilogo's "S T A M P A" prints each article's quantity, price and amount and
+    ' The Riepilogo's "S T A M P A" prints each article's quantity, price and amount and
     ' the chapter's sum in <computo>_Rpg.Rtf.
     <Fact>
     Public Sub Riepilogo_StampaArticoliEImporti()
@@ -311,7 +311,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 26 (variant): a variant of 3.328,00 over a contract of 2.910,06 with a new article
+    ' A variant of 3.328,00 over a contract of 2.910,06 with a new article
     ' gets the Atto di Sottomissione with that article's price and the greater amount.
     <Fact>
     Public Sub AttoDiSottomissione_NuoviPrezziEMaggioreImporto()
@@ -331,7 +331,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 26, "ATTO di Sottomissione" of a variant with no articles: the Elenco, shown modally from
+    ' "ATTO di Sottomissione" of a variant with no articles: the Elenco, shown modally from
     ' a modal form as from the worksheet, is refused in its Load and closes (under Mono, Me.Close()
     ' there was dropped while that modal form was the active one: an empty dialog stayed open).
     <Fact>
@@ -362,7 +362,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 31: the documents of SAL 1 (60 Mc of scavo, 3,60 Mc of calcestruzzo, 400 Kg of acciaio:
+    ' The documents of SAL 1 (60 Mc of scavo, 3,60 Mc of calcestruzzo, 400 Kg of acciaio:
     ' 1.619,28 of a 2.910,06 contract), each under its AttiDefinitivi name.
     <Fact>
     Public Sub DocumentiSal_LibrettoStatoRegistroSommario()
@@ -386,7 +386,7 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
-    ' Job 31: the certificate of payment of SAL 1: 1.619,28 less the 0,5% for accidents (8,10)
+    ' The certificate of payment of SAL 1: 1.619,28 less the 0,5% for accidents (8,10)
     ' leaves 1.611,18, rounded to 1.611,00; STAMPA prints it.
     <Fact>
     Public Sub CertificatoDiPagamento_RitenuteEStampa()
@@ -408,7 +408,7 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
-    ' Job 32: the quantities of SAL 1 against the project (450 Kg of acciaio still to account)
+    ' The quantities of SAL 1 against the project (450 Kg of acciaio still to account)
     ' printed by frmQuantitàSal, and the amounts of the SALs with a 10% ribasso on 1.619,28.
     <Fact>
     Public Sub QuantitaEImportiSal_RestiERibasso()
@@ -436,7 +436,7 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
-    ' Job 32 with three SALs: the Totale Netto Progressivo of each SAL adds its net to the
+    ' With three SALs: the Totale Netto Progressivo of each SAL adds its net to the
     ' progressive total of the SAL before (SAL 1 1.000,00, SAL 2 500,00, SAL 3 open: 1.619,28).
     <Fact>
     Public Sub ImportiSal_ProgressivoDiTreSal()
@@ -469,7 +469,7 @@ Public Class DocumentiTests
         End Using
     End Function
 
-    ' Job 32, "VISUALIZZA IMPORTI S.A.L.": the amounts of frmReportSal are drawn in its rows (rows
+    ' "VISUALIZZA IMPORTI S.A.L.": the amounts of frmReportSal are drawn in its rows (rows
     ' of 16 px drew no text under Mono).
     <Fact>
     Public Sub ImportiSal_TestoNeiRighi()
@@ -516,7 +516,7 @@ Public Class DocumentiTests
         Return K
     End Function
 
-    ' Job 28: with one option ticked under each numbered article, SALVA writes <computo>_Cap and
+    ' With one option ticked under each numbered article, SALVA writes <computo>_Cap and
     ' "STAMPA Capitolato" writes the Capitolato with the chosen clauses and their values.
     <Fact>
     Public Sub Capitolato_SalvaEStampa()
@@ -534,7 +534,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 28: the options can be read and ticked. Only the numbered article headings are red
+    ' The options can be read and ticked. Only the numbered article headings are red
     ' 10 pt, in rows tall enough for that font; the option rows keep the grid's look, and their
     ' tick column stays in sight once the amount column is made current.
     <Fact>
@@ -556,7 +556,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 28: a ticked option, and then a value typed in the grid's editor, enable SALVA, which
+    ' A ticked option, and then a value typed in the grid's editor, enable SALVA, which
     ' writes <computo>_Cap.
     <Fact>
     Public Sub Capitolato_SceltaEValoreDaSalvare()
@@ -584,7 +584,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 28: "Lavorazioni Omogenee" opens as large as the Capitolato; in "Singole VOCI da
+    ' "Lavorazioni Omogenee" opens as large as the Capitolato; in "Singole VOCI da
     ' Raggruppamenti in Archivio" a press on the selection box of an archive group ticks it,
     ' "COPIA i Righi Selezionati" makes it a Lavorazione Omogenea to be saved, SALVA writes it to
     ' <computo>_Gpp, and MENU' PRECEDENTE closes the archive, then the dialog.
@@ -656,7 +656,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 28 from the worksheet, which the program shows modally: the Lavorazioni Omogenee of
+    ' The Capitolato from the worksheet, which the program shows modally: the Lavorazioni Omogenee of
     ' <computo>_Gpp fill Art. 14 and are not taken as the Categorie Generali, nor saved to _Ctg.
     <Fact>
     Public Sub Capitolato_LavorazioniOmogeneeNonCategorie()
@@ -688,7 +688,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 28: the groups dialog that the Capitolato's entry Voce opens (modal), used by Uso once it
+    ' The groups dialog that the Capitolato's entry Voce opens (modal), used by Uso once it
     ' has laid itself out (its first paint), then left by MENU' PRECEDENTE, one a tick as by mouse
     ' (the first closes the archive panel where it is open). What Uso throws fails the test.
     Private Shared Sub Associazioni(K As CompWord24.frmGestioneCapitolato, Voce As String, Uso As Action(Of CompWord24.frmAssociazioni))
@@ -713,7 +713,7 @@ Public Class DocumentiTests
         Assert.True(Usato, Voce & " not shown")
     End Sub
 
-    ' Job 28: the article Codice of the computo ticked and assigned to the current group
+    ' The article Codice of the computo ticked and assigned to the current group
     ' ("ASSEGNA al Gruppo gli Articoli selezionati"), then SALVA.
     Private Shared Sub AssegnaESalva(A As CompWord24.frmAssociazioni, Codice As String)
         A.FGrid1(0, A.FGrid1.Rows.Cast(Of DataGridViewRow).First(Function(R) CStr(R.Cells(3).Value) = Codice).Index).Tag = "1"
@@ -721,7 +721,7 @@ Public Class DocumentiTests
         A.ClicMenu(Etichetta("S A L V A"), EventArgs.Empty)
     End Sub
 
-    ' Job 28, "Categorie Generali": OG 2 dragged onto the groups grid, with E02.001 assigned and
+    ' "Categorie Generali": OG 2 dragged onto the groups grid, with E02.001 assigned and
     ' saved, is one line of <computo>_Ctg (its second line broke the file); the dialog opens again
     ' with it (a saved category threw), its grid as wide as its panel and the article's row drawn;
     ' the Capitolato printed in the same session lists it in Art. 2.
@@ -755,7 +755,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 28, "Lavorazioni Omogenee": an archive group ticked and dropped onto the groups grid is
+    ' "Lavorazioni Omogenee": an archive group ticked and dropped onto the groups grid is
     ' added as COPIA adds it (the drop threw); with E02.001 assigned and saved, the Capitolato
     ' printed in the same session lists it in Art. 14 with its amount (the list was read only when
     ' the Capitolato opened).
@@ -809,7 +809,7 @@ Public Class DocumentiTests
         T.Stop()
     End Sub
 
-    ' Job 30: the Ultimazione date picked on the last SAL is saved to DatiGenerali and, after the
+    ' The Ultimazione date picked on the last SAL is saved to DatiGenerali and, after the
     ' program is started again, shown once more and printed in the Ultimazione verbale.
     <Fact>
     Public Sub VerbaleDiUltimazione_DataRiletta()
@@ -844,7 +844,7 @@ Public Class DocumentiTests
         MF.frmFoglioLavoro.Dispose()
     End Sub
 
-    ' Job 31 with a 10% ribasso saved in the general data (job 24): the contract of 2.910,06 is
+    ' With a 10% ribasso saved in the general data: the contract of 2.910,06 is
     ' 291,01 less (2.619,05), SAL 1 of 1.619,28 is 161,93 less, and the certificate prints both.
     <Fact>
     Public Sub CertificatoDiPagamento_ConRibasso()
@@ -874,7 +874,7 @@ Public Class DocumentiTests
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
-    ' Job 28: a Capitolato saved with no Oggetto (no works' title typed yet) and opened again
+    ' A Capitolato saved with no Oggetto (no works' title typed yet) and opened again
     ' ticks the same options with their values and prints the same; the blank Oggetto line of
     ' <computo>_Cap is not taken as the first option.
     <Fact>
@@ -899,7 +899,7 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
-    ' Job 30: a suspension and its resumption on the SAL are saved to DatiGenerali, shown again
+    ' A suspension and its resumption on the SAL are saved to DatiGenerali, shown again
     ' after the program is started again, and each verbale prints its own date; the resumption
     ' adds the 15 suspended and 9 extension days to the term (24/07/2025). The suspension's date
     ' cells and RIMUOVI lie inside the Documenti Contabili window (it was narrower than the verbali
@@ -945,7 +945,7 @@ Public Class DocumentiTests
         MF.frmFoglioLavoro.Dispose()
     End Sub
 
-    ' Job 24: the project's data typed on page 0 of "Dati GENERALI" and saved head the computo
+    ' The project's data typed on page 0 of "Dati GENERALI" and saved head the computo
     ' (with "Stampa Testata") and the verbale di consegna.
     <Fact>
     Public Sub DatiDelProgetto_NeiDocumenti()

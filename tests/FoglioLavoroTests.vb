@@ -26,7 +26,7 @@ Public Class FoglioLavoroTests
         Return FL
     End Function
 
-    ' Job 14: the sheet of a computo kept under a path with "/" is drawn (ResizeEvent) and opens
+    ' The sheet of a computo kept under a path with "/" is drawn (ResizeEvent) and opens
     ' editable.
     <Fact>
     Public Sub NuovoComputo_SiApreModificabileEConIlFoglioDisegnato()
@@ -37,7 +37,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 15: two articles dropped in one visit of frmGestioneArticoli and kept with "SALVA e
+    ' Two articles dropped in one visit of frmGestioneArticoli and kept with "SALVA e
     ' CHIUDI" are numbered 1 and 2 in the order of the list, the worksheet is enabled again, and
     ' SALVA writes the computo, _Art and ArticoliLavoro.
     <Fact>
@@ -56,7 +56,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 14 (demo): the save stops at the 50th row with a quantity; RighiPerDemo gives its
+    ' Demo: the save stops at the 50th row with a quantity; RighiPerDemo gives its
     ' "chapter/row", and "" while there are fewer.
     <Fact>
     Public Sub RighiPerDemo_IlCinquantesimoRigoConQuantità()
@@ -77,14 +77,14 @@ Public Class FoglioLavoroTests
     End Sub
 
     ' Drops two articles (10,00 and 5,50 the unit) from frmGestioneArticoli into the sheet, as
-    ' job 15 does, and returns the sheet.
+    ' "INSERISCI Articoli" does, and returns the sheet.
     Private Shared Function ConDueArticoli() As CompWord24.frmFoglioLavoro
         Dim FL = ApreNuovoLavoro()
         InserisceArticoli(FL, "A.001", "Prova¥?¥10,00¥/ Mc --> Mano d'Opera= 20.00% • Sicurezza= 2.00%¥Primo articolo¥Primo", "A.002", "Prova¥?¥5,50¥/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 3.00%¥Secondo articolo¥Secondo")
         Return FL
     End Function
 
-    ' Job 15, a second visit: an article dropped after the two already in the chapter is appended
+    ' A second visit: an article dropped after the two already in the chapter is appended
     ' as number 3, after them in the sheet.
     <Fact>
     Public Sub InserisciArticoli_SecondaVoltaInCapitoloConArticoli_Numero3()
@@ -99,7 +99,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 14: Tab pressed in the edit box after a measure row's text moves to its "parti simili"
+    ' Tab pressed in the edit box after a measure row's text moves to its "parti simili"
     ' and keeps the text (under Mono the Tab went into the emptied box, over the row's text).
     <Fact>
     Public Sub Tab_DopoIlTestoPassaAllePartiSimiliETieneIlTesto()
@@ -129,7 +129,7 @@ Public Class FoglioLavoroTests
         FL.AggiornaPrimirighi()
     End Sub
 
-    ' Job 14: quantities 3 x 10 x 2.5 under the first article and 2 x 3 under the second give rows
+    ' Quantities 3 x 10 x 2.5 under the first article and 2 x 3 under the second give rows
     ' of 75 and 6, amounts 750,00 and 33,00, a total of 783,00, and SALVA keeps them.
     <Fact>
     Public Sub Misure_QuantitàPerPrezzoNelleRigheENelTotale()
@@ -148,7 +148,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 14: a measure row's expression (column 2, Calcolatrice): a bracketed negative, a negated
+    ' A measure row's expression (column 2, Calcolatrice): a bracketed negative, a negated
     ' bracket, a percent after plus or minus, a subtracted cosine and a negative odd power.
     <Fact>
     Public Sub Misure_EspressioniConSegniPercentualiEFunzioni()
@@ -161,7 +161,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 21: a 10% discount is taken off the total and the chapter net alike, and an increase of
+    ' A 10% discount is taken off the total and the chapter net alike, and an increase of
     ' 10% is added to both (the chapter's net used to subtract it).
     <Fact>
     Public Sub Ribasso_EAumento_TotaleECapitoloNetti()
@@ -185,7 +185,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 24: safety as a percentage of the works is charged when labour is a budgeted amount too
+    ' Safety as a percentage of the works is charged when labour is a budgeted amount too
     ' (it used to be 0): 2% of 783,00.
     <Fact>
     Public Sub Sicurezza_PercentualeConManoDOperaPreventivata()
@@ -223,7 +223,7 @@ Public Class FoglioLavoroTests
         Return CompWord24.Module1.lstQ(CompWord24.SubCor).Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(0).Value).Contains("œ")).ElementAt(n - 1).Index
     End Function
 
-    ' Job 17: F2 in a new (empty) computo adds article 1 "SenzaCodice" (mc, 12,50); 2 x 3 x 4 = 24
+    ' F2 in a new (empty) computo adds article 1 "SenzaCodice" (mc, 12,50); 2 x 3 x 4 = 24
     ' gives 300,00. EDITA on its heading changes the price to 15,00: 360,00 in the sheet, in _Art
     ' and in the total of _Prg.
     <Fact>
@@ -248,7 +248,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 17: "Annulla" in the editor of a new article without a code, with nothing typed, closes
+    ' "Annulla" in the editor of a new article without a code, with nothing typed, closes
     ' it without asking whether to discard, and the sheet gets no article.
     <Fact>
     Public Sub SenzaCodice_AnnullaSenzaModifiche_NonChiede()
@@ -282,7 +282,7 @@ Public Class FoglioLavoroTests
         Chiama(FL, "bt_SelTutto_Click", FL.bt_SelArticolo, EventArgs.Empty)
     End Sub
 
-    ' Job 18: a selected article (750,00 of 783,00) deleted with Del (bt_Elimina, confirmed)
+    ' A selected article (750,00 of 783,00) deleted with Del (bt_Elimina, confirmed)
     ' leaves article 2, renumbered 1, and its 33,00.
     <Fact>
     Public Sub Blocco_EliminaArticoloSelezionato()
@@ -306,7 +306,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 18, the block: "Copia" writes IOB\Temp\Blocco_Cwd, the article's summary row (its
+    ' The block: "Copia" writes IOB\Temp\Blocco_Cwd, the article's summary row (its
     ' computo in field 13) then its rows with an empty first field; "Incolla il Blocco
     ' Memorizzato" on the last row reads it back as article 3, the same 75 x 10,00.
     <Fact>
@@ -332,7 +332,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 20: "Importo Extra" 12,34 typed in frmInputGenerico reaches ImportoExtra, the button and
+    ' "Importo Extra" 12,34 typed in frmInputGenerico reaches ImportoExtra, the button and
     ' the gross total (783,00 + 12,34), and the totals worked again keep it. The shown worksheet
     ' is enabled again (the dialog was disposed without closing: disabled under Mono).
     <Fact>
@@ -362,7 +362,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 20: an Importo Extra left by another computo (as its dialog sets it) is not carried into
+    ' An Importo Extra left by another computo (as its dialog sets it) is not carried into
     ' the computo opened next: its TOTALE is its own 783,00.
     <Fact>
     Public Sub ImportoExtra_NonPassaAlComputoApertoDopo()
@@ -382,7 +382,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 19: "Elimina righi vuoti" (btnStringe) removes an empty measure row, keeps the one just
+    ' "Elimina righi vuoti" (btnStringe) removes an empty measure row, keeps the one just
     ' above a heading, and moves the next heading's sheet row (GrRiepiloghi col. 5, FGrid1 col. 1) up.
     <Fact>
     Public Sub Stringe_TogliRighiVuotiEAggiornaLaTestata()
@@ -402,7 +402,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 22: a chapter added with "Nuovo" in frmCapitoli and saved goes before the first one in
+    ' A chapter added with "Nuovo" in frmCapitoli and saved goes before the first one in
     ' the worksheet's list and in the computo (chapter lines hold "þ"), and the computo reopens
     ' with both.
     <Fact>
@@ -429,7 +429,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 22: a chapter left empty ("Nuovo", "Salva e Chiudi") is saved as its title line alone;
+    ' A chapter left empty ("Nuovo", "Salva e Chiudi") is saved as its title line alone;
     ' reopened, a click on it in the chapter list threw (no row to scroll to) and its sheet took no
     ' typing. It opens as a new one does: a comment typed on its first row is saved.
     <Fact>
@@ -466,7 +466,7 @@ Public Class FoglioLavoroTests
         FL.Show()
     End Sub
 
-    ' Job 18, cut into another computo: in the reloaded sheet "Taglia" of the right-click menu
+    ' Cut into another computo: in the reloaded sheet "Taglia" of the right-click menu
     ' (ComandiSel_Click, confirmed) takes article 1 (75 x 10,00) out, leaving 33,00, and writes
     ' IOB\Temp\Blocco_Cwd; in a second work folder "Incolla il Blocco Memorizzato" makes it article
     ' 1 there, 750,00 in the sheet and in _Art.
@@ -499,7 +499,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 18: after "Tutto" (bt_SelArticolo, which a click leaves focused) Ctrl+C copies the block:
+    ' After "Tutto" (bt_SelArticolo, which a click leaves focused) Ctrl+C copies the block:
     ' article 1 in IOB\Temp\Blocco_Cwd (the key reached the button and did nothing).
     <Fact>
     Public Sub Blocco_DopoTuttoCtrlCCopia()
@@ -513,7 +513,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 18: with the current row in article 2 (5,50), a page that starts inside article 1 draws
+    ' With the current row in article 2 (5,50), a page that starts inside article 1 draws
     ' its row of 75 with article 1's 10,00, as the page starting on its heading does (it drew 75 x
     ' 5,50): the amount cells of the two drawings are alike.
     <Fact>
@@ -533,7 +533,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 19, quantity from another article: "Q" on the empty row under article 2 (6 x 5,50) and a
+    ' Quantity from another article: "Q" on the empty row under article 2 (6 x 5,50) and a
     ' double click on article 1 in frmRiepilogo add its 75: 81 x 5,50 = 445,50, total 1.195,50;
     ' frmListaRiferimenti lists the link, and 80 typed for article 1 carries over: 86 x 5,50 =
     ' 473,00, total 1.273,00, kept in _Art.
@@ -575,7 +575,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 19, move articles: in frmSpostaArticoli article 2 moved up (formSpostaRighi's arrow) and
+    ' Move articles: in frmSpostaArticoli article 2 moved up (formSpostaRighi's arrow) and
     ' "OK" makes A.002 number 1 and A.001 number 2 in the sheet, the list and _Art, each with its
     ' amount (33,00 and 750,00), total 783,00.
     <Fact>
@@ -605,7 +605,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 19, Medie: lengths 2+3 and widths 1+2 typed in frmMedie and "Salva e Chiudi" give the
+    ' Medie: lengths 2+3 and widths 1+2 typed in frmMedie and "Salva e Chiudi" give the
     ' rows "SviL.di" and "Bsvl.di" with 5 x 3 = 15 under article 1 (150,00); the computo keeps them
     ' and reads them back.
     <Fact>
@@ -640,7 +640,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 19, search and replace: frmCerca opened a second time stays in front of the worksheet
+    ' Search and replace: frmCerca opened a second time stays in front of the worksheet
     ' (its owner); "Sostituisci" puts "Parete" over the "muro" found and finds the next,
     ' "Sostituisci tutto" replaces the rest (any case), and the computo keeps them.
     <Fact>
@@ -667,7 +667,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 22, groups: in frmCapitoli "Gruppo" (titled "Edifici"), "SottoGruppo" and a click in the
+    ' Groups: in frmCapitoli "Gruppo" (titled "Edifici"), "SottoGruppo" and a click in the
     ' yellow column of the group with reference "CdO1" (Corpo d'Opera) give two new chapters whose
     ' titles carry the group, © and the reference; the computo reopens with three chapters.
     <Fact>
@@ -698,7 +698,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 22, safety chapter: ".-Per Voci Sicurezza" gives a VOCI SICUREZZA chapter (it used to be
+    ' Safety chapter: ".-Per Voci Sicurezza" gives a VOCI SICUREZZA chapter (it used to be
     ' dropped on saving); 7 x 10,00 in it are the safety chapters' amount on frmSicurezza's row 2,
     ' once only after recalculations, and it comes back as the safety row. The printed computo reads
     ' each chapter's numbers after "þ", which frmCapitoli did not write (the print threw).
@@ -744,7 +744,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 22 as a user meets it: the worksheet shown modally, as the opening dialog shows it, is
+    ' Chapters as a user meets them: the worksheet shown modally, as the opening dialog shows it, is
     ' enabled again after frmCapitoli's "Salva e Chiudi" (Mono ignored Close() on the hidden
     ' frmCapitoli, and the worksheet it had disabled stayed greyed).
     <Fact>
@@ -780,7 +780,7 @@ Public Class FoglioLavoroTests
         Assert.True(Attivo)
     End Sub
 
-    ' Job 22, Corpo d'Opera on a second subgroup: its reference "CdO2" is kept whole in the
+    ' Corpo d'Opera on a second subgroup: its reference "CdO2" is kept whole in the
     ' chapter's title and shown again (the group number was taken from the chapter above: "O2").
     <Fact>
     Public Sub Capitoli_SecondoSottoGruppoCorpoDOpera_RiferimentoIntero()
@@ -811,7 +811,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 22: "Gruppo" with the first row (a group) current used to read the row above it; it puts
+    ' "Gruppo" with the first row (a group) current used to read the row above it; it puts
     ' a new group, with a subgroup and a chapter of its own, before the first one.
     <Fact>
     Public Sub Capitoli_GruppoSulPrimoRigo()
@@ -834,7 +834,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 22, "Esistenti": FrmCaricaCapitoli on another work folder (…_cwd24) lists its Progetto01
+    ' "Esistenti": FrmCaricaCapitoli on another work folder (…_cwd24) lists its Progetto01
     ' and, with its chapter selected and loaded, the chapter (75 x 10,00 + 6 x 5,50) joins the
     ' new computo: 783,00 in the sheet, _Art and the total of _Prg.
     <Fact>
@@ -875,7 +875,7 @@ Public Class FoglioLavoroTests
         FL.Dispose()
     End Sub
 
-    ' Job 14, demo: with no activation code (VerificaCodiceUtente) the save dialog says the computo
+    ' Demo: with no activation code (VerificaCodiceUtente) the save dialog says the computo
     ' is saved only up to row 52 of chapter 1 (the 50th row with a quantity); "Salva" writes 50
     ' of the 51 rows and nothing after them.
     <Fact>

@@ -1,4 +1,4 @@
-' Jobs 9, 10, 11 and 16 (price lists, web download, price analysis, article by code). The lists
+' Price lists, web download, price analysis, article by code. The lists
 ' live in the program folder (Application.StartupPath\Prezzari); the download tests need the FTP
 ' stand-in that tests/run starts.
 Public Class PrezzariTests
@@ -75,7 +75,7 @@ Public Class PrezzariTests
         Next
     End Sub
 
-    ' Job 9: a user list made in Gestione Prezzari (§<name>\0_Indice and its first chapter), a
+    ' A user list made in Gestione Prezzari (§<name>\0_Indice and its first chapter), a
     ' chapter added and deleted in frmGestioneIndici, and the list order saved to DatiDef.
     <Fact>
     Public Sub GestionePrezzari_PrezzarioUtenteCapitoliEDatiDef()
@@ -119,7 +119,7 @@ Public Class PrezzariTests
         End Try
     End Sub
 
-    ' Job 10: the web list comes from the stand-in's Prezzari/0_Lista, a list is downloaded and
+    ' The web list comes from the stand-in's Prezzari/0_Lista, a list is downloaded and
     ' unzipped, and an article whose list is missing downloads it by itself.
     <Fact>
     Public Sub CaricaPrezzario_ScaricaDallaListaWebEQuandoManca()
@@ -150,7 +150,7 @@ Public Class PrezzariTests
         End Try
     End Sub
 
-    ' Job 10 from the worksheet: an article of the computo whose list is missing. "· INSERISCI
+    ' Web download from the worksheet: an article of the computo whose list is missing. "· INSERISCI
     ' Articoli · Prezzari" downloads it before frmGestioneArticoli opens; there, with the list
     ' removed again, a double-click on the article downloads it and shows its chapter.
     <Fact>
@@ -166,7 +166,7 @@ Public Class PrezzariTests
             MF.FormAvvio.CartellaNuovoCompWord()
             Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
             Dim Voce As New Label With {.Text = "· INSERISCI Articoli" & vbCrLf & "· Prezzari"}
-            ' First visit: S01.002 dropped into the computo and kept (job 15).
+            ' First visit: S01.002 dropped into the computo and kept.
             Dialogo(Sub(G)
                         G.grComputo.Rows.Insert(G.grComputo.RowCount - 1, "", "S01.002", Nome & "¥?¥18,75¥/ Mc --> Mano d'Opera= 15.00% • Sicurezza= 2.00%¥Rilevato stradale¥Rilevato stradale")
                         G.ClicMenu(Nothing, EventArgs.Empty, "salvaechiudi")
@@ -206,8 +206,8 @@ Public Class PrezzariTests
         T.Start()
     End Sub
 
-    ' Job 11 and its rule: the analysis read from its saved form, the totals (materials, transport,
-    ' labour, then safety, overhead and profit) and SALVA back into the article editor.
+    ' The price analysis and its rule: the analysis read from its saved form, the totals (materials,
+    ' transport, labour, then safety, overhead and profit) and SALVA back into the article editor.
     <Fact>
     Public Sub Analisi_TotaliESalvaNellArticolo()
         Prepara()
@@ -235,7 +235,7 @@ Public Class PrezzariTests
         End Try
     End Sub
 
-    ' Job 11, a saved analysis reopened: Sicurezza 2%, typed in the analysis of an article with no
+    ' A saved analysis reopened: Sicurezza 2%, typed in the analysis of an article with no
     ' safety share, goes back into the article with the price, so the reopened analysis shows it
     ' and gives the same 199,22.
     <Fact>
@@ -274,7 +274,7 @@ Public Class PrezzariTests
         AN.Grd = EA.FGrid1
     End Sub
 
-    ' Job 11 by keyboard: a unit cost typed with the decimal comma is read as such (1 x 30,60 =
+    ' Analysis by keyboard: a unit cost typed with the decimal comma is read as such (1 x 30,60 =
     ' 30,60, not 3.060,00), and the unit picked with "Altre" goes into the group being edited
     ' (labour here), not into the materials grid.
     <Fact>
@@ -345,7 +345,7 @@ Public Class PrezzariTests
         F.Dispose()
     End Sub
 
-    ' Job 9, "COPIA da PREZZARI": with a user list's chapter open, the chapter picked in the index
+    ' "COPIA da PREZZARI": with a user list's chapter open, the chapter picked in the index
     ' of another list fills the copy grid (even when PzE already names it), and "COPIA gli Articoli
     ' selezionati" writes the ticked articles, 4 rows each, into the user chapter in place of its
     ' empty placeholder; into Prezzi Interni the code becomes the next Pft number.
@@ -385,7 +385,7 @@ Public Class PrezzariTests
         End Try
     End Sub
 
-    ' Job 9, "AGGIUNGI Articolo - Nuovo" in a user chapter holding only its placeholder: the new
+    ' "AGGIUNGI Articolo - Nuovo" in a user chapter holding only its placeholder: the new
     ' article takes the placeholder's place under its code, and SALVA writes it so. After an
     ' article with a code of digits alone, "12", the new one is "13" (it was "1213").
     <Fact>
@@ -425,7 +425,7 @@ Public Class PrezzariTests
         End Try
     End Sub
 
-    ' Job 9, a chapter renamed in frmGestioneIndici, then "MENU' di AVVIO": "Salva Modifiche"
+    ' A chapter renamed in frmGestioneIndici, then "MENU' di AVVIO": "Salva Modifiche"
     ' writes the new name into 0_Indice.
     <Fact>
     Public Sub GestioneIndici_CapitoloRinominato_SalvaModifiche()
@@ -454,8 +454,8 @@ Public Class PrezzariTests
         End Try
     End Sub
 
-    ' Job 16 and its rule: the chapter index leads a typed code to its chapter file, where the
-    ' article must stand as "code<tab>"; a code that the chapter does not hold is refused.
+    ' An article by code and its rule: the chapter index leads a typed code to its chapter file, where
+    ' the article must stand as "code<tab>"; a code that the chapter does not hold is refused.
     <Fact>
     Public Sub InputCodice_CodiceTrovatoNelCapitoloOppureRifiutato()
         Prepara()
@@ -476,7 +476,7 @@ Public Class PrezzariTests
         End Try
     End Sub
 
-    ' Jobs 15 and 16: a "%" article first in its chapter has no article before it to refer to:
+    ' A "%" article first in its chapter has no article before it to refer to:
     ' the list of reference articles opens empty (it threw) and OK leaves no reference.
     <Fact>
     Public Sub ArticoloDiRiferimento_PercentualePrimoNelCapitolo()
@@ -494,7 +494,7 @@ Public Class PrezzariTests
         R.Dispose()
     End Sub
 
-    ' Job 11, EDITA ARCHIVI: a price typed in the archive being edited takes, SALVA writes the
+    ' EDITA ARCHIVI: a price typed in the archive being edited takes, SALVA writes the
     ' archive under the name given in the name dialog, and the archive menu reads it back.
     <Fact>
     Public Sub EditaArchivi_PrezzoDigitatoSalvatoERiletto()
@@ -544,7 +544,7 @@ Public Class PrezzariTests
         End Try
     End Sub
 
-    ' Job 9: "Prezzi Interni" with no computo lists the internal prices of the work folder picked
+    ' "Prezzi Interni" with no computo lists the internal prices of the work folder picked
     ' (its name as written), and the search of frmGestioneArticoli finds the text in the chapter.
     <Fact>
     Public Sub PrezziInterniECerca_CartellaDiLavoroETestoTrovato()

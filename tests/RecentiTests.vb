@@ -1,4 +1,4 @@
-' Job 3: Progetto01 opened with "Apri" and closed with CHIUDI (the opening dialog comes back)
+' Progetto01 opened with "Apri" and closed with CHIUDI (the opening dialog comes back)
 ' reopens from "Computi Recenti" editable, since no SAL refers to it. The dialogs that CHIUDI shows
 ' in turn stay open under one another, so the job runs on a thread of its own, left behind in this
 ' class's own test host (tests/run).
