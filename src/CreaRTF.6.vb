@@ -156,7 +156,7 @@ Partial Module CreaRTF
         If Flag = "sospensione" Or Flag = "ripresa" Then
             p = (nV - 1) * 3
         End If
-        Dim D1, D2, Sappimedico As String
+        Dim D1, D2, DataUtile As String
         ' Fewer than three items means no complete triple, so both totals stay at zero.
         For j As Short = 0 To vv.Length - 1 Step 3
             If vv.Length < 3 Then Exit For
@@ -287,15 +287,15 @@ Partial Module CreaRTF
 
                         End If
                         PrintLine(Fl, "{" & "\f1\fs24 Data utile per la Ultimazione dei Lavori\tab\tab }")
-                        Sappimedico = ""
+                        DataUtile = ""
                         If gContratto > 0 Then
                             Dim d As Date = CDate(dVerbali.Split("¶")(0).Split("¥")(1))
                             ' The start day counts as day one, hence the -1: 100 contract days
                             ' plus 10 suspended days give the start date plus 109 days.
-                            Sappimedico = CStr(d.AddDays((gContratto + gSospensioni(0) + gProroghe(0) - 1))).ToString()
+                            DataUtile = CStr(d.AddDays((gContratto + gSospensioni(0) + gProroghe(0) - 1))).ToString()
                         End If
 
-                        PrintLine(Fl, "{" & "\f1\fs24\charscalex100 " & Sappimedico & "\par }")
+                        PrintLine(Fl, "{" & "\f1\fs24\charscalex100 " & DataUtile & "\par }")
                     End If
                     PrintLine(Fl, "\pard\s15" & NF & "\nowidctlpar\widctlpar\adjustright ")
                     If NumSal > 0 Then

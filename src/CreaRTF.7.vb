@@ -94,13 +94,13 @@ Partial Module CreaRTF
                 If Index = 3 Then
                     PrintLine(Fl, "{\b\i\f1\fs28 Contratto\cell }")
                     PrintLine(Fl, "\pard \s19\qj\nowidctlpar\widctlpar\intbl\adjustright ")
-                    Dim Pluto As String = DatiProgetto(1, 8)
+                    Dim TestoContratto As String = DatiProgetto(1, 8)
                     ' The submission deed is appended only when both strings are non-empty, giving
                     ' "<contract> e Atto di Sottomissione <deed>".
                     If VarianteUfficiale <> "" And DatiProgetto(1, 9) <> "" Then
-                        Pluto = Pluto & " e Atto di Sottomissione " & DatiProgetto(1, 9)
+                        TestoContratto = TestoContratto & " e Atto di Sottomissione " & DatiProgetto(1, 9)
                     End If
-                    PrintLine(Fl, "{\f1\fs24 " & Pluto)
+                    PrintLine(Fl, "{\f1\fs24 " & TestoContratto)
                     PrintLine(Fl, "\par")
                     PrintLine(Fl, "\cell }")
                     PrintLine(Fl, "\pard\plain \nowidctlpar\widctlpar\intbl\adjustright \fs20\lang1040\cgrid")

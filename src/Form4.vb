@@ -41,16 +41,16 @@ Public Class Form4
 
     Private Sub DataGridView2_DragDrop(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles DataGridView2.DragDrop
         'il drop consente di copiare le righe evidenziate
-        Dim righeDaMarco As Short = DataGridView2.RowCount
+        Dim rigaInserimento As Short = DataGridView2.RowCount
         Dim righeSelezionate As Short = DataGridView1.SelectedRows.Count
         ' Walking bottom up keeps RemoveAt from shifting rows not yet visited. Every insert goes
         ' to the same index, the old row count, so moved rows keep their order: with rows 2 and 5
         ' selected, 5 goes in first and 2 lands above it.
         For I As Short = DataGridView1.RowCount - 1 To 0 Step -1
             If DataGridView1.Rows(I).Selected Then
-                DataGridView2.Rows.Insert(righeDaMarco, New Object() {})
+                DataGridView2.Rows.Insert(rigaInserimento, New Object() {})
                 For J As Short = 0 To DataGridView1.ColumnCount - 1
-                    DataGridView2.Item(J, righeDaMarco).Value = DataGridView1.Item(J, I).Value
+                    DataGridView2.Item(J, rigaInserimento).Value = DataGridView1.Item(J, I).Value
                 Next
                 DataGridView1.Rows.RemoveAt(I)
             End If

@@ -836,23 +836,23 @@ Module Module1
     ''' empty, Prezzi Interni and CorpiDopera always give False.
     ''' </summary>
     Public Function IncidenzeTariffa(Optional ByVal Flag As Short = 0) As Boolean
-        Static IndiceFottuto As String
+        Static IndiceVecchio As String
         Static FlagTariffa As Boolean
         If Flag Then
-            IndiceFottuto = ""
+            IndiceVecchio = ""
             IncidenzeTariffa = False
         ElseIf Indice.StartsWith("§") Or Indice = "" Or Indice = "Prezzi Interni" Or Indice = "CorpiDopera" Then
             IncidenzeTariffa = False
         Else
-            If Indice = IndiceFottuto Then
+            If Indice = IndiceVecchio Then
                 IncidenzeTariffa = FlagTariffa
             Else
-                IndiceFottuto = Indice
+                IndiceVecchio = Indice
                 IncidenzeTariffa = False
                 FlagTariffa = False
                 Dim Y As Short
                 For Y = 1 To UBound(ElTar, 1)
-                    If LCase(IndiceFottuto) = LCase(Trim(ElTar(Y, 1))) Then
+                    If LCase(IndiceVecchio) = LCase(Trim(ElTar(Y, 1))) Then
                         If ElTar(Y, 4) = "%" Then
                             FlagTariffa = True
                             IncidenzeTariffa = True

@@ -533,26 +533,26 @@ ProxElemento:
   End Sub
 
   Private Sub SelezionaAltroGruppo(ByVal sender As Object, ByVal e As System.EventArgs)
-    Dim allaSicurez, allaSicurez1, Msg As String
-    Dim stradiLavoro As String
+    Dim VoceScelta, Suffisso, Msg As String
+    Dim FileRaggruppamento As String
 
-    allaSicurez = CType(sender, MenuItem).Text
+    VoceScelta = CType(sender, MenuItem).Text
     ' The last four characters of Comp are the file suffix, such as "_Gpp".
-    allaSicurez1 = Comp.Substring(Comp.Length - 4)
-    stradiLavoro = Cliente & allaSicurez1
+    Suffisso = Comp.Substring(Comp.Length - 4)
+    FileRaggruppamento = Cliente & Suffisso
     Msg = ""
-    If allaSicurez.StartsWith("Azzera") Then
+    If VoceScelta.StartsWith("Azzera") Then
       Msg = "Sicuro di voler azzerare tutto il contenuto del Raggruppamento in corso ?? "
     Else
-      allaSicurez = allaSicurez.Substring(allaSicurez.IndexOf("R"))
-      Msg = "Sicuro di voler sostituire il Raggruppamento in corso con il contenuto del " & allaSicurez & " ?? "
+      VoceScelta = VoceScelta.Substring(VoceScelta.IndexOf("R"))
+      Msg = "Sicuro di voler sostituire il Raggruppamento in corso con il contenuto del " & VoceScelta & " ?? "
     End If
     ' Confirmation is asked only when the client's file for this suffix exists.
-    If My.Computer.FileSystem.FileExists(stradiLavoro) Then If MsgBox(Msg, MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
+    If My.Computer.FileSystem.FileExists(FileRaggruppamento) Then If MsgBox(Msg, MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
     FGrid1.RowCount = 0 : FGrid2.RowCount = 0
-    If allaSicurez.EndsWith("Capitolato") Then Msg = "_Gpp"
-    If allaSicurez.EndsWith("Programma") Then Msg = "_Crn"
-    allaSicurez = ""
+    If VoceScelta.EndsWith("Capitolato") Then Msg = "_Gpp"
+    If VoceScelta.EndsWith("Programma") Then Msg = "_Crn"
+    VoceScelta = ""
     frmGestioneGruppi.CaricaRaggruppamenti(Cliente & Msg, Nothing)
     CaricaArticoli()
 

@@ -492,14 +492,14 @@ AccodaDoc:
                 PrintLine(Fl, "{\b\f1 \row }")
             End If
 
-            Dim Boh() As Short = {1, 1, 1, 1}
+            Dim Bordi() As Short = {1, 1, 1, 1}
             Dim Ripresa As String = FGrid1.Item(2, I).Value
             Dim Unita As String = FGrid1.Item(3, I).Value
             Dim Preszzo As String = FGrid1.Item(4, I).Value
             Dim LoghiPerc As String = ""
 
-            If Unita <> "" Then Boh = {1, 1, 0, 1}
-            ImpostaTabella({1500, 8279, 9243}, Fl, Boh, Nothing)
+            If Unita <> "" Then Bordi = {1, 1, 0, 1}
+            ImpostaTabella({1500, 8279, 9243}, Fl, Bordi, Nothing)
 
             txTitolo = FGrid1.Item(1, I).Value
             ' SE PREZZO PERCENTUALE, RECUPERO L'ARTICOLO DI RIFERIMENTO 
@@ -540,7 +540,7 @@ AccodaDoc:
                 {{0, 1, 1, 1}, _
                  {0, 0, 1, 0}, _
                  {0, 0, 1, 1}}
-            ImpostaTabella({1500, 8279, 9243}, Fl, Boh, Bord)
+            ImpostaTabella({1500, 8279, 9243}, Fl, Bordi, Bord)
             PrintLine(Fl, "\pard\tqr\tx6470")
             txTitolo = FGrid1.Item(4, I).Value
             CompattaLire(txTitolo)

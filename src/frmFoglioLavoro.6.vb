@@ -89,9 +89,9 @@ Partial Public Class frmFoglioLavoro
         If NumSal > 0 Then
             If CA Or LavoriACorpo(lstQ(SubCor)(0, 0).Value) Then
                 ' CambiaMenu must not alter the pending save state.
-                Dim Onda As Boolean = ComandoSalva
+                Dim SalvaPendente As Boolean = ComandoSalva
                 CambiaMenu()
-                ComandoSalva = Onda
+                ComandoSalva = SalvaPendente
                 EtichetteCorpo()
             End If
         End If

@@ -215,18 +215,18 @@ Public Class frmSicurezza
     ''' row 3. A zero total is shown as an empty cell.
     ''' </summary>
     Private Sub SommaOpzioni()
-        Dim SKummo As Double
+        Dim Totale As Double
         Dim CurC As String, CurT As String
 
         For i As Short = 0 To 2
             CurC = FGrid1.Item(1, i).Value
             CurT = FGrid1.Item(3, i).Value
             CompattaLire(CurT)
-            If CurC = "+" Then SKummo += Val(CurT)
+            If CurC = "+" Then Totale += Val(CurT)
         Next
 
-        CurC = Formatta(SKummo)
-        If SKummo = 0 Then CurC = ""
+        CurC = Formatta(Totale)
+        If Totale = 0 Then CurC = ""
         FGrid1.Item(3, 3).Value = CurC
     End Sub
 
