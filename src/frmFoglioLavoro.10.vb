@@ -197,9 +197,6 @@ Partial Public Class frmFoglioLavoro
             End If
         Else
             vM = 0
-            ' The percentage safety share (SM(2) = "5") is also set above, so it applies whatever
-            ' the labour mode.
-            If SM(2) = "5" Then vS = Val(SM(1)) * T / 100
             If SM(5) = "5" Then vM = Val(SM(4)) * T / 100
         End If
         vSicurezza = vS
