@@ -43,8 +43,9 @@ Partial Module CreaRTF
             Lst.Insert(Flag - 1, riga & Chr(1) & TotCap.ToString)
         Next
 
-        ' Incidences are computed against this Totale, which is the previous SAL totals plus the
-        ' current total.
+        ' Incidences are computed against this Totale: the contract amount, or for the last or
+        ' final SAL the previous SAL totals plus the current total.
+        Totale = ImportoContratto
         If frmStampaDocumenti.chUltimo.Checked Or frmStampaDocumenti.chFinale.Checked Then
             Dim ImpSAL As Double = TotSalPrecedenti(0) + TotalGen(0)
 

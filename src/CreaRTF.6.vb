@@ -149,6 +149,8 @@ Partial Module CreaRTF
         ' the contract days. Items within each part are separated by "¥".
         gContratto = Val(dVerbali.Split("¶")(2).Split("¥")(0))
         Dim vv As String() = dVerbali.Split("¶")(1).Split("¥")
+        ' A last suspension with no resumption yet is saved without it: padded to a full triple.
+        If vv.Length Mod 3 = 1 Then ReDim Preserve vv(vv.Length + 1)
         gSospensioni(0) = 0
         gProroghe(0) = 0
         Dim p As Short = vv.Length - 1

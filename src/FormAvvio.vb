@@ -339,7 +339,7 @@ Public Class FormAvvio
         For RigaSal As Short = 0 To FGrid1.RowCount - 1
             Label1 = FGrid1.Item(1, RigaSal).Value
             If Not Label1.StartsWith("S") Then Continue For
-            If Ultimo > -1 Then                                             'Legge l'ultimo SAL precedente non corretto.
+            If Ultimo > -1 And RigaSal > 0 Then                             'Legge l'ultimo SAL precedente non corretto.
                 Ultimo = 0
                 Dim Appo3 = FGrid1.Item(1, RigaSal - 1).Value
                 Appo3 = Appo3.Replace("*", "")

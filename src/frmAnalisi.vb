@@ -491,13 +491,16 @@ Public Class frmAnalisi
 
         If FormArchivi Is Me Then
 
-            F = IO.File.CreateText(Application.StartupPath & "\Prezzari\#perAnalisi\0_Indice")
+            NomeArchivioSplit(lbMateriali, A, "")
+            F = IO.File.CreateText(Application.StartupPath & "\Prezzari\#perAnalisi\" & A & "\0_Indice")
             F.WriteLine(mi.Text)
             F.Flush()
             F.Close()
-            NomeArchivioSplit(lbMateriali, A, "")
             ApreFile(A, mi.Text)
-            oldMateriali = mi.Text
+            ' The pick becomes the default of the archive shown, which the active group set.
+            If A = "Materiali" Then oldMateriali = mi.Text
+            If A = "Trasporti e Noli" Then oldTrasporti = mi.Text
+            If A = "Mano d'Opera" Then oldManodopera = mi.Text
 
         Else
 
@@ -834,6 +837,7 @@ Public Class frmAnalisi
 
         Dim r As RadioButton = sender
         If r.Checked Then Exit Sub
+        r.Checked = True
         Somma(-1)
         FMenu.lbSalva.Enabled = True
         FMenu.lbAnnulla.Enabled = True

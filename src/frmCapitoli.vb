@@ -1354,7 +1354,7 @@ Public Class frmCapitoli
         If A < SubNum Then
             Dim T As String = "Vuoi davvero eliminare uno o alcuni dei Capitoli dal Computo corrente?"
             T &= vbCrLf & vbCrLf & "N.B.: Le modifiche effettuate in questa sede saranno definitive solo dopo il salvataggio del Computo dal Foglio di Lavoro."
-            If MsgBox(T, vbYesNo) = vbNo Then Exit Sub
+            If MsgBox(T, vbYesNo) = vbNo Then I = -1 : Exit Sub
         End If
         ' The form is hidden before RimuoveGruppi strips the header rows from the grid.
         Me.Visible = False

@@ -184,10 +184,10 @@ Public Class frmEditaArticoli
             Dim B As String = (Cod.ToLower).Replace(" ", "")    ' Cod è il codice Articolo digitato nella casella di testo
             If A = B Then
                 MsgBox("Il codice digitato risulta già assegnato")
-                ' On a match the stored spelling replaces the typed one. With no match the sub
-                ' returns without touching txtCodice.
-                Cod = G.Item(0, l).Value
-                GoTo PassoSuccessivo
+                ' On a match the code is refused: Cod is cleared, so the caller keeps the code
+                ' input open. With no match the sub returns without touching txtCodice.
+                Cod = ""
+                Exit Sub
             End If
         Next
         Exit Sub

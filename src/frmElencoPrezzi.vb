@@ -653,11 +653,13 @@ Stop
         PrintLine(Fl, "\par Che \tab durante lo svolgimento dei lavori si è reso necessario eseguire alcuni lavori " _
                   & "per la cui contabilizzazione mancano i relativi prezzi unitari dalla lista allegata al sopracitato Contratto d'Appalto; ")
 Stop
-        ' Reads the second "¶" field of dVerbali, whose "¥" list needs at least three items. The
-        ' third from last is the date, so "a¥b¥c¥d" gives "b".
+        ' Reads the second "¶" field of dVerbali, a "¥" list of triples. The third from last is the
+        ' date of the last suspension, so "a¥b¥c¥d¥e¥f" gives "d"; a last suspension with no
+        ' resumption yet is saved alone ("a¥b¥c¥d" gives "d").
         Str = dVerbali.Split("¶")(1)
         If Str <> "" Then
             I = Str.Split("¥").Length
+            If I Mod 3 = 1 Then I += 2
             Str = Str.Split("¥")(I - 3)
         End If
         If Str <> "" Then

@@ -127,7 +127,6 @@ Partial Public Class frmFoglioLavoro
         For J = Inizio To VScrollBar1.Maximum
             ScriveRigoMedie(J, J - Inizio)
             H = H + hCar
-            If GrSub.Item(0, J).Value = ChrW(15) Then Stop
             If GrSub.Item(1, J).Value = ChrW(15) Then
                 ' J goes back to the closing row of the block, counted from the block start plus
                 ' the rows written; its column 2 text becomes the label text.

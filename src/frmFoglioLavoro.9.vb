@@ -343,7 +343,7 @@ Partial Public Class frmFoglioLavoro
             IncidenzeSM2(Ty, 0)
             ' The value is rounded through the money format before being stored as the total.
             TotalGen(2) = Val(vSicurezza.ToString(nMoneta(""), nfi))
-            S = TotalGen(2)
+            S += TotalGen(2)
             ' In mode "4" safety is derived from its incidence and capped at SM(0); labour below
             ' is capped at SM(3) the same way.
             If S > Val(SM(0)) Then S = Val(SM(0))

@@ -1379,7 +1379,7 @@ fine_apertura:
         End If
         My.Computer.FileSystem.CopyDirectory(CartellaCorrente, Nome)
         'La Nuova Cartella viene già Selezionata
-        PzE = CartellaCorrente & "\0_In1"
+        PzE = Nome & "\0_In1"
         If IO.File.Exists(PzE) Then
             'Esiste un Elenco Prezzi allegato
             Indice = "Prezzi Interni"

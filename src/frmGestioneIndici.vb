@@ -393,7 +393,6 @@ Public Class frmGestioneIndici
 
     Private Sub btnEditaCap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditaCap.Click
         Dim StatoPulsante As Boolean = True
-        btnSalva.Enabled = False
         ' The "EDITA"/"CHIUDI" prefix of this text is tested elsewhere as the edit state, so any
         ' new caption must keep those prefixes.
         If btnEditaCap.Text.StartsWith("EDITA") Then
@@ -407,6 +406,7 @@ Public Class frmGestioneIndici
             StatoPulsante = False
             If btnSalva.Enabled Then SalvaIndice()
         End If
+        btnSalva.Enabled = False
         btnAggiunge.Enabled = StatoPulsante
         btnElimina.Enabled = StatoPulsante
         FEdit.Visible = StatoPulsante : FEdit.BringToFront()

@@ -126,7 +126,7 @@ Public Class frmInputGenerico
                 End If
                 S = A
                 Fc = New Point(Left + FEdit.Left + FEdit.Width + 2, Top + FEdit.Top - 30)
-                Stop
+                VisualizzaCalendario(Fc, S, AAMMDD, True)
                 If S = "-" Then S = ""
                 FGrid1.CurrentCell.Value = S
                 FEdit.TestoEdit() = S

@@ -196,6 +196,8 @@ Disponi:
             End If
         Next
 
+        ' With no price-list folder yet (a fresh install opened read-only) there is nothing to list.
+        If Not Directory.Exists(PxU) Then Exit Sub
         Dim DirInDir() As String = Directory.GetDirectories(PxU), Ind As Short
 
         For t As Short = 0 To DirInDir.Length - 1
@@ -238,7 +240,7 @@ Disponi:
             UnitaMisura(2) &= "¥" & DirArray(j)
         Next
 
-        UnitaMisura(2) = UnitaMisura(2).Substring(1)
+        UnitaMisura(2) = Mid(UnitaMisura(2), 2)
 
         Ind = 0 : NomePXU = FGrid1.Item(0, 0).Value
         If NomePXU = "" Then Ind = 2 : NomePXU = FGrid1.Item(2, 0).Value

@@ -2097,14 +2097,6 @@ Public Class frmQuadroEconomico
                         ' are kept with a period.
                         FGrid1(8, R).Value = Formatta(Val(St) * Val(Rif) / 100, "", "")
                     End If
-                    ' A sub-chapter followed by sub-items has no amount of its own. Its column 8
-                    ' is cleared, and RS remembers it until the sum of its items is known.
-                    If FGrid1(3, R + 1).Value <> "" Then
-                        FGrid1(8, R).Value = ""
-                        RS = R
-                        Continue For
-                    End If
-
                     ' Reaching the next sub-chapter closes the previous group. Its sub-item sum
                     ' goes into the remembered row and into the chapter total. A sum of zero
                     ' leaves that cell empty.
@@ -2112,6 +2104,13 @@ Public Class frmQuadroEconomico
                         FGrid1(8, RS).Value = Formatta(IZ, "", "")
                         PF = PF + IZ
                         IZ = 0
+                    End If
+                    ' A sub-chapter followed by sub-items has no amount of its own. Its column 8
+                    ' is cleared, and RS remembers it until the sum of its items is known.
+                    If FGrid1(3, R + 1).Value <> "" Then
+                        FGrid1(8, R).Value = ""
+                        RS = R
+                        Continue For
                     End If
                 End If
             End If

@@ -66,9 +66,9 @@ Public Class frmReportSal
             Rg = FGrid1.Rows.Count - 1
             ' The base excludes ManoC and SicC: (10000 - 2000 - 500) at 10% gives 750.
             FGrid1(4, Rg).Value = Formatta((TotLC - ManoC - SicC) * Math.Abs(prcRibasso) / 100, "", "")
-            ' Subtracts the discount parsed back from its formatted cell, so the net matches the
-            ' figure shown: 10000 - 750 = 9250.
-            TotLC = TotLC - Val(CompattaMoneta(FGrid1(4, Rg).Value))
+            ' Subtracts the discount, or adds the increase, parsed back from its formatted cell, so
+            ' the net matches the figure shown: 10000 - 750 = 9250.
+            If prcRibasso > 0 Then TotLC += Val(CompattaMoneta(FGrid1(4, Rg).Value)) Else TotLC -= Val(CompattaMoneta(FGrid1(4, Rg).Value))
 
             FGrid1(5, Rg).Value = Formatta(TotLC, "", "")
             FGrid1(6, Rg).Value = FGrid1(5, Rg).Value

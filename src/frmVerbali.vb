@@ -478,9 +478,10 @@ Public Class frmVerbali
         Dim minore As String = frmStampaDocumenti.lbDataSal.Text
         If NumSal = 0 Then minore = "01/01/9000"
         vvv = dVerbali.Split("¶")(1).Split("¥")
-        ' Pads a one-field section to a full triple so vvv(I+1) and vvv(I+2) can be read. An empty
-        ' section still stops at the first check.
-        If vvv.Length = 1 Then ReDim Preserve vvv(2)
+        ' Pads a section that ends on a suspension with no resumption (1, 4, 7 ... fields) to full
+        ' triples so vvv(I+1) and vvv(I+2) can be read. An empty section still stops at the first
+        ' check.
+        If vvv.Length Mod 3 = 1 Then ReDim Preserve vvv(vvv.Length + 1)
         For I As Short = 0 To vvv.Length - 1 Step 3
             If vvv(I) = "" Then Exit For
             Dim T As String = ""

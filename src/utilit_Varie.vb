@@ -100,10 +100,10 @@ Module UtilitàVarie
                             End If
                         End If
                     Case "tag"
-                        ' Tag must convert to a number in Short range. The "00" padding makes the
-                        ' sort follow the tag, e.g. 3 gives "03txtA", which sorts before "12txtB".
-                        ' This holds for tags from 0 to 99 only.
-                        If LsO(I).Tag <> "" Then
+                        ' Only numeric tags are listed, and they must be in Short range. The "00"
+                        ' padding makes the sort follow the tag, e.g. 3 gives "03txtA", which sorts
+                        ' before "12txtB". This holds for tags from 0 to 99 only.
+                        If IsNumeric(LsO(I).Tag) Then
                             X = LsO(I).Tag
                             ReDim Preserve ListaNomi(J)
                             ListaNomi(J) = X.ToString("00") & N0

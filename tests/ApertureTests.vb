@@ -324,6 +324,9 @@ Public Class ApertureTests
         File.WriteAllLines(Path.Combine(V, "Progetto01_Prz"), {
             String.Join(vbTab, {"1", "", "E01.001", "6.85", "1", "2", "Mc", "60.00", "", "", "", "", "", "", "Scavo di sbancamento", "Scavo", "Prova Edile 2024", "", "", "", "", "28.00", "2.50"}),
             String.Join(vbTab, {"2", "", "", "100.00", "1", "5", "Mq", "2.40", "", "", "", "", "", "", "Tramezzo in laterizio", "Tramezzo", "", "", "", "", "", "30.00", "1.00"})})
+        ' The folder's own price list (0_In1), a record of four rows.
+        File.WriteAllLines(Path.Combine(V, "0_In1"), {"Np001" & vbTab & "Tramezzo in laterizio", "Testo Ridotto" & vbTab & "Tramezzo",
+            "100,00" & vbTab & "/ Mq --> Mano d'Opera= 30.00% • Sicurezza= 1.00%", "Analisi Prezzo"})
         Dim GA = Apertura(V)
         GA.Hide()
         Risponde(DialogResult.OK)
@@ -351,6 +354,8 @@ Public Class ApertureTests
         Assert.Equal("Progetto01", File.ReadAllLines(Path.Combine(N24, "DatiGenerali"))(0))
         Assert.True(File.Exists(Path.Combine(N24, "Variante01_Prg")))
         Assert.False(File.Exists(Path.Combine(N24, "0_dgl")) Or File.Exists(Path.Combine(N24, "Progetto01_Prz")))
+        ' The price list is read and removed in the copy; the old folder keeps its own.
+        Assert.Equal({True, False}, {File.Exists(Path.Combine(V, "0_In1")), File.Exists(Path.Combine(N24, "0_In1"))})
         Dim Art() As String = File.ReadAllLines(Path.Combine(N24, "ArticoliLavoro"))
         Assert.Equal("Prova Edile 2024¶E01.001¶", Art(0))
         Assert.Equal(vbTab & vbTab & "6.85" & vbTab & vbTab & vbTab & "Mc" & New String(vbTab(0), 8) & "Scavo di sbancamento" & vbTab & "Scavo" & New String(vbTab(0), 4) & "28.00" & vbTab & vbTab & "2.50", Art(1))

@@ -31,6 +31,12 @@ Public Class AvvioTests
         Assert.Equal("X", F.FGrid1(0, 0).Value)
         Assert.Equal("Mario Rossi", F.FGrid1(3, 0).Value)
         Assert.Equal({1S, 1S, 1S}, CompWord24.Module1.numCm)
+        ' A folder whose only computo with its _Prg is a SAL: the SAL heads the list.
+        Dim C2 As String = CartellaDiProva()
+        ScriveComputo(C2, "Sal_01", Prg)
+        CompWord24.CartellaCorrente = C2
+        F.CartellaNuovoCompWord()
+        Assert.Equal("Sal_01", F.FGrid1(1, 0).Value)
     End Sub
 
 End Class

@@ -219,6 +219,12 @@ Public Class DocumentiTests
         For Each Importo In {"IMPORTO dei LAVORI di PROGETTO", "2.910,06", "1.500,00", "1.700,00", "4.610,06"}
             Assert.Contains(Importo, Testo)
         Next
+        ' A sub-item under the next sub-chapter too: each group keeps its own sum.
+        Dim A As Integer = Rigo("Allacciamenti ai pubblici servizi")
+        G.Rows.Insert(A + 1, 1)
+        G(3, A + 1).Value = "1" : G(4, A + 1).Value = "Rete idrica" : G(7, A + 1).Value = "300,00"
+        Chiama(Q, "CalcolaRighi", 0S)
+        Assert.Equal({"1.500,00", "300,00", "2.000,00"}, {G(8, Rigo("Indagini")).Value, G(8, A).Value, G(9, Rigo("SOMME A DISPOSIZIONE DELL'AMMINISTRAZIONE:")).Value})
         Q.Dispose()
         FL.Dispose()
     End Sub
@@ -320,9 +326,16 @@ Public Class DocumentiTests
         Dim E = CompWord24.My.MyProject.Forms.frmElencoPrezzi
         E.AttoAggiuntivo = True
         E.Show()
-        Chiama(E, "ClicMenu", Etichetta("Atto di Sottomissione"), EventArgs.Empty)
+        ' The works are suspended (a suspension with no resumption yet): the deed names its date.
+        Dim Verbali As String = CompWord24.dVerbali, V() As String = Verbali.Split("¶"c)
+        V(1) = "07/04/2025" : CompWord24.dVerbali = String.Join("¶", V)
+        Try
+            Chiama(E, "ClicMenu", Etichetta("Atto di Sottomissione"), EventArgs.Empty)
+        Finally
+            CompWord24.dVerbali = Verbali
+        End Try
         Dim Testo As String = Documento(C, "Variante01_AttoAggiuntivo.Rtf")
-        For Each Dato In {"ATTO DI SOTTOMISSIONE", "E01.003", "145,60", "2.910,06", "3.328,00", "417,94"}
+        For Each Dato In {"ATTO DI SOTTOMISSIONE", "E01.003", "145,60", "2.910,06", "3.328,00", "417,94", "regolare verbale in data 07/04/2025"}
             Assert.Contains(Dato, Testo)
         Next
         Assert.DoesNotContain("152,30", Testo)
@@ -430,6 +443,12 @@ Public Class DocumentiTests
             R.CaricaDatiSal()
             Assert.Equal({"01", "1.619,28", "161,93", "1.457,35"}, {R.FGrid1(0, 0).Value, R.FGrid1(1, 0).Value, R.FGrid1(4, 0).Value, R.FGrid1(5, 0).Value})
             R.Dispose()
+            ' A positive rate is an increase (Aumento): it is added to the net.
+            CompWord24.prcRibasso = 10
+            R = New CompWord24.frmReportSal
+            R.CaricaDatiSal()
+            Assert.Equal({"Aumento", "161,93", "1.781,21"}, {R.FGrid1.Columns(4).HeaderText, R.FGrid1(4, 0).Value, R.FGrid1(5, 0).Value})
+            R.Dispose()
         Finally
             CompWord24.prcRibasso = 0
         End Try
@@ -445,13 +464,26 @@ Public Class DocumentiTests
             Dim F As String = Path.Combine(C, S.Split(" "c)(0) & "_Prg")
             Dim Prg() As String = File.ReadAllLines(F)
             Prg(4) = S.Split(" "c)(1) & Prg(4).Substring(Prg(4).IndexOf("¶"))
+            ' SAL 2 carries 20,00 of safety up to it (the first field of line 3).
+            If S.StartsWith("Sal_02") Then Prg(3) = "20.00" & Prg(3)
             File.WriteAllLines(F, Prg)
         Next
-        Apre(C, "Sal_03")
+        Dim FL = Apre(C, "Sal_03")
         Dim R As New CompWord24.frmReportSal
         R.CaricaDatiSal()
         Assert.Equal({"1.000,00", "1.500,00", "3.119,28"}, {R.FGrid1(6, 0).Value, R.FGrid1(6, 1).Value, R.FGrid1(6, 2).Value})
         R.Dispose()
+        ' Safety as a share of a budgeted 300,00 (mode 4): this SAL's share of the contract
+        ' (300 x 1.619,28 / 2.910,06 = 166,93) adds to the 20,00 of the SALs before.
+        Dim SM() As String = CompWord24.Module1.SM
+        CompWord24.Module1.SM = SM.Clone
+        Try
+            CompWord24.Module1.SM(0) = "300" : CompWord24.Module1.SM(2) = "4"
+            FL.chRibasso_Click(FL.chIncrementi, EventArgs.Empty)
+            Assert.Equal("186,93", FL.ssTotSicurezza.Text)
+        Finally
+            CompWord24.Module1.SM = SM
+        End Try
         CompWord24.My.MyProject.Forms.frmFoglioLavoro.Dispose()
     End Sub
 
@@ -939,6 +971,21 @@ Public Class DocumentiTests
                 Assert.Contains(Dato, Testo)
             Next
         Next
+        ' A second suspension with no resumption yet: saved, read back and printed, then removed.
+        Chiama(V, "btnAggiungi_Click", V.btnAggiungi, EventArgs.Empty)
+        V.GrSospensioni(2, 3).Value = "02/05/2025"
+        V.SalvaAnnulla("salva")
+        MF.frmStampaDocumenti.Dispose()
+        MF.frmFoglioLavoro.Dispose()
+        CompWord24.dVerbali = ""
+        CompWord24.DatiGeneraliLegge()
+        Apre(C, "Sal_01")
+        MF.frmStampaDocumenti.Show()
+        V = MF.frmVerbali
+        Assert.Equal("02/05/2025", V.GrSospensioni(2, 3).Value)
+        Chiama(V, "FGrid4_CellMouseUp", V.FGrid4, New DataGridViewCellMouseEventArgs(0, 1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Assert.Contains("SOSPENSIONE dei LAVORI n° 2", Documento(C, "Sal_01_sospensione02.Rtf"))
+        Chiama(V, "btnAggiungi_Click", V.btnRimuovi, EventArgs.Empty)
         Ultimazione(V, "20/06/2025")
         Assert.Equal("20/06/2025", V.lbDataUltimazione.Text)
         MF.frmStampaDocumenti.Dispose()

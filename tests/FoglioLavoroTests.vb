@@ -426,6 +426,31 @@ Public Class FoglioLavoroTests
         FL = CompWord24.My.MyProject.Forms.frmFoglioLavoro
         Chiama(FL, "frmFoglioLavoro_Load", FL, EventArgs.Empty)
         Assert.Equal(2, FL.GrCapitoli.RowCount)
+        ' A chapter removed, then "Salva" answered No: the list stays open; put back, it saves.
+        Dim Aperto As Boolean = False
+        Dim T2 As New Timer With {.Interval = 300}
+        AddHandler T2.Tick, Sub(o, e)
+                                If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
+                                T2.Stop()
+                                Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                                Dim Rigo = FC.FGrid1.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells(1).Value) = 2)
+                                Rigo.Visible = False
+                                Dim No As New Timer With {.Interval = 200}
+                                AddHandler No.Tick, Sub()
+                                                        For Each F In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name.Contains("MessageBox")).ToArray
+                                                            No.Stop() : F.DialogResult = DialogResult.No
+                                                        Next
+                                                    End Sub
+                                No.Start()
+                                FC.ClicMenu(New Label With {.Text = "Salva"}, EventArgs.Empty)
+                                Aperto = FC.Visible AndAlso FC.DialogResult = DialogResult.None
+                                Rigo.Visible = True
+                                If Aperto Then FC.ClicMenu(New Label With {.Text = "Salva"}, EventArgs.Empty)
+                            End Sub
+        T2.Start()
+        Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+        Assert.True(Aperto)
+        Assert.Equal(2, FL.GrCapitoli.RowCount)
         FL.Dispose()
     End Sub
 

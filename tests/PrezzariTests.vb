@@ -108,6 +108,25 @@ Public Class PrezzariTests
             Assert.False(File.Exists(Dir & "\ZQ02"))
             Assert.Equal(2, File.ReadAllLines(Dir & "\0_Indice").Count(Function(l) l <> ""))
 
+            ' No list holds a units file, then no price-list folder at all (a fresh install opened
+            ' read-only): the lists are read all the same.
+            Dim Unità() As String = Directory.GetFiles(SP, "0_Unità.txt", SearchOption.AllDirectories), Liste As New List(Of String)(CompWord24.ListaPrezzari)
+            For Each U In Unità : File.Move(U, U & ".x") : Next
+            Try
+                For Each Cartella In {True, False}
+                    CompWord24.ListaPrezzari.Clear()
+                    If Not Cartella Then Directory.Move(SP, SP.TrimEnd("\"c) & "x")
+                    Dim P As New CompWord24.frmPrezzari
+                    P.LeggeTariffe()
+                    Assert.Equal(Cartella, P.FGrid1.RowCount > 1)
+                    P.Dispose()
+                Next
+            Finally
+                If Directory.Exists(SP.TrimEnd("\"c) & "x") Then Directory.Move(SP.TrimEnd("\"c) & "x", SP)
+                For Each U In Unità : File.Move(U & ".x", U) : Next
+                CompWord24.ListaPrezzari.Clear() : CompWord24.ListaPrezzari.AddRange(Liste)
+            End Try
+
             ' The list order is what DatiDef keeps (line 2), user lists included.
             MF.FormAvvio.SalvaDefault(1, MF.frmPrezzari.FGrid1, Nothing)
             Assert.StartsWith("§" & Nome & "/", File.ReadAllLines(CompWord24.FileDef)(1))
@@ -229,6 +248,19 @@ Public Class PrezzariTests
             ' The three sections come back as they were read (the form still lives: its archive,
             ' #perAnalisi, is installed and the caret's native call is found).
             Assert.Equal(A, EA.txtAnalisi.Text)
+            ' A press on "##.00" rounds (down, the default) with the option just chosen.
+            Chiama(AN, "optArrotonda1_MouseDown", AN.optArrotonda3, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            Assert.Equal("114,00", AN.lbImporto.Text)
+            ' An archive picked from the menu while transport is the active group becomes the
+            ' transport default; the materials group still opens its own.
+            AN.FGrid2.CurrentCell = AN.FGrid2(0, 0)
+            AN.FGrid1_CellMouseUp(AN.FGrid2, Nothing)
+            AN.GetType.GetField("FormArchivi", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(AN, AN)
+            Chiama(AN, "SelezionaMateriali", New MenuItem("Trasporti"), EventArgs.Empty)
+            Assert.Equal("Trasporti", File.ReadAllLines(SP & "#perAnalisi\Trasporti e Noli\0_Indice")(0))
+            AN.FGrid1.CurrentCell = AN.FGrid1(0, 0)
+            AN.FGrid1_CellMouseUp(AN.FGrid1, Nothing)
+            Assert.Equal("Materiali --> Materiali", AN.lbMateriali.Text)
         Finally
             CompWord24.Indice = OldIndice
             AN.Dispose() : EA.Dispose()
@@ -408,6 +440,12 @@ Public Class PrezzariTests
                                        Dim EA = MF.frmEditaArticoli
                                        If Not EA.Visible Then Exit Sub
                                        T.Stop()
+                                       If Caso(0) = "12" Then
+                                           ' The code of the article already there is refused and not taken.
+                                           Risponde(DialogResult.OK)
+                                           EA.txtCodice.Text = "12"
+                                           Chiama(EA, "btnSalva_Click", EA.btnOK2, EventArgs.Empty)
+                                       End If
                                        Codice = CStr(EA.FGrid1(1, 0).Value)
                                        EA.FGrid1(1, 1).Value = "Rasatura" : EA.FGrid1(1, 3).Value = "Mq" : EA.FGrid1(1, 4).Value = "9,00"
                                        EA.btnOK.PerformClick()
@@ -448,6 +486,14 @@ Public Class PrezzariTests
             T.Start()
             GI.ControlloModifiche(Esito)
             Assert.Contains("ZI01" & vbTab & "Intonaci", File.ReadAllLines(Dir & "\0_Indice"))
+            ' Renamed in edit mode, and edit mode closed with its own button: saved too (the form
+            ' loaded, as Gestione Prezzari shows it).
+            Chiama(GI, "frmGestioneIndici_Load", GI, EventArgs.Empty)
+            GI.PopolaGrigliaIndice("", Nothing, False)
+            Chiama(GI, "btnEditaCap_Click", GI.btnEditaCap, EventArgs.Empty)
+            GI.FGrid1(2, 0).Value = "Murature" : GI.btnSalva.Enabled = True
+            Chiama(GI, "btnEditaCap_Click", GI.btnEditaCap, EventArgs.Empty)
+            Assert.Contains("ZI01" & vbTab & "Murature", File.ReadAllLines(Dir & "\0_Indice"))
         Finally
             CompWord24.Indice = OldIndice
             If Directory.Exists(Dir) Then Directory.Delete(Dir, True)
