@@ -393,11 +393,11 @@ Public Class frmCapitoli
             'CALCOLO TOTALI INCIDENZA SICUREZZA
             If SM(2) = "4" Then 'PER GRUPPO CORPO D'OPERA
                 frmFoglioLavoro.IncidenzeSM2(TotRibInc(0, A), 0)
-                TotRibInc(2, A) += Val(vSicurezza.ToString(nMoneta(""), nfi))
+                TotRibInc(2, A) = Val(vSicurezza.ToString(nMoneta(""), nfi))
             End If
             If SM(5) = "4" Then 'PER GRUPPO CORPO D'OPERA
                 frmFoglioLavoro.IncidenzeSM2(TotRibInc(0, A), 0)
-                TotRibInc(3, A) += Val(vSicurezza.ToString(nMoneta(""), nfi))
+                TotRibInc(3, A) = Val(vManoDopera.ToString(nMoneta(""), nfi))
             End If
             I = lstQ(A)(0, 0).Value
             T = I
@@ -1201,7 +1201,7 @@ Public Class frmCapitoli
                             ' for rows already processed. A reference to a subchapter that now
                             ' comes later, or was dropped, finds 0 and is cancelled.
                             If NuovoCor(RSubCor) = RSubCor Then
-                                frmFoglioLavoro.StringaRiferimenti(S, RCor, 0)
+                                frmFoglioLavoro.StringaRiferimenti(S, RCor + frmFoglioLavoro.numPrez, 0)
                             ElseIf NuovoCor(RSubCor) = 0 Or NuovoCor(RSubCor) > R + 1 Then
                                 frmFoglioLavoro.QuantitàVoce_Annullata(S, R + 1, Z, "")
                             Else
@@ -1284,7 +1284,7 @@ Public Class frmCapitoli
             If R = FGrid1.Rows.Count - 1 And R < SubNum - 1 Then Flag = -1
 
             If Corpo > 0 And Corpo <= SubNum Then
-                For F = 0 To UB - 1
+                For F = 0 To UB
                     OldSubTitolo(F, R + 1) = frmFoglioLavoro.datiSub(F, Corpo)
                 Next
             End If
@@ -1325,8 +1325,8 @@ Public Class frmCapitoli
         ' On a structural change, the per-subchapter data gathered above by new position replaces
         ' datiSub.
         If Flag = -1 Then
-            For R = 0 To FGrid1.RowCount - 1
-                For F = 1 To UB
+            For R = 1 To FGrid1.RowCount
+                For F = 0 To UB
                     frmFoglioLavoro.datiSub(F, R) = OldSubTitolo(F, R)
                 Next
             Next
@@ -1493,7 +1493,6 @@ Public Class frmCapitoli
                 R = K
                 Exit For
             End If
-            Stop
             If K = FGrid1.RowCount - 2 Then
                 R = K + 1
                 Exit For

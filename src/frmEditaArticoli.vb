@@ -644,7 +644,7 @@ PassoSuccessivo:
         Panel1.Top = X
         Me.Height += X
         ' se la procedura "INCIDENZE PREZZO" non è attivata la grid relativa non serve
-        If Panel3.Visible = False Then Me.Height = Me.Height - (Panel3.Height + 7)
+        If Not (Indice = "Prezzi Interni" Or Indice.StartsWith("§")) Then Me.Height = Me.Height - (Panel3.Height + 7)
 
         '-------------------------------
     End Sub
@@ -718,10 +718,11 @@ PassoSuccessivo:
             btnUndo.Enabled = False
             btnRedo.Enabled = True
         ElseIf sender Is btnRedo Then
-            FGrid1.Item(1, 4).Value = ClippUndo(0)
-            FGrid1.Item(1, 5).Value = ClippUndo(1)
-            FGrid1.Item(1, 6).Value = ClippUndo(2)
-            txtAnalisi.Text = ClippUndo(3)
+            ' Redo takes back the values that Undo put onto the shared clipboard.
+            FGrid1.Item(1, 4).Value = Clipp(0)
+            FGrid1.Item(1, 5).Value = Clipp(1)
+            FGrid1.Item(1, 6).Value = Clipp(2)
+            txtAnalisi.Text = Clipp(3)
             FormAvvio.lbCopiaAnalisi.Text = Clippimento
             btnUndo.Enabled = True
             btnRedo.Enabled = False

@@ -936,7 +936,6 @@ no_creazione:
                 frmFoglioLavoro.SalvaComputo(0, "?")
                 SAL = msgResult <> "Annulla"
                 If Not SAL Then
-                    Stop
                     Cliente = "**" & Cliente
                     'Se rispondo che annullo il Salvataggio del Computo
                     'non devo uscire ma continuare a lavorare in questo computo
@@ -1676,11 +1675,9 @@ fine_vecchio_compword:
 
         Dim DirDest As String = Application.StartupPath & "\Prezzari"
         IO.Directory.CreateDirectory(DirDest)
-        Stop
         DirDest &= "\" & Path.GetFileName(A)
         ' Drops the four-character extension: "Prezzario.zip" gives "Prezzario".
         DirDest = DirDest.Substring(0, DirDest.Length - 4)
-        Stop
         If IO.Directory.Exists(DirDest) Then
             IO.Directory.Delete(DirDest, True)
         End If

@@ -33,10 +33,10 @@ Public Class frmGestioneIndici
         Else
             Exit Sub
         End If
-        ' A row whose code ends in a non-digit character is treated as a heading, and the cursor
-        ' steps to the row below. "A" has Val 0 and is not "0".
-        Q = Me.FGrid1(0, R).Value : Q = Q.Substring(Q.Length - 1)
-        If Q <> "Note" And Val(Q) = 0 And Q <> "0" Then Me.FGrid1.CurrentCell = Me.FGrid1(1, R + 1)
+        ' A row whose code ends in a non-digit character, other than the Note row, is treated as a
+        ' heading, and the cursor steps to the row below, if any. "A" has Val 0 and is not "0".
+        Q = Me.FGrid1(0, R).Value : If Q <> "Note" Then Q = Q.Substring(Q.Length - 1)
+        If Q <> "Note" And Val(Q) = 0 And Q <> "0" And R < Me.FGrid1.RowCount - 1 Then Me.FGrid1.CurrentCell = Me.FGrid1(1, R + 1)
     End Sub
 
     Public Sub FGrid1_CellMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles FGrid1.CellMouseUp
@@ -173,8 +173,8 @@ Public Class frmGestioneIndici
             End While
             ' This is the same heading rule as in the key handler. The selection lands on the
             ' first row after a heading.
-            CodArt = Grd(0, C).Value : CodArt = CodArt.Substring(CodArt.Length - 1)
-            If CodArt <> "Note" And Val(CodArt) = 0 And CodArt <> "0" Then C += 1
+            CodArt = Grd(0, C).Value : If CodArt <> "Note" Then CodArt = CodArt.Substring(CodArt.Length - 1)
+            If CodArt <> "Note" And Val(CodArt) = 0 And CodArt <> "0" And C < Grd.RowCount - 1 Then C += 1
             Grd.CurrentCell = Grd(2, C) : Grd.Visible = True
             FileClose(hf)
 
@@ -229,7 +229,7 @@ Public Class frmGestioneIndici
     End Sub
 
     Private Sub btnElimina_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnElimina.Click
-        Dim A As String = FGrid1(1, FGrid1.RowCount - 1).Value, R As Short = FGrid1.RowCount - 1, I As Short
+        Dim A As String = FGrid1(1, FGrid1.CurrentCell.RowIndex).Value, R As Short = FGrid1.RowCount - 1, I As Short
         I = FGrid1.CurrentCell.RowIndex
         A = Application.StartupPath & "\Prezzari\" & Indice & "\" & A
         ' The chapter file is deleted only after confirmation, and only if it exists. A chapter
@@ -246,13 +246,14 @@ Public Class frmGestioneIndici
             R = 0 : I = 1
             FGrid1(2, 0).Value = "Descrizione Capitolo " & A
         Else
-            FGrid1.Rows.RemoveAt(R)
+            FGrid1.Rows.RemoveAt(I)
             R = R - 1
         End If
         SalvaIndice(FGrid1(1, R).Value)
-        ' If the selection was past the new last row, it is moved there and the chapter is
-        ' reopened.
-        If I > R Then FGrid1.CurrentCell = FGrid1(2, R) : FGrid1_CellMouseUp(Nothing, Nothing)
+        ' The row that takes the deleted one's place, or the new last row, is selected and its
+        ' chapter reopened.
+        If I > R Then I = R
+        FGrid1.CurrentCell = FGrid1(2, I) : FGrid1_CellMouseUp(Nothing, Nothing)
         FEdit.txtEdit.Focus()
     End Sub
 
@@ -301,7 +302,6 @@ Public Class frmGestioneIndici
                 While Not X.Parent Is Nothing
                     X = X.Parent : XX += X.Left : YY += X.Top
                 End While
-                Debugger.Break()
                 Dim W As New Rectangle(XX + 1 + FEdit.Width + 1, YY, 0, 250)
                 frmInputTesto(FGrid1, Definizioni, W, btnSalva, Nothing, 0) = FEdit.txtEdit
                 frmInputTesto.ShowDialog()

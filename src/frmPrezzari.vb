@@ -242,13 +242,14 @@ Disponi:
 
         UnitaMisura(2) = Mid(UnitaMisura(2), 2)
 
-        Ind = 0 : NomePXU = FGrid1.Item(0, 0).Value
-        If NomePXU = "" Then Ind = 2 : NomePXU = FGrid1.Item(2, 0).Value
+        Ind = 0 : NomePXU = ""
+        If FGrid1.RowCount > 0 Then NomePXU = FGrid1.Item(0, 0).Value
+        If NomePXU = "" And FGrid1.RowCount > 0 Then Ind = 2 : NomePXU = FGrid1.Item(2, 0).Value
 
         Indice = NomePXU
         PrimoIndice = NomePXU
 
-        FGrid1.CurrentCell = FGrid1.Item(Ind, 0)
+        If FGrid1.RowCount > 0 Then FGrid1.CurrentCell = FGrid1.Item(Ind, 0)
         FGrid1.Columns(1).DefaultCellStyle.BackColor = FGrid1.GridColor
         FGrid1.Columns(3).Visible = False
 
@@ -297,14 +298,14 @@ Disponi:
                 If A = "" Then Indice = OldIndice
 
                 If Indice = "" Then
-                    If FGrid1.Item(0, 1).Value <> "" Then
+                    If FGrid1.Item(0, 0).Value <> "" Then
                         t = 0
                     Else
                         t = 2
                     End If
 
-                    Indice = FGrid1.Item(t, 1).Value
-                    FGrid1.CurrentCell = FGrid1.Item(t, 1)
+                    Indice = FGrid1.Item(t, 0).Value
+                    FGrid1.CurrentCell = FGrid1.Item(t, 0)
 
                     Exit Sub
 
@@ -630,6 +631,7 @@ Disponi:
         Indice = Indice
         FGrid1.Rows.RemoveAt(R)
         If R > FGrid1.Rows.Count - 1 Then R = FGrid1.Rows.Count - 1
+        If R = -1 Then Exit Sub
 
         S = FGrid1.Item(0, R).Value
         If S = "" Then S = FGrid1.Item(2, R).Value

@@ -1471,7 +1471,7 @@ Public Class frmQuadroEconomico
         If InStr(TpF, ",") > 0 Then
             Dim PPP As Short = InStrRev(TpF, ",")
 
-            TpF = TpS.Substring(0, PPP - 1) + " e " + Trim(Mid(TpS, PPP + 1))
+            TpF = TpF.Substring(0, PPP - 1) + " e " + Trim(Mid(TpF, PPP + 1))
             Lt = True
         End If
 
@@ -1886,7 +1886,7 @@ Public Class frmQuadroEconomico
         If R = -1 Then
             FGrid1(5, I).Value = ""
             FGrid1(6, I).Value = ""
-            FGrid1(6, I).Value = ""
+            FGrid1(0, I).Value = If(InStr(FGrid1(0, I).Value, "*") > 0, "*", "")
             CalcolaRighi()
 
         Else

@@ -243,7 +243,7 @@ Public Class frmVerbali
         Dim e As String = frmStampaDocumenti.lbDataSal.Text  ' data del S.A.L. ultimo emesso
 
         ' The delivery date may not follow the date of the last issued SAL.
-        If CDate(a) > CDate(e) Then
+        If a <> "" AndAlso CDate(a) > CDate(e) Then
             mess = "La Consegna Lavori non può essere anteriore o uguale alla data " + e + " assegnata al S.A.L."
         Else
             If GrSospensioni.RowCount > 0 Then c = GrSospensioni(2, 0).Value
@@ -658,7 +658,7 @@ Public Class frmVerbali
             UltimazioneLavori()
             FMenu.lbSalva.Enabled = True
             FMenu.lbAnnulla.Enabled = True
-            If GrAttiva Is Nothing Then Exit Sub
+            If GrAttiva Is Nothing Or GrSospensioni.Rows.Count = 0 Then Exit Sub
             Dim CNew As Short = 2
             Dim RNew As Short = GrSospensioni.Rows.Count - 1
             GrAttiva = GrSospensioni
@@ -684,7 +684,7 @@ Public Class frmVerbali
             Dim cCorr As Short = -1
             Dim rCorr As Short = -1
             g = GrAttiva
-            If GrAttiva.CurrentCell IsNot Nothing Then
+            If GrAttiva IsNot Nothing AndAlso GrAttiva.CurrentCell IsNot Nothing Then
                 cCorr = g.CurrentCell.ColumnIndex
                 rCorr = g.CurrentCell.RowIndex
             End If
@@ -692,7 +692,7 @@ Public Class frmVerbali
             Call CaricaVerbali()
             Call UltimazioneLavori()
 
-            If cCorr > -1 Then
+            If cCorr > -1 AndAlso rCorr < g.RowCount Then
                 g.CurrentCell = g(cCorr, rCorr)
                 FEdit.txtEdit.Text = g(cCorr, rCorr).Value
                 FEdit.txtEdit.Focus()

@@ -229,9 +229,33 @@ Public Class DocumentiTests
         FL.Dispose()
     End Sub
 
+    ' The quadro of a variant is signed by its two designers, "X e Y" (the works director's
+    ' name was cut at the designers' comma).
+    <Fact>
+    Public Sub QuadroEconomico_VarianteFirmataDaiProgettisti()
+        Dim C As String = Lavoro("Variante01")
+        Dim Prof() As String = CompWord24.dProfessionisti.Clone
+        CompWord24.dProfessionisti(0) = "Ing. Rossi¥Roma¶Arch. Bianchi¥Milano"
+        CompWord24.dProfessionisti(1) = "Ing. Verdi¥Napoli"
+        Dim FL = Apre(C, "Variante01")
+        Dim Q = CompWord24.My.MyProject.Forms.frmQuadroEconomico
+        Try
+            Q.Show()
+            Chiama(Q, "AnteprimaDiStampa")
+            Dim Testo As String = Documento(C, "Variante01_QuadroEconomico.Rtf")
+            Assert.Contains("I Progettisti", Testo)
+            Assert.Contains("Ing. Rossi e Arch. Bianchi", Testo)
+        Finally
+            CompWord24.dProfessionisti = Prof
+            Q.Dispose()
+            FL.Dispose()
+        End Try
+    End Sub
+
     ' A percentage row's base from the reference list (a space in column 6): the row
     ' chosen in frmListe ("A", the works) becomes the base, and the quadro is enabled again (the
-    ' list was only disposed, and under Mono the quadro stayed disabled).
+    ' list was only disposed, and under Mono the quadro stayed disabled). "Rimuovi Riferimento"
+    ' then leaves the default row with no reference, its "*" mark kept.
     <Fact>
     Public Sub QuadroEconomico_RiferimentoDallaLista()
         Dim C As String = Lavoro()
@@ -254,6 +278,17 @@ Public Class DocumentiTests
         Q.Enabled = True
         Assert.Equal("A", G(6, I).Value)
         Assert.True(Attivo)
+        Dim Rimuove As New Timer With {.Interval = 300}
+        AddHandler Rimuove.Tick, Sub(o, e)
+                                     Rimuove.Stop()
+                                     Dim L = Application.OpenForms.OfType(Of CompWord24.frmListe).First
+                                     Chiama(L, "btnAltro_Click", L.btnAltro, EventArgs.Empty)
+                                 End Sub
+        Rimuove.Start()
+        G.CurrentCell = G(6, I)
+        Chiama(Q, "GestioneCelle", -2S, CShort(I))
+        Q.Enabled = True
+        Assert.Equal({"*", ""}, {G(0, I).Value, G(6, I).Value})
         Q.Dispose()
         FL.Dispose()
     End Sub
@@ -955,6 +990,16 @@ Public Class DocumentiTests
         V.GrSospensioni(2, 2).Value = "9"
         V.SalvaAnnulla("salva")
         Assert.Contains("¶07/04/2025¥22/04/2025¥9¶", File.ReadAllText(C & "/DatiGenerali"))
+        ' A suspension added, its date cell clicked, then cancelled: the saved one alone is left.
+        Chiama(V, "btnAggiungi_Click", V.btnAggiungi, EventArgs.Empty)
+        Chiama(V, "GrConsegna_CellMouseUp", V.GrSospensioni, New DataGridViewCellMouseEventArgs(2, 3, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        V.SalvaAnnulla("annulla")
+        Assert.Equal(3, V.GrSospensioni.RowCount)
+        ' The only suspension removed, its cell selected, leaves none; cancelled, it is back.
+        Chiama(V, "btnAggiungi_Click", V.btnRimuovi, EventArgs.Empty)
+        Assert.Equal(0, V.GrSospensioni.RowCount)
+        V.SalvaAnnulla("annulla")
+        Assert.Equal(3, V.GrSospensioni.RowCount)
         MF.frmStampaDocumenti.Dispose()
         MF.frmFoglioLavoro.Dispose()
         CompWord24.dVerbali = ""
@@ -988,6 +1033,9 @@ Public Class DocumentiTests
         Chiama(V, "btnAggiungi_Click", V.btnRimuovi, EventArgs.Empty)
         Ultimazione(V, "20/06/2025")
         Assert.Equal("20/06/2025", V.lbDataUltimazione.Text)
+        ' Cancelled with no grid clicked yet, the two saved suspensions come back.
+        V.SalvaAnnulla("annulla")
+        Assert.Equal(6, V.GrSospensioni.RowCount)
         MF.frmStampaDocumenti.Dispose()
         MF.frmFoglioLavoro.Dispose()
     End Sub

@@ -197,6 +197,24 @@ Public Class FoglioLavoroTests
             CompWord24.Module1.SM(1) = "2" : CompWord24.Module1.SM(2) = "5" : CompWord24.Module1.SM(3) = "100" : CompWord24.Module1.SM(5) = "4"
             FL.AggiornaComputo(False, True)
             Assert.Equal(15.66, CompWord24.TotalGen(2), 2)
+            ' With both shares by incidence ("4"), the chapter list opened and cancelled keeps the
+            ' chapter's safety and labour shares (they were added again at each rebuild, the
+            ' labour one with the safety value).
+            CompWord24.Module1.SM(0) = "50" : CompWord24.Module1.SM(2) = "4"
+            FL.AggiornaComputo(False, True)
+            Dim Quote() As Double = {CompWord24.TotRibInc(2, 1), CompWord24.TotRibInc(3, 1)}, Dopo() As Double = Nothing
+            Dim T As New Timer With {.Interval = 300}
+            AddHandler T.Tick, Sub(o, e)
+                                   If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
+                                   T.Stop()
+                                   Dim FC = CompWord24.My.MyProject.Forms.frmCapitoli
+                                   FC.ClicMenu(New Label With {.Text = "Annulla"}, EventArgs.Empty)
+                                   Dopo = {CompWord24.TotRibInc(2, 1), CompWord24.TotRibInc(3, 1)}
+                                   FC.DialogResult = DialogResult.Cancel
+                               End Sub
+            T.Start()
+            Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
+            Assert.Equal(Quote, Dopo)
         Finally
             CompWord24.Module1.SM = SM
         End Try
@@ -404,10 +422,12 @@ Public Class FoglioLavoroTests
 
     ' A chapter added with "Nuovo" in frmCapitoli and saved goes before the first one in
     ' the worksheet's list and in the computo (chapter lines hold "þ"), and the computo reopens
-    ' with both.
+    ' with both. The first chapter, now second, keeps the sheet's place (first row, cursor row,
+    ' block) that it had.
     <Fact>
     Public Sub Capitoli_NuovoCapitoloSalvatoNelComputoENellaRiapertura()
         Dim FL = ApreNuovoLavoro()
+        Dim Posto() As Object = {FL.PrimoRigo, FL.CurrentRow, CompWord24.Module1.InizBl, CompWord24.Module1.FineBl}
         Dim T As New Timer With {.Interval = 300}
         AddHandler T.Tick, Sub(o, e)
                                If Not Pronto(CompWord24.My.MyProject.Forms.frmCapitoli) Then Return
@@ -420,6 +440,7 @@ Public Class FoglioLavoroTests
         T.Start()
         Chiama(FL, "btnCapitoli_Click", FL.lbCapitoli, EventArgs.Empty)
         Assert.Equal(2, FL.GrCapitoli.RowCount)
+        Assert.Equal(Posto, {FL.datiSub(0, 2), FL.datiSub(1, 2), FL.datiSub(5, 2), FL.datiSub(6, 2)})
         FL.SalvaComputo(1, "")
         Assert.Equal({"Scavi", ""}, File.ReadAllLines(Path.Combine(CompWord24.CartellaCorrente, "Progetto01")).Where(Function(r) r.Contains("þ")).Select(Function(r) r.Split("þ"c)(0).Split("/"c)(2)).ToArray)
         FL.Dispose()

@@ -102,27 +102,51 @@ Public Class PrezzariTests
             Assert.Equal({"ZQ02 001", "Testo Ridotto"}, File.ReadAllLines(Dir & "\ZQ02").Take(2))
             GI.PopolaGrigliaIndice("", Nothing, False)
             Assert.Equal(2, GI.FGrid1.RowCount)
-            ' The last chapter is deleted after the confirmation.
+            ' With ZQ03 added, the selected chapter ZQ02 is deleted after the confirmation.
+            Chiama(GI, "btnAggiunge_Click", Nothing, EventArgs.Empty)
+            GI.FGrid1.CurrentCell = GI.FGrid1(2, 1)
             Risponde(DialogResult.Yes)
             Chiama(GI, "btnElimina_Click", Nothing, EventArgs.Empty)
             Assert.False(File.Exists(Dir & "\ZQ02"))
-            Assert.Equal(2, File.ReadAllLines(Dir & "\0_Indice").Count(Function(l) l <> ""))
+            Assert.True(File.Exists(Dir & "\ZQ03"))
+            Assert.Equal({"ZQ01", "ZQ03"}, File.ReadAllLines(Dir & "\0_Indice").Skip(1).Where(Function(l) l <> "").Select(Function(l) l.Split(vbTab)(0)))
+            ' A Note row last in the index, opened, is the selected row, and the Down key keeps it.
+            File.WriteAllLines(Dir & "\0_Indice", File.ReadAllLines(Dir & "\0_Indice").Where(Function(l) l <> "").Append("0_Note" & vbTab & "Note"))
+            GI.PopolaGrigliaIndice(Dir & "\Note", Nothing, False)
+            Dim Nota As Integer = GI.FGrid1.RowCount - 1
+            Assert.Equal({3, Nota}, {GI.FGrid1.RowCount, GI.FGrid1.CurrentCell.RowIndex})
+            Chiama(GI, "FGrid1_KeyUp", GI.FGrid1, New KeyEventArgs(Keys.Down))
+            Assert.Equal(Nota, GI.FGrid1.CurrentCell.RowIndex)
 
             ' No list holds a units file, then no price-list folder at all (a fresh install opened
-            ' read-only): the lists are read all the same.
+            ' read-only), then an empty one: the lists are read all the same. With no list chosen
+            ' before, a search selects the first one; the only list removed with "-" leaves none.
             Dim Unità() As String = Directory.GetFiles(SP, "0_Unità.txt", SearchOption.AllDirectories), Liste As New List(Of String)(CompWord24.ListaPrezzari)
             For Each U In Unità : File.Move(U, U & ".x") : Next
             Try
-                For Each Cartella In {True, False}
+                For Each Stato In {0, 1, 2}
                     CompWord24.ListaPrezzari.Clear()
-                    If Not Cartella Then Directory.Move(SP, SP.TrimEnd("\"c) & "x")
+                    If Stato = 1 Then Directory.Move(SP, SP.TrimEnd("\"c) & "x")
+                    If Stato = 2 Then Directory.CreateDirectory(SP)
                     Dim P As New CompWord24.frmPrezzari
                     P.LeggeTariffe()
-                    Assert.Equal(Cartella, P.FGrid1.RowCount > 1)
+                    Assert.Equal(Stato = 0, P.FGrid1.RowCount > 1)
+                    If Stato = 0 Then
+                        P.OldIndice = "" : CompWord24.Indice = ""
+                        P.SelezionaIndice(0, True, "")
+                        Assert.Equal({"0", CompWord24.Indice}, {CStr(P.FGrid1.CurrentCell.RowIndex), CStr(P.FGrid1.CurrentCell.Value)})
+                    ElseIf Stato = 2 Then
+                        P.FGrid1.Rows.Add("Prova Edile 2024", "", "", "1") : P.FGrid1.CurrentCell = P.FGrid1(0, 0)
+                        Chiama(P, "btnMeno_Click", Nothing, EventArgs.Empty)
+                        Assert.Equal(0, P.FGrid1.RowCount)
+                    End If
                     P.Dispose()
                 Next
             Finally
-                If Directory.Exists(SP.TrimEnd("\"c) & "x") Then Directory.Move(SP.TrimEnd("\"c) & "x", SP)
+                If Directory.Exists(SP.TrimEnd("\"c) & "x") Then
+                    If Directory.Exists(SP) Then Directory.Delete(SP, True)
+                    Directory.Move(SP.TrimEnd("\"c) & "x", SP)
+                End If
                 For Each U In Unità : File.Move(U & ".x", U) : Next
                 CompWord24.ListaPrezzari.Clear() : CompWord24.ListaPrezzari.AddRange(Liste)
             End Try
@@ -424,7 +448,7 @@ Public Class PrezzariTests
     Public Sub NuovoArticolo_CapitoloColSoloSegnaposto_ConIlCodiceDelCapitolo()
         Prepara()
         Dim Dir As String = SP & "§Nuovo" & Guid.NewGuid.ToString("N").Substring(0, 6), Cap As String = Dir & "\ZN01"
-        Dim OldIndice As String = CompWord24.Indice, OldPzE As String = CompWord24.PzE, Codice As String = Nothing
+        Dim OldIndice As String = CompWord24.Indice, OldPzE As String = CompWord24.PzE, Codice As String = Nothing, Incollato() As String = Nothing
         Dim GA As CompWord24.frmGestioneArticoli = MF.frmGestioneArticoli
         Try
             Directory.CreateDirectory(Dir)
@@ -447,6 +471,15 @@ Public Class PrezzariTests
                                            Chiama(EA, "btnSalva_Click", EA.btnOK2, EventArgs.Empty)
                                        End If
                                        Codice = CStr(EA.FGrid1(1, 0).Value)
+                                       If Caso(0) <> "12" Then
+                                           ' A pasted price and analysis, undone and redone, are back; undone again, gone.
+                                           MF.FormAvvio.lbCopiaAnalisi.Text = "120,00" & vbCrLf & "30.00" & vbCrLf & "2.00" & vbCrLf & "Analisi X"
+                                           For Each B In {EA.Incolla, EA.btnUndo, EA.btnRedo}
+                                               Chiama(EA, "btnIncolla_Click", B, EventArgs.Empty)
+                                           Next
+                                           Incollato = {CStr(EA.FGrid1(1, 4).Value), EA.txtAnalisi.Text}
+                                           Chiama(EA, "btnIncolla_Click", EA.btnUndo, EventArgs.Empty)
+                                       End If
                                        EA.FGrid1(1, 1).Value = "Rasatura" : EA.FGrid1(1, 3).Value = "Mq" : EA.FGrid1(1, 4).Value = "9,00"
                                        EA.btnOK.PerformClick()
                                    End Sub
@@ -454,6 +487,7 @@ Public Class PrezzariTests
                 GA.ClicMenu(Nothing, EventArgs.Empty, "nuovo")
                 GA.ClicMenu(Nothing, EventArgs.Empty, "salva")
                 Assert.Equal(Caso(2), Codice)
+                If Caso(0) <> "12" Then Assert.Equal({"120,00", "Analisi X"}, Incollato)
                 Assert.Equal({Caso(2) & vbTab & "Rasatura", "9,00"}, {File.ReadAllLines(Cap)(Val(Caso(3))), File.ReadAllLines(Cap)(Val(Caso(3)) + 2).Split(vbTab)(0)})
             Next
         Finally
